@@ -1,0 +1,166 @@
+Option Compare Text
+
+Partial Friend Class CustomFieldsForm
+    Inherits DataEditForm
+
+    Private KeepOpen As Boolean
+
+    Friend Sub New(ByVal gametype As Integer, ByVal cGroup As String, ByVal dataRow As TypedDataRow)
+        MyBase.New(gametype, cGroup, ExcelExportHelper.ReportConfigs(cGroup)._OQ._88, dataRow)
+        InitializeComponent()
+
+    End Sub
+
+#Region "  PanelFunction  "
+
+    Friend Overrides Function CanClose() As Boolean
+        Dim bNew = IsAttached
+        Try
+
+            'validate:
+            Dim sClientName As String = Trim(NameBox.Text)
+            Dim sJobName As String = Trim(AddressBox.Text)
+            Dim sCityState As String = Trim(CityStateBox.Text)
+
+            ' Only the name is required. A blank or whitespace-only name stops the save before the
+            ' record is touched.
+            If sClientName = "" Then
+                AppModule.ShowMessage("Invalid Company name.", MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, AppModule.DefaultCaption)
+                Return False
+            End If
+
+        Catch ex As Exception
+
+            AppModule.FormatErrorMessage(EntryKind, ex, "", False)
+            Return False
+
+        End Try
+
+        Try
+
+            With BoundRecord
+                .BeginEdit()
+
+                .Item("name") = Me.NameBox.Text
+                .Item("address") = Me.AddressBox.Text
+                .Item("Job_WebPage") = Me.CityStateBox.Text
+                .Item("Client_Contact_Person") = Me.ZipBox.Text
+                .Item("Contact_PhoneNumber") = Me.CountryBox.Text
+                .Item("Contact_Mobile") = Me.ContactBox.Text
+
+
+                'Database Update
+                GridPopulator.SaveGridRows(TableName, BoundRecord, CustomFieldGrid)
+
+                .EndEdit()
+            End With
+
+            If bNew Then
+                ' A new row is added to its table only after its fields and grid rows have been
+                ' written and EndEdit has run.
+                BoundRecord.Table.Rows.Add(BoundRecord)
+            End If
+
+            ' Returns True only when the reload succeeds. Otherwise False keeps the window open.
+            If ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows() Then
+                If bNew AndAlso Not KeepOpen Then
+                    IsRecordValid()
+                End If
+                Return True
+            End If
+
+            Return False
+
+        Catch ex As Exception
+
+            AppModule.FormatErrorMessage(EntryKind, ex, "", False)
+            Return False
+
+        End Try
+
+    End Function
+
+    Friend Overrides Function CanApplyStage(ByVal stage As Integer) As Boolean
+        Select Case stage
+            Case AppConstants.ActionKind.cEnum_SaveWindow
+                Try
+                    ' The follow-up call runs only when the save succeeds.
+                    If CanClose() = True Then ExcelExportHelper._lN(False)
+                Catch ex As Exception
+                    AppModule.FormatErrorMessage(EntryKind, ex, "", False)
+                End Try
+
+            Case AppConstants.ActionKind.cEnum_DeleteWindow, AppConstants.ActionKind.cEnum_CancelWindow
+                Try
+                    ' Delete and Cancel both delete the bound row. The form closes only if the
+                    ' reload succeeds and it is still visible.
+                    BoundRecord.Delete()
+                    If ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows() AndAlso Me.Visible Then Me.Close()
+                Catch ex As Exception
+                    AppModule.ShowMessage("Line dom 'closing the form" & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, AppModule.DefaultCaption)
+                End Try
+
+            Case AppConstants.ActionKind.cEnum_BillWindow
+                ' While this save runs, any CanClose call skips IsRecordValid for a new record.
+                ' The flag is cleared afterwards.
+                KeepOpen = True
+                'don't exit or close
+                ProcessSaveStage(AppConstants.ActionKind.cEnum_SaveAndDoNothing)
+                KeepOpen = False
+        End Select
+
+        ' Always True, whatever the stage outcome. Failures surface only as messages.
+        Return True
+
+    End Function
+
+#End Region
+
+#Region "  Panel Events  "
+
+    Private Sub CustomFieldsForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+        ' Uses the same key as the Load handler, so the two must stay identical.
+        ExcelExportHelper.ReportConfigs(TableName)._V3._ZbA("zzStatusInfoPanel", Me)
+    End Sub
+
+    Private Sub CustomFieldsForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+        NameBox.Select()
+        ' Puts the close button's right edge on the tab control's right edge.
+        CloseButton.Location = New System.Drawing.Point(MainTabs.Left + MainTabs.Width - CloseButton.Width, CInt((BottomPanel.Height - CloseButton.Height) / 21))
+        KeepOpen = False
+
+        ExcelExportHelper.ReportConfigs(TableName)._V3._yeA("zzStatusInfoPanel", Me)
+
+        Try
+            With ExcelExportHelper.ReportConfigs(TableName)._OQ
+
+                NameBox.MaxLength = ._4aA(._31, "Contact_Mobile")
+                AddressBox.MaxLength = ._4aA(._31, "Client_Phone")
+                CityStateBox.MaxLength = ._4aA(._31, "Job_Address")
+                ZipBox.MaxLength = ._4aA(._31, "Job_WebPage")
+                CountryBox.MaxLength = ._4aA(._31, "Contact_PhoneNumber")
+                ContactBox.MaxLength = ._4aA(._31, "Primary_Contact")
+
+            End With
+
+            IsRecordValid()
+        Catch ex As Exception
+            AppModule.FormatErrorMessage(EntryKind, ex, "Error loading the form", False)
+        End Try
+
+    End Sub
+#End Region
+
+    Private Sub CustomFieldGrid_CellEndEdit(sender As Object, e As DataGridViewCellEventArgs) Handles CustomFieldGrid.CellEndEdit
+        ' Clears any row error once a cell edit ends, so an earlier validation message does not
+        ' linger.
+        CustomFieldGrid.Rows(e.RowIndex).ErrorText = String.Empty
+
+    End Sub
+
+    Private Sub CustomFieldGrid_CellValidating(sender As Object, e As DataGridViewCellValidatingEventArgs) Handles CustomFieldGrid.CellValidating
+        GridPopulator.ValidateCell(sender, e)
+
+    End Sub
+
+End Class

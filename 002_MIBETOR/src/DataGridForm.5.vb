@@ -1,0 +1,124 @@
+Partial Class DataGridForm
+    Inherits MainForm2
+
+    Public Sub ProcessCommand(ByVal command As Short)
+
+        Try
+            ' The Finally block runs ._GL() on every exit, including the early Return and any
+            ' exception.
+            ExcelExportHelper.ResourceStrings._kq(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() { _
+                New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False)})
+            ' VB starts frm as Nothing, so a state with no case, or the empty _3cA case, opens no
+            ' dialog.
+            Dim frm As DataEditForm
+
+            Dim stIn As TypedDataRow
+
+            Select Case CurrentState
+                Case Criteria._us
+
+                    frm = New ProductEditForm(_formId, TableName, Criteria._yx(Criteria._us, ""))
+
+                Case Criteria._31
+
+                    frm = New CustomerEditForm(_formId, TableName, Criteria._yx(Criteria._31, -1L))
+
+                Case Criteria._KQ
+
+                    frm = New ColumnEditor(_formId, TableName, Criteria._KQ, Criteria._yx(Criteria._KQ, ""))
+
+                Case Criteria._Su
+
+                    frm = New ColumnEditor(_formId, TableName, Criteria._Su, Criteria._yx(Criteria._Su, -1))
+
+                Case Criteria._Y3
+
+                    frm = New ColumnEditor(_formId, TableName, Criteria._Y3, Criteria._yx(Criteria._Y3, -1))
+
+                Case Criteria._TL
+
+                    frm = New CustomFieldsForm(_formId, TableName, Criteria._yx(Criteria._TL, ""))
+
+                Case Criteria._88
+
+                    frm = New CustomFieldsForm(_formId, TableName, Criteria._yx(Criteria._88, ""))
+
+                Case Criteria._3cA
+
+                Case Criteria._pb
+
+                    frm = New CustomerEditForm(_formId, TableName, Criteria._yx(Criteria._pb, ""))
+
+                Case Criteria._c1
+
+                    frm = New CustomerForm(_formId, TableName, Criteria._yx(Criteria._c1, ""))
+
+                Case Criteria._4bA
+
+                    frm = New ColumnEditor(_formId, TableName, Criteria._4bA, Criteria._yx(Criteria._4bA, -1))
+
+                Case Criteria._q1
+
+                    ' Each selected row gets its own InvoiceEditForm, and rows whose lookup
+                    ' returns Nothing are skipped.
+                    For Each rwk As DataGridViewRow In ItemGrid.SelectedRows
+
+                        stIn = Criteria._yx(Criteria._q1, rwk.Cells("Item").Value)
+
+                        If stIn IsNot Nothing Then
+
+                            frm = New InvoiceEditForm(_formId, TableName, stIn)
+
+                            ' The command is applied through the form without the form ever being
+                            ' shown.
+                            frm.CanApplyStage(command)
+
+                        End If
+
+                    Next
+
+                    ' Leaves before the dialog block, so _Fz does not run for this state.
+                    Return
+
+                Case Criteria._YDA
+
+                    frm = New CustomFieldsForm(_formId, TableName, Criteria._yx(Criteria._YDA, ""))
+
+                Case Criteria._vL
+
+                    frm = New CustomFieldsForm(_formId, TableName, Criteria._yx(Criteria._vL, ""))
+
+            End Select
+
+            If frm IsNot Nothing Then
+
+                With frm
+
+                    frm.ShowDialog(Me)
+
+                    ' _Fz runs only when the closed dialog reports it is not attached.
+                    If Not frm.IsAttached Then
+
+                        _Fz()
+
+                    End If
+
+                End With
+
+            End If
+
+        Catch ex As Exception
+
+            Criteria._N6()
+            AppModule.ShowMessage("(_bA)" & ex.Message, MsgBoxStyle.Critical,
+                AppModule.DefaultCaption)
+
+        Finally
+
+            ExcelExportHelper.ResourceStrings._GL()
+
+        End Try
+
+    End Sub
+
+End Class

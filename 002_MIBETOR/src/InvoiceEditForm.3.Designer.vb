@@ -1,0 +1,59 @@
+Partial Class InvoiceEditForm
+    Inherits DataEditForm
+#Region "Windows Form Designer generated code "
+	 Friend WithEvents MainTabs As System.Windows.Forms.TabControl
+	 Friend WithEvents GeneralTab As System.Windows.Forms.TabPage
+	 Friend WithEvents ShipViaCombo As System.Windows.Forms.ComboBox
+	 Friend WithEvents PaymentTermCombo As System.Windows.Forms.ComboBox
+	 Friend WithEvents SalesRepNameCombo As System.Windows.Forms.ComboBox
+	 Friend WithEvents CalculatedGroup As System.Windows.Forms.GroupBox
+	 Friend WithEvents StatusTwoLabel As System.Windows.Forms.Label
+	 Friend WithEvents TotalLabel As System.Windows.Forms.Label
+	 Friend WithEvents Tax2Label As System.Windows.Forms.Label
+	 Friend WithEvents StatusTwoCombo As System.Windows.Forms.ComboBox
+	 Friend WithEvents Tax2NameLabel As System.Windows.Forms.Label
+	 Friend WithEvents Tax1Label As System.Windows.Forms.Label
+	 Friend WithEvents Tax1NameLabel As System.Windows.Forms.Label
+	 Friend WithEvents StatusLabel As System.Windows.Forms.Label
+	 Friend WithEvents Label9 As System.Windows.Forms.Label
+	 Friend WithEvents BalanceDueLabel As System.Windows.Forms.Label
+	 Friend WithEvents PaymentsLabel As System.Windows.Forms.Label
+	 Friend WithEvents ShippingCostLabel As System.Windows.Forms.Label
+	 Friend WithEvents SubTotalLabel As System.Windows.Forms.Label
+	 Friend WithEvents Label14 As System.Windows.Forms.Label
+	 Friend WithEvents Label13 As System.Windows.Forms.Label
+	 Friend WithEvents Label12 As System.Windows.Forms.Label
+	 Friend WithEvents Label11 As System.Windows.Forms.Label
+	 Friend WithEvents Label10 As System.Windows.Forms.Label
+	 Friend WithEvents ItemsPaymentsTabs As System.Windows.Forms.TabControl
+	 Friend WithEvents ItemsTab As System.Windows.Forms.TabPage
+    Friend WithEvents InvoiceBodyGrid As System.Windows.Forms.DataGridView
+    Friend WithEvents PaymentsTab As System.Windows.Forms.TabPage
+    Friend WithEvents VoidPaymentButton As System.Windows.Forms.Button
+    Friend WithEvents EditPaymentButton As System.Windows.Forms.Button
+    Friend WithEvents DeletePaymentButton As System.Windows.Forms.Button
+    Friend WithEvents ApplyCreditButton As System.Windows.Forms.Button
+    Friend WithEvents AddPaymentButton As System.Windows.Forms.Button
+    Friend WithEvents CustomerShipToTabs As System.Windows.Forms.TabControl
+    Friend WithEvents CustomerTab As System.Windows.Forms.TabPage
+    Friend WithEvents ShipToTab As System.Windows.Forms.TabPage
+    Friend WithEvents Label20 As System.Windows.Forms.Label
+    Friend WithEvents Label17 As System.Windows.Forms.Label
+    Friend WithEvents Label18 As System.Windows.Forms.Label
+    Friend WithEvents Label19 As System.Windows.Forms.Label
+    Friend WithEvents Label15 As System.Windows.Forms.Label
+    Friend WithEvents SelectShipAddressButton As System.Windows.Forms.Button
+    Friend WithEvents ShipContactTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents ShipCountryTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents ShipZipTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents ShipCityStateTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents ShipAddressTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents ShipNameTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label27 As System.Windows.Forms.Label
+    Friend WithEvents Label8 As System.Windows.Forms.Label
+    Friend WithEvents OrderIdTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents DueDateTextBox As System.Windows.Forms.TextBox
+    Friend WithEvents Label7 As System.Windows.Forms.Label
+    Friend WithEvents Label5 As System.Windows.Forms.Label
+#End Region
+End Class

@@ -1,0 +1,52 @@
+Partial Class OptionsForm
+    Inherits MainForm2
+
+    Friend WithEvents MainTabControl As System.Windows.Forms.TabControl
+    Friend WithEvents TemplateTab As System.Windows.Forms.TabPage
+    Friend WithEvents TaxTab As System.Windows.Forms.TabPage
+    Friend WithEvents CloseButton As System.Windows.Forms.Button
+    Friend WithEvents HelpButton As System.Windows.Forms.Button
+    Friend WithEvents MiscTab As System.Windows.Forms.TabPage
+    Friend WithEvents DatabaseTab As System.Windows.Forms.TabPage
+    Friend WithEvents LookupTab As System.Windows.Forms.TabPage
+    Friend WithEvents PrintTab As System.Windows.Forms.TabPage
+    Friend WithEvents InvoiceGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents SavingGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents PromptPaymentCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents AllowZeroLineTotalCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents ZipInSeparateCellCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents DisallowNegativeStockCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents ClearWorksheetCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents AllowIncompleteLineCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents UpdateCustomerCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents TemplateApplyButton As System.Windows.Forms.Button
+    Friend WithEvents TemplateNoteLabel As System.Windows.Forms.Label
+    Friend WithEvents TaxTypeGroup As System.Windows.Forms.GroupBox
+    Friend WithEvents TaxTypeTwoOption As System.Windows.Forms.RadioButton
+    Friend WithEvents TaxTypeOneOption As System.Windows.Forms.RadioButton
+    Friend WithEvents TaxTypeZeroOption As System.Windows.Forms.RadioButton
+    Friend WithEvents TaxName2Label As System.Windows.Forms.Label
+    Friend WithEvents TaxName1Label As System.Windows.Forms.Label
+    Friend WithEvents TaxName1Text As System.Windows.Forms.TextBox
+    Friend WithEvents TaxName2Text As System.Windows.Forms.TextBox
+    Friend WithEvents TaxRate1Label As System.Windows.Forms.Label
+    Friend WithEvents TaxRate2Label As System.Windows.Forms.Label
+    Friend WithEvents TaxRate1Text As System.Windows.Forms.TextBox
+    Friend WithEvents TaxRate2Text As System.Windows.Forms.TextBox
+    Friend WithEvents TaxIncludingShippingCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents Tax2AppliedTo1Check As System.Windows.Forms.CheckBox
+    Friend WithEvents TaxRateCanBeZeroCheck As System.Windows.Forms.CheckBox
+    Friend WithEvents TaxApplyButton As System.Windows.Forms.Button
+    Friend WithEvents DefaultPaymentLabel As System.Windows.Forms.Label
+    Friend WithEvents DefaultShipOptionLabel As System.Windows.Forms.Label
+    Friend WithEvents DefaultCustomerCategoryLabel As System.Windows.Forms.Label
+    Friend WithEvents DefaultProductCategoryLabel As System.Windows.Forms.Label
+    Friend WithEvents DefaultSalesRepLabel As System.Windows.Forms.Label
+    Friend WithEvents MiscNoteLabel As System.Windows.Forms.Label
+    Friend WithEvents DefaultPaymentTypeCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents DefaultShipOptionCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents DefaultCustomerCategoryCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents DefaultProductCategoryCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents DefaultSalesRepCombo As System.Windows.Forms.ComboBox
+    Friend WithEvents EditPaymentTypeButton As System.Windows.Forms.Button
+End Class

@@ -1,0 +1,240 @@
+Option Compare Text
+Imports NetOffice.ExcelApi
+Partial Friend Class SheetRowScanner
+
+    Private Const MaxVerifiedRow As Integer = 1048576
+
+    Private _sheetIndex As Integer, _configKey As String, _sheetCaption As String, _sheet As Worksheet, _
+    _sheetName As String, _addressPrefix As String, _groupName As String, _tag As String, _kind As Integer
+    Private _matches As System.Collections.Generic.List(Of System.Collections.Generic.KeyValuePair(Of Integer, String))
+    Private _rowCount As Integer
+    Private _isReady As Boolean, _allRowsAddressable As Boolean, _hasMatches As Boolean
+    Private _importer As ColumnMetadataImporter
+    Private _groupIndex As Integer
+    Private _primaryEntries As SortedList(Of String, AppModule.RangeRecord), _secondaryEntries As SortedList(Of String, AppModule.RangeRecord)
+    Public ReadOnly Property MatchCount As Integer
+        Get
+            If _matches Is Nothing Then LoadMatches(False)
+            Return _rowCount
+        End Get
+    End Property
+    Public ReadOnly Property HasMatches As Boolean
+        Get
+            If _matches Is Nothing Then LoadMatches(False)
+            Return _hasMatches
+        End Get
+    End Property
+    Public ReadOnly Property FirstValue As String
+        Get
+            Dim item As System.Collections.Generic.KeyValuePair(Of Integer, String)
+            If _matches Is Nothing Then LoadMatches(False)
+            item = _matches(0)
+            Return item.Value
+        End Get
+    End Property
+    Public ReadOnly Property LastValue As String
+        Get
+            If _matches Is Nothing Then LoadMatches(False)
+            Dim matchTotal As Integer = _matches.Count
+            Dim item As System.Collections.Generic.KeyValuePair(Of Integer, String) = _matches(matchTotal - 1)
+            Return item.Value
+        End Get
+    End Property
+    Public ReadOnly Property IsReady As Boolean
+        Get
+            If _matches Is Nothing Then LoadMatches(False)
+            Return _isReady
+        End Get
+    End Property
+    Public ReadOnly Property PrimaryEntries As SortedList(Of String, AppModule.RangeRecord)
+        Get
+            ' Loading is triggered by an empty primary list, so a configuration with no primary
+            ' entries reloads on every access.
+            If _primaryEntries.Count = 0 Then LoadMatches(False)
+            Return _primaryEntries
+        End Get
+    End Property
+    Public ReadOnly Property SecondaryEntries As SortedList(Of String, AppModule.RangeRecord)
+        Get
+            If _primaryEntries.Count = 0 Then LoadMatches(False)
+            Return _secondaryEntries
+        End Get
+    End Property
+    Friend Sub New(ByVal sheetIndex As Integer, ByVal configKey As String, ByVal kind As Integer, ByVal sheetCaption As String, ByVal sheet As Worksheet, ByVal sheetName As String, ByVal addressPrefix As String, ByVal groupName As String, ByVal tag As String)
+        _sheetIndex = sheetIndex
+        _configKey = configKey
+        _kind = kind
+        _sheetCaption = sheetCaption
+        _sheet = sheet
+        _sheetName = sheetName
+        _addressPrefix = addressPrefix
+        _groupName = groupName
+        _tag = tag
+        _primaryEntries = New SortedList(Of String, AppModule.RangeRecord)(StringComparer.OrdinalIgnoreCase)
+        _secondaryEntries = New SortedList(Of String, AppModule.RangeRecord)(StringComparer.OrdinalIgnoreCase)
+
+        ' The scanner starts ready and is cleared only by a failed column verification.
+        _isReady = True
+        _allRowsAddressable = CanAddressAllRows()
+
+    End Sub
+    Friend Function LoadMatches(ByVal applyProtection As Boolean) As Object
+        Dim matchers As CaseInsensitiveMatchers = ExcelExportHelper.ReportConfigs(_configKey)
+        _importer = matchers.Options
+        If _importer Is Nothing Then Return Nothing
+        _groupIndex = _importer.GetGroupIndex(_groupName)
+        Dim printArea As Range = ExcelExportHelper.GetPrintArea(_sheet)
+        If printArea Is Nothing Then
+            Throw New ApplicationException("" & _sheetCaption & "")
+        End If
+        LoadPrimaryEntries()
+        LoadSecondaryEntries()
+        Dim firstColumn As Integer = printArea.Column
+        Dim lastColumn As Integer = firstColumn + printArea.Columns.Count - 1
+        ' The list is reused, so reloading replaces the matches instead of appending duplicates.
+        If _matches IsNot Nothing Then
+            If _matches.Count > 0 Then _matches.Clear()
+        Else
+            _matches = New List(Of KeyValuePair(Of Integer, String))
+        End If
+        For Each entry As KeyValuePair(Of String, AppModule.RangeRecord) In _secondaryEntries
+            Dim record As AppModule.RangeRecord = entry.Value
+            If record.Index = _groupIndex Then
+                ' Priority is the column number. It must fall inside the print area: for C:F, only
+                ' columns 3 to 6 pass.
+                If record.Priority >= firstColumn Then
+                    If record.Priority <= lastColumn Then
+                        _matches.Add(New KeyValuePair(Of Integer, String)(record.Priority, record.Caption))
+                    End If
+                End If
+            End If
+        Next
+        ' The list is sorted by column number, so FirstValue is the leftmost matched column and
+        ' LastValue the rightmost. Both throw when nothing matched.
+        _matches.Sort(Function(x, y) x.Key.CompareTo(y.Key))
+        Dim fixedRowCount As Integer
+        If _kind = 0 Then
+            fixedRowCount = CInt(matchers.LoadValue(AppConstants.SettingKey2.StandardRowCount))
+        ElseIf _kind = 8 Then
+            fixedRowCount = CInt(matchers.LoadValue(AppConstants.SettingKey2.ExtendedRowCount))
+        Else
+            fixedRowCount = CInt(matchers.LoadValue(AppConstants.SettingKey2.CustomRowCount))
+        End If
+        ' HasMatches is true only when a positive fixed row count is configured. In that case
+        ' scanning and column verification are skipped.
+        _hasMatches = fixedRowCount > 0
+        If _hasMatches Then
+            _hasMatches = True
+            _rowCount = fixedRowCount
+            _isReady = True
+        Else
+            _rowCount = 1
+            Do
+                Dim rowRange As Range = Nothing
+                Try
+                    ' With no matches, _matches(0) throws inside this Try and ends the scan at
+                    ' once, so _rowCount ends as 0.
+                    rowRange = _sheet.Range(_addressPrefix & _matches(0).Value & "$" & CStr(_rowCount))
+                Catch ex As Exception
+                    Exit Do
+                End Try
+                ' Once every row can be addressed, hidden rows no longer stop the scan. It then
+                ' ends only when building the address throws, which happens past the sheet's last
+                ' row.
+                If rowRange.EntireRow.Hidden AndAlso Not _allRowsAddressable Then Exit Do
+                _rowCount += 1
+            Loop
+            ' The loop leaves _rowCount one past the last accepted row. If rows 1–5 are visible
+            ' and row 6 is hidden, the loop exits at 6 and the count becomes 5.
+            _rowCount -= 1
+            VerifyGroupColumns()
+        End If
+        If applyProtection Then ApplyRowProtection()
+        Return Nothing
+    End Function
+    Private Function VerifyGroupColumns() As Boolean
+        Dim columnNames() As String = _importer.GetGroupColumns(_groupIndex)
+        For k As Integer = 0 To columnNames.Length - 1
+            Dim headerRange As Range = Nothing
+            Try
+                headerRange = _sheet.Range(_addressPrefix & columnNames(k) & "$1:$1")
+            Catch ex As Exception
+                ' A column whose row-1 address cannot be built is skipped rather than failing
+                ' verification.
+                Continue For
+            End Try
+            Dim columnNumber As Integer = headerRange.Column
+            Dim rowNumber As Integer = headerRange.Row
+            Dim lastRow As Integer = _rowCount
+            For r As Integer = 2 To lastRow
+                Dim cell As Range
+                Try
+                    cell = _sheet.Range(_addressPrefix & columnNames(k) & "$" & CStr(r))
+                Catch ex As Exception
+                    _isReady = False
+                    Return False
+                End Try
+                ' A group column passes only if rows 2..count land in the header's column on
+                ' consecutive rows. Any mismatch or address failure marks the scanner not ready.
+                If cell.Column <> columnNumber Then
+                    _isReady = False
+                    Return False
+                End If
+                If cell.Row = rowNumber + 1 Then
+                    rowNumber += 1
+                    ' 1048576 is Excel's last worksheet row, so checking stops there.
+                    If rowNumber > MaxVerifiedRow Then
+                        _isReady = True
+                        Return True
+                    End If
+                Else
+                    _isReady = False
+                    Return False
+                End If
+            Next
+        Next
+        _isReady = True
+        Return True
+    End Function
+    Friend Function ResolveColumnIndex(ByVal importer As ColumnMetadataImporter, ByVal cellValues As ComInteropHelpers, ByVal sheetType As Integer) As Integer
+        If _matches Is Nothing Then LoadMatches(False)
+        ' The scan runs bottom-up and returns the last row with a value. Text columns (kind 0)
+        ' need non-blank text; kinds 1–3 need a non-zero value. Other kinds never count, and 0
+        ' means no row qualified.
+        For row As Integer = _rowCount To 1 Step -1
+            For index As Integer = 0 To _matches.Count - 1
+                Dim entry As KeyValuePair(Of Integer, String) = _matches(index)
+                Dim columnName As String = entry.Value
+                Dim cellValue As Object = cellValues(columnName & "!" & CStr(row))
+                If Not IsDBNull(cellValue) AndAlso Not IsNothing(cellValue) Then
+                    Select Case importer.GetColumnKind(sheetType, columnName)
+                        Case 0
+                            If Trim(CStr(cellValue)) <> "" Then Return row
+                        Case 1 To 3
+                            If cellValue <> 0 Then Return row
+                    End Select
+                End If
+            Next
+        Next
+        Return 0
+    End Function
+    ''' <summary>
+    ''' Returns True only if the prefix combined with the full row span forms a valid range. Finally
+    ''' releases the COM wrapper on either path.
+    ''' </summary>
+    Private Function CanAddressAllRows() As Boolean
+        Dim allRows As Range = Nothing
+        Try
+            allRows = _sheet.Range(_addressPrefix & "1:1048576")
+            Return True
+        Catch ex As Exception
+        Finally
+            If allRows IsNot Nothing Then
+                allRows.DisposeChildInstances()
+                allRows.Dispose()
+                allRows = Nothing
+            End If
+        End Try
+        Return False
+    End Function
+End Class
