@@ -6,7 +6,7 @@ Imports System.Xml.Serialization
 ''' read.
 ''' </summary>
 Friend Class cBackupSettings
-    Private msBackupTaskName As String = "Invoice Manager for Excel Backup Task"
+    Private msBackupTaskName As String = "MIBETOR-WEEKLY BACKUP"
     Private msBackupTaskNameOld As String = "Uniform Invoice Software Backup Task"
     Private msEnabled As String = ""
     Private msDaysOfWeek As String = ""
@@ -86,23 +86,23 @@ Friend Class cBackupSettings
                 ' Day flags as their integer sum, e.g. Monday (2) + Wednesday (8) = 10.
                 sDaysOfWeek = CInt(CType(oTriggerWeekly, WeeklyTrigger).DaysOfWeek).ToString()
 
-                ' Segments split on '?', e.g. Files=a.xlsx;b.xlsx?LogFile=C:\x\log.txt. Keys match
-                ' case-insensitively; unknown segments are ignored; a repeated key keeps its last
-                ' value.
-                sArguments = Split(CType(oTask.Definition.Actions(0), ExecAction).Arguments, "?")
+                ' Segments split on spaces as the add-in's BackupScheduler writes them, e.g.
+                ' /files:a.xlsx;b.xlsx /log:C:\x\log.txt. Keys match case-insensitively; unknown
+                ' segments are ignored; a repeated key keeps its last value.
+                sArguments = Split(CType(oTask.Definition.Actions(0), ExecAction).Arguments, " ")
                 For i As Integer = 0 To sArguments.Length - 1
-                    sFind = "Files="
+                    sFind = "/files:"
                     iFindLen = Len(sFind)
                     If StrComp(Left(sArguments(i), iFindLen), sFind, CompareMethod.Text) = 0 Then
-                        ' Mid is 1-based: for Files= (6 chars) the value starts at character 7.
+                        ' Mid is 1-based: for /files: (7 chars) the value starts at character 8.
                         sFiles = Mid(sArguments(i), iFindLen + 1).Trim()
                     Else
-                        sFind = "DestinationFolder="
+                        sFind = "/dest:"
                         iFindLen = Len(sFind)
                         If StrComp(Left(sArguments(i), iFindLen), sFind, CompareMethod.Text) = 0 Then
                             sDestinationFolder = Mid(sArguments(i), iFindLen + 1).Trim()
                         Else
-                            sFind = "LogFile="
+                            sFind = "/log:"
                             iFindLen = Len(sFind)
                             If StrComp(Left(sArguments(i), iFindLen), sFind, CompareMethod.Text) = 0 Then
                                 sLogFile = Mid(sArguments(i), iFindLen + 1).Trim()

@@ -230,8 +230,8 @@ Friend Class BackupScheduler
         sTaskDefTask = GetSetting(AppModule.DefaultCaption, "MIBETOR", "Version", "")
         If sTaskDefTask <> "" Then
           ' The stored folder is joined to the program name as is, so it must end with "\", e.g.
-          ' "C:\Tools\" gives "C:\Tools\iMacro.exe".
-          sTaskDefTask = sTaskDefTask.Trim & "iMacro.exe"
+          ' "C:\Tools\" gives "C:\Tools\MibetorBackup.exe".
+          sTaskDefTask = sTaskDefTask.Trim & "MibetorBackup.exe"
         End If
 
         If sTaskDefTask = "" OrElse Not My.Computer.FileSystem.FileExists(sTaskDefTask) Then
