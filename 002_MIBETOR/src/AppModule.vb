@@ -46,6 +46,11 @@ Module AppModule
 
     Public ScaleFactor, OpacityRatio As Decimal
 
+    ''' <summary>
+    ''' The block that InvokeOnMainForm runs on the main form's thread.
+    ''' </summary>
+    Friend Delegate Sub ErrorSink()
+
     Friend Class RangeRecord
         Friend Label As String
         Friend Index As Integer

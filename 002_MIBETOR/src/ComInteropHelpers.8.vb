@@ -6,7 +6,6 @@ Partial Friend Class ComInteropHelpers
 
 #Region "declaration"
 
-    Private RowValues()() As String
 #End Region
 
 #Region "class handling"

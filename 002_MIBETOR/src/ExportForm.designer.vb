@@ -22,49 +22,6 @@ Partial Friend Class ExportForm
         End Try
     End Sub
 
-    Friend WithEvents TabControl1 As System.Windows.Forms.TabControl
-    Friend WithEvents tpSales As System.Windows.Forms.TabPage
-    Friend WithEvents tpCustomer As System.Windows.Forms.TabPage
-    Friend WithEvents tpProduct As System.Windows.Forms.TabPage
-    Friend WithEvents tpSalesRep As System.Windows.Forms.TabPage
-    Friend WithEvents tpAging As System.Windows.Forms.TabPage
-    Friend WithEvents tpPayment As System.Windows.Forms.TabPage
-    Friend WithEvents cmdGenerate As System.Windows.Forms.Button
-    Friend WithEvents cmdClose As System.Windows.Forms.Button
-    Friend WithEvents cmdHelp As System.Windows.Forms.Button
-    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
-    Friend WithEvents chkSalesYearToDate As System.Windows.Forms.RadioButton
-    Friend WithEvents chkSalesDateRange As System.Windows.Forms.RadioButton
-    Friend WithEvents chkSalesAnnual As System.Windows.Forms.RadioButton
-    Friend WithEvents lblSalesAnnual2 As System.Windows.Forms.Label
-    Friend WithEvents lblSalesDateTo As System.Windows.Forms.Label
-    Friend WithEvents lblSalesDateFrom As System.Windows.Forms.Label
-    Friend WithEvents GroupBox4 As System.Windows.Forms.GroupBox
-    Friend WithEvents GroupBox3 As System.Windows.Forms.GroupBox
-    Friend WithEvents Label4 As System.Windows.Forms.Label
-    Friend WithEvents Label6 As System.Windows.Forms.Label
-    Friend WithEvents Label5 As System.Windows.Forms.Label
-    Friend WithEvents Label7 As System.Windows.Forms.Label
-    Friend WithEvents cmdCustClear As System.Windows.Forms.Button
-    Friend WithEvents cmdCustSelect As System.Windows.Forms.Button
-    Friend WithEvents GroupBox5 As System.Windows.Forms.GroupBox
-    Friend WithEvents Label8 As System.Windows.Forms.Label
-    Friend WithEvents GroupBox6 As System.Windows.Forms.GroupBox
-    Friend WithEvents cmdProductClear As System.Windows.Forms.Button
-    Friend WithEvents cmdProductSelect As System.Windows.Forms.Button
-    Friend WithEvents Label10 As System.Windows.Forms.Label
-    Friend WithEvents Label9 As System.Windows.Forms.Label
-    Friend WithEvents lblSalesAnnual1 As System.Windows.Forms.Label
-    Friend WithEvents GroupBox7 As System.Windows.Forms.GroupBox
-    Friend WithEvents Label11 As System.Windows.Forms.Label
-    Friend WithEvents chkProductExcludeEmptyDescription As System.Windows.Forms.CheckBox
-    Friend WithEvents chkProductExcludeEmptyID As System.Windows.Forms.CheckBox
-    Friend WithEvents Label13 As System.Windows.Forms.Label
-    Friend WithEvents Label12 As System.Windows.Forms.Label
-    Friend WithEvents GroupBox8 As System.Windows.Forms.GroupBox
-    Friend WithEvents Label14 As System.Windows.Forms.Label
-    Friend WithEvents cmdSalesRepClear As System.Windows.Forms.Button
-    Friend WithEvents cmdSalesRepSelect As System.Windows.Forms.Button
     Friend WithEvents GroupBox11 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox10 As System.Windows.Forms.GroupBox
     Friend WithEvents GroupBox9 As System.Windows.Forms.GroupBox
@@ -125,32 +82,6 @@ Partial Friend Class ExportForm
     Friend WithEvents txtPaymentDateTo As System.Windows.Forms.DateTimePicker
     Friend WithEvents txtPaymentDateFrom As System.Windows.Forms.DateTimePicker
     Friend WithEvents tpCustomerStatement As System.Windows.Forms.TabPage
-    Friend WithEvents GroupBox15 As System.Windows.Forms.GroupBox
-    Friend WithEvents Panel11 As System.Windows.Forms.Panel
-    Friend WithEvents lstCsCustomer As System.Windows.Forms.ListBox
-    Friend WithEvents Label2 As System.Windows.Forms.Label
-    Friend WithEvents cmdCsCustClear As System.Windows.Forms.Button
-    Friend WithEvents cmdCsCustSelect As System.Windows.Forms.Button
-    Friend WithEvents GroupBox16 As System.Windows.Forms.GroupBox
-    Friend WithEvents Panel12 As System.Windows.Forms.Panel
-    Friend WithEvents lblCsMiscLabel As System.Windows.Forms.Label
-    Friend WithEvents txtCsFolder As System.Windows.Forms.TextBox
-    Friend WithEvents cmdCsSaveTo As System.Windows.Forms.Button
-    Friend WithEvents chkCsShowPaymentInternalID As System.Windows.Forms.CheckBox
-    Friend WithEvents chkCsCalculateBalanceForward As System.Windows.Forms.CheckBox
-    Friend WithEvents GroupBox17 As System.Windows.Forms.GroupBox
-    Friend WithEvents txtCsDateTo As System.Windows.Forms.DateTimePicker
-    Friend WithEvents txtCsDateFrom As System.Windows.Forms.DateTimePicker
-    Friend WithEvents Panel13 As System.Windows.Forms.Panel
-    Friend WithEvents Label24 As System.Windows.Forms.Label
-    Friend WithEvents Label25 As System.Windows.Forms.Label
-    Friend WithEvents Label26 As System.Windows.Forms.Label
-    Friend WithEvents chkCsEmailReportToCustomer As System.Windows.Forms.CheckBox
-    Friend WithEvents chkAgEmailReportToCustomer As System.Windows.Forms.CheckBox
-    Friend WithEvents chkAgExtractAndSaveExcelReport As System.Windows.Forms.CheckBox
-    Friend WithEvents chkCsExtractAndSaveExcelReport As System.Windows.Forms.CheckBox
-    Friend WithEvents chkCsGenerateAndSavePdfReport As System.Windows.Forms.CheckBox
-    Friend WithEvents chkAgGenerateAndSavePdfReport As System.Windows.Forms.CheckBox
 
     Private _connectionKey As String
     Private _filterMode As Short
@@ -161,5 +92,4 @@ Partial Friend Class ExportForm
     Private _draftRow As TypedDataRow
     Private _retryCounts() As Integer
     Private _ownerId As Integer
-    Friend WithEvents mc As EventSource
 End Class

@@ -97,7 +97,7 @@ Partial Class cInvTaskPaneControl
         '
         Me.InvoicePane.Activation = System.Windows.Forms.ItemActivation.OneClick
         Me.InvoicePane.AutoArrange = False
-        Me.InvoicePane.BackgroundImage = PaneResources.ImageResource27
+        Me.InvoicePane.BackgroundImage = Resources2.ImageResource27
         Me.InvoicePane.BackgroundImageTiled = True
         Me.InvoicePane.BorderStyle = System.Windows.Forms.BorderStyle.None
         ListViewGroup1.Header = "All Invoices"
@@ -156,7 +156,7 @@ Partial Class cInvTaskPaneControl
         'ReportPane
         '
         Me.ReportPane.Activation = System.Windows.Forms.ItemActivation.OneClick
-        Me.ReportPane.BackgroundImage = PaneResources.ImageResource27
+        Me.ReportPane.BackgroundImage = Resources2.ImageResource27
         Me.ReportPane.BackgroundImageTiled = True
         Me.ReportPane.BorderStyle = System.Windows.Forms.BorderStyle.None
         ListViewItem13.Tag = ""
@@ -177,7 +177,7 @@ Partial Class cInvTaskPaneControl
         'MtdPane
         '
         Me.MtdPane.Activation = System.Windows.Forms.ItemActivation.OneClick
-        Me.MtdPane.BackgroundImage = PaneResources.ImageResource27
+        Me.MtdPane.BackgroundImage = Resources2.ImageResource27
         Me.MtdPane.BackgroundImageTiled = True
         Me.MtdPane.BorderStyle = System.Windows.Forms.BorderStyle.None
         ListViewItem38.Tag = ""
@@ -221,7 +221,7 @@ Partial Class cInvTaskPaneControl
         '
         Me.PurchaseOrderPane.Activation = System.Windows.Forms.ItemActivation.OneClick
         Me.PurchaseOrderPane.AutoArrange = False
-        Me.PurchaseOrderPane.BackgroundImage = PaneResources.ImageResource27
+        Me.PurchaseOrderPane.BackgroundImage = Resources2.ImageResource27
         Me.PurchaseOrderPane.BackgroundImageTiled = True
         Me.PurchaseOrderPane.BorderStyle = System.Windows.Forms.BorderStyle.None
         ListViewGroup9.Header = "Link to PO's"
@@ -272,7 +272,7 @@ Partial Class cInvTaskPaneControl
         '
         Me.QuotePane.Activation = System.Windows.Forms.ItemActivation.OneClick
         Me.QuotePane.AutoArrange = False
-        Me.QuotePane.BackgroundImage = PaneResources.ImageResource27
+        Me.QuotePane.BackgroundImage = Resources2.ImageResource27
         Me.QuotePane.BackgroundImageTiled = True
         Me.QuotePane.BorderStyle = System.Windows.Forms.BorderStyle.None
         ListViewGroup5.Header = "View + Status"

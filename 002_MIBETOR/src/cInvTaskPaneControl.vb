@@ -17,7 +17,7 @@ Public Class cInvTaskPaneControl
 
     Implements ExcelDna.Integration.CustomUI.CustomTaskPane
 
-    Private _oWizard As PaneController
+    Private _oWizard As CaseInsensitiveMatchers
     ''' <summary>
     ''' WithEvents wires SheetActivateEvent; setting the field to Nothing detaches the handler.
     ''' </summary>
@@ -43,16 +43,16 @@ Public Class cInvTaskPaneControl
             MtdPane.Dock = DockStyle.Fill
             ' The pane binds to the workbook of the active window when it is built, so sheet
             ' activation is tracked for that book only.
-            Dim oWindow As NetOffice.ExcelApi.Window = ExcelHost.ExcelApplication.ActiveWindow
+            Dim oWindow As NetOffice.ExcelApi.Window = ExcelExportHelper.ExcelApplication.ActiveWindow
             moExcelBook = CType(oWindow.Parent, Workbook)
-            _oWizard = ExcelHost.ReportConfigs(WorkbookKeyResolver.GetWorkbookFileName(moExcelBook))
+            _oWizard = ExcelExportHelper.ReportConfigs(WorkbookPathHelper.GetWorkbookFileName(moExcelBook))
             ' An error in any step is reported and swallowed. Fields set before it stay set, and
             ' any later field stays Nothing; an export then fails inside the click handler's Try.
             BuildWiz(CType(moExcelBook.ActiveSheet, NetOffice.COMObject))
 
         Catch ex As System.Exception
 
-            ErrorReporter.FormatErrorMessage(0, ex, "New", False)
+            AppModule.FormatErrorMessage(0, ex, "New", False)
             Exit Sub
 
         End Try
@@ -131,7 +131,7 @@ Public Class cInvTaskPaneControl
             Try
                 _oWizard.ExportSheet(selectedItemPath, 0, 0)
             Catch ex As Exception
-                ErrorReporter.FormatErrorMessage(0, ex, "", False)
+                AppModule.FormatErrorMessage(0, ex, "", False)
             End Try
         End If
 
