@@ -14,7 +14,7 @@ Friend Class ArchiveForm
     Public Sub SetReport(ByVal i As Integer, ByVal sKey As String)
         Me.reportIndex = i
         Me.reportKey = sKey
-        Me.importer = ExcelExportHelper.ReportConfigs(Me.reportKey)._OQ
+        Me.importer = ExcelExportHelper.ReportConfigs(Me.reportKey).Options
     End Sub
 
     Private Sub ArchiveForm_Load(sender As Object, e As EventArgs) Handles Me.Load
@@ -38,7 +38,7 @@ Friend Class ArchiveForm
 
         Dim objDialog As SaveFileDialog = New SaveFileDialog()
 
-        Me.importer = ExcelExportHelper.ReportConfigs(Me.reportKey)._OQ
+        Me.importer = ExcelExportHelper.ReportConfigs(Me.reportKey).Options
 
         objDialog.CheckFileExists = False
 
@@ -70,7 +70,7 @@ Friend Class ArchiveForm
         Dim sTargetFile As String
 
         ' The config is looked up again by reportKey, so SetReport must have been called first.
-        Me.importer = ExcelExportHelper.ReportConfigs(Me.reportKey)._OQ
+        Me.importer = ExcelExportHelper.ReportConfigs(Me.reportKey).Options
 
         ' Trimming makes a whitespace-only entry count as empty.
         sTargetFile = TargetFileBox.Text.Trim()
@@ -107,7 +107,7 @@ Friend Class ArchiveForm
             ' The copy keeps records before the date and the live database keeps records on or
             ' after it, so together they hold every record split at that date.
             Call Me.ExecuteArchive(Me.importer.FilePath, BeforeDatePicker.Value, False)
-            Me.importer._uC()
+            Me.importer.ResetDataSet()
         End If
 
     End Sub

@@ -7,7 +7,7 @@ Imports Microsoft.VisualBasic.Logging
 Imports System.Windows.Forms
 Imports System.Timers
 Partial Class CaseInsensitiveMatchers
-    Private Sub EnsureTaskPane(ByVal window As NetOffice.ExcelApi.Window)
+    Friend Sub EnsureTaskPane(ByVal window As NetOffice.ExcelApi.Window) Handles Workbook.WindowActivateEvent
         ' Below 12 no pane is created.
         If AppModule.TimeoutSeconds < 12 Then Exit Sub
         Dim windowKey As String = CStr(window.Caption)
@@ -77,14 +77,14 @@ Partial Class CaseInsensitiveMatchers
         End Get
     End Property
     Protected Sub OnPaneVisibleChanged(ByVal pane As CustomTaskPane)
-        If AppModule.RibbonUi IsNot Nothing Then AppModule.RibbonUi.InvalidateControl("\a")
+        If AppModule.RibbonUi IsNot Nothing Then AppModule.RibbonUi.InvalidateControl(AppModule.RemoteAddress)
     End Sub
-    Private Sub PersistPaneKey()
+    Private Sub PersistPaneKey() Handles Workbook.ActivateEvent
         ExcelExportHelper.EmptyString = _batchName
     End Sub
     Private Sub OnStartup()
         Try
-            StoreSetting(AppConstants.SettingKey2.StartupMode, "\a")
+            SaveValue(AppConstants.SettingKey2.StartupMode, "\a")
         Catch ex As Exception
         End Try
     End Sub

@@ -613,13 +613,13 @@ Partial Friend Class CaseInsensitiveMatchers    '  ********   Partial class file
 
         Friend Sub Execute()
             Dim fileName As String
-            Dim items As ColumnSource()
+            Dim items As ComInteropHelpers()
             Try
                 If Me.Stage = AppConstants.StorageMode._MF Then
-                    Me.Context._2R(AppConstants.SettingKey2._Uq, ConcatPaths("", Me.Context.EventSource._yz))
+                    Me.Context.SaveValue(AppConstants.SettingKey2._Uq, ConcatPaths("", Me.Context.EventSource._yz))
                 Else
                     fileName = GetFileNameWithoutExtension(Me.FilePath)
-                    Me.Context._2R(AppConstants.SettingKey2._Uq, fileName)
+                    Me.Context.SaveValue(AppConstants.SettingKey2._Uq, fileName)
                     items = Me.Context._commandItems
                     For index As Integer = 0 To items.Length - 1
                         items(index)._Pi(Me.Context.EventSource)
@@ -627,7 +627,7 @@ Partial Friend Class CaseInsensitiveMatchers    '  ********   Partial class file
                     If Not Me.ShouldSkip Then
                         Return
                     End If
-                    Me.Context._2R(AppConstants.SettingKey2._FD, IntToString(CInt(Me.Stage)))
+                    Me.Context.SaveValue(AppConstants.SettingKey2._FD, IntToString(CInt(Me.Stage)))
                     If Me.Stage = AppConstants.StorageMode._mCA Then
                         If FindIndex(1, Me.FilePath, "", CompareMethod.Text) <> 0 Then
                             If CompareText(GetLeft(Me.FilePath, GetLength(GetWorkbookPath(Me.Context._workbook))), GetWorkbookPath(Me.Context._workbook), CompareMethod.Text) = 0 Then
@@ -635,22 +635,22 @@ Partial Friend Class CaseInsensitiveMatchers    '  ********   Partial class file
                             End If
                         End If
                         If CompareText(ObjectToString(Me.Context.LoadValue(AppConstants.SettingKey2._qCA)), Me.FilePath, CompareMethod.Text) <> 0 Then
-                            Me.Context._2R(AppConstants.SettingKey2._qCA, Me.FilePath)
+                            Me.Context.SaveValue(AppConstants.SettingKey2._qCA, Me.FilePath)
                         End If
                         Return
                     End If
                 End If
 
-                Me.Context._2R(AppConstants.SettingKey2._qCA, Me.FilePath)
-                Me.Context._2R(AppConstants.SettingKey2._cL, Me.Title)
-                Me.Context._2R(AppConstants.SettingKey2._qM, Me.Author)
-                Me.Context._2R(AppConstants.SettingKey2._u3, BoolToString(Me.IsSaved))
+                Me.Context.SaveValue(AppConstants.SettingKey2._qCA, Me.FilePath)
+                Me.Context.SaveValue(AppConstants.SettingKey2._cL, Me.Title)
+                Me.Context.SaveValue(AppConstants.SettingKey2._qM, Me.Author)
+                Me.Context.SaveValue(AppConstants.SettingKey2._u3, BoolToString(Me.IsSaved))
                 If Me.IsSaved Then
-                    Me.Context._2R(AppConstants.SettingKey2._cY, Me.Notes)
-                    Me.Context._2R(AppConstants.SettingKey2._taA, Me.Description)
+                    Me.Context.SaveValue(AppConstants.SettingKey2._cY, Me.Notes)
+                    Me.Context.SaveValue(AppConstants.SettingKey2._taA, Me.Description)
                 Else
-                    Me.Context._2R(AppConstants.SettingKey2._cY, "")
-                    Me.Context._2R(AppConstants.SettingKey2._taA, "")
+                    Me.Context.SaveValue(AppConstants.SettingKey2._cY, "")
+                    Me.Context.SaveValue(AppConstants.SettingKey2._taA, "")
                 End If
 
             Catch ex As Exception

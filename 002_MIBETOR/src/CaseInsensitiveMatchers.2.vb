@@ -13,7 +13,7 @@ Partial Friend Class CaseInsensitiveMatchers
     ''' protection of the first command item's sheet and brings the other sheets and the button into
     ''' line.
     ''' </summary>
-    Friend Property EditingEnabled(Optional ByVal skipSync As Boolean = False) As Boolean
+    Friend Default Property Item(ByVal skipSync As Boolean) As Boolean
         Set(ByVal value As Boolean)
 
             Dim wasUpdating As Boolean
@@ -27,9 +27,9 @@ Partial Friend Class CaseInsensitiveMatchers
                     ExcelExportHelper.ExcelApplication.ScreenUpdating = False
                 End If
 
-                ' Before leaving editing, each present sheet loses selection and its tracker is
-                ' paused. Pause failures are collected rather than thrown, so every kind is tried
-                ' and the view switch still completes.
+                ' Before leaving editing, each present sheet loses selection and its tracker
+                ' rescans the rows and protects them. Failures are collected rather than thrown, so
+                ' every kind is tried and the view switch still completes.
                 If Not value Then
                     For index As Integer = 0 To kinds.Length - 1
                         slot = GetSlot(CShort(kinds(index)))
@@ -38,7 +38,7 @@ Partial Friend Class CaseInsensitiveMatchers
                                 slot.SelectionEnabled = False
                             End If
                             Try
-                                slot.Tracker.Pause(True)
+                                slot.Tracker.LoadMatches(True)
                             Catch ex As System.Exception
                                 errors = errors & IIf(errors = "", "", "")
                                 errors = errors & AppModule.FormatErrorMessage(_activeIndex, ex, "", True)
@@ -250,7 +250,7 @@ Partial Friend Class CaseInsensitiveMatchers
         Dim column As Integer
         Dim primary As ComInteropHelpers = _commandItems(0)
 
-        If Not primary.HasEntry("") Then
+        If Not primary.HasDefinedName("") Then
             AppModule.ShowMessage("", MsgBoxStyle.Exclamation, AppModule.DefaultCaption)
             Return
         End If
@@ -263,12 +263,12 @@ Partial Friend Class CaseInsensitiveMatchers
         needsFirstName = False
         needsSecondName = False
 
-        If Not primary.HasEntry("") Then
+        If Not primary.HasDefinedName("") Then
             message = message & IIf(message = "", "", "") & ""
             needsFirstName = True
         End If
 
-        If Not primary.HasEntry("") Then
+        If Not primary.HasDefinedName("") Then
             message = message & IIf(message = "", "", "") & ""
             needsSecondName = True
         End If

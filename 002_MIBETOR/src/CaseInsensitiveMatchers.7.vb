@@ -64,10 +64,10 @@ Partial Friend Class CaseInsensitiveMatchers
         Try
             ' From here on, screen updating and events are off and calculation is manual. The
             ' Finally block restores them on every exit, including errors.
-            ExcelExportHelper.ResourceStrings.DesactiverApplication(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False), New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False), New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.Calculation, XlCalculation.xlCalculationManual), New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.DisplayAlerts, True), New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.StatusBarVisible, False)})
+            ExcelExportHelper.ResourceStrings.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False), New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False), New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.Calculation, XlCalculation.xlCalculationManual), New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.DisplayAlerts, True), New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.StatusBarVisible, False)})
             ExcelExportHelper.CloseOpenWindows(_activeIndex, _batchName, True)
             AppModule.InvokeOnMainForm("Mise en place des filtres  ...")
-            _X1()
+            RefreshData()
             exportSheet.Name = ""
 
             ' Each name has its own Try, so a name missing from the copy is skipped without
@@ -172,7 +172,7 @@ Partial Friend Class CaseInsensitiveMatchers
 
             AppModule.InvokeOnMainForm("")
             ' Index 0 of each array must exist. Otherwise the error goes to the outer handler.
-            GetSlot(CShort(0))._sC(_activeIndex, _batchName, 10, _workbook, _excludedNames2(0), _excludedSheetNames(0), _commandNames(0))
+            GetSlot(CShort(0)).Run(_activeIndex, _batchName, 10, _workbook, _excludedNames2(0), _excludedSheetNames(0), _commandNames(0))
             AppModule.InvokeOnMainForm("")
             ReleaseSheet(exportSheet)
 
@@ -181,7 +181,7 @@ Partial Friend Class CaseInsensitiveMatchers
         Finally
             AppModule.InvokeOnMainForm("")
             If AppModule.RibbonUi IsNot Nothing Then AppModule.RibbonUi.Invalidate()
-            ExcelExportHelper.ResourceStrings.ReactiverApplication()
+            ExcelExportHelper.ResourceStrings.PopState()
         End Try
 
         ' Also reached after a caught error, so this message follows any error message.

@@ -55,7 +55,7 @@ Partial Class CaseInsensitiveMatchers
             ' The Finally block restores application settings and refreshes the ribbon on every
             ' path from here, including errors.
             newSheet.Name = ""
-            ExcelExportHelper.ResourceStrings.ApplySettings(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
+            ExcelExportHelper.ResourceStrings.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False),
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False),
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.Calculation, XlCalculation.xlCalculationManual),
@@ -123,9 +123,9 @@ Partial Class CaseInsensitiveMatchers
             End If
 
             Dim slot = GetSlot(0)
-            If Not slot.IsBlank("") Then
+            If Not slot.HasDefinedName("") Then
                 Try
-                    Dim targetRange As Range = GetTargetRange(slot.ResolvedSheet)
+                    Dim targetRange As Range = FindRange(slot.ResolvedSheet, 1, 1)
                     _workbook.Names.Add("", "" & targetRange.Address)
                 Catch ex As Exception
                     AppModule.FormatErrorMessage(_activeIndex, ex, "", False)
@@ -153,7 +153,7 @@ Partial Class CaseInsensitiveMatchers
             If AppModule.RibbonUi IsNot Nothing Then
                 AppModule.RibbonUi.InvalidateControl(AppModule.RemoteAddress)
             End If
-            ExcelExportHelper.ResourceStrings.RestoreSettings()
+            ExcelExportHelper.ResourceStrings.PopState()
         End Try
 
         ' This message also appears after errors that the Catch blocks above have reported.

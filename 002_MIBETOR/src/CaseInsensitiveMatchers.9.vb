@@ -94,13 +94,13 @@ Partial Friend Class CaseInsensitiveMatchers
 		Try
 			' Finally restores these settings on every exit from this Try, including each Exit
 			' Sub.
-			ExcelExportHelper.ResourceStrings.ApplyOptions(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
+			ExcelExportHelper.ResourceStrings.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
 				New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False),
 				New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False),
 				New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.Calculation, XlCalculation.xlCalculationManual),
 				New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.DisplayAlerts, True),
 				New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.StatusBarVisible, False)})
-			PrepareExport()
+			RefreshData()
 			ExcelExportHelper.CloseOpenWindows(_activeIndex, _batchName, True)
 
 			Try
@@ -162,7 +162,7 @@ Partial Friend Class CaseInsensitiveMatchers
 				_workbook.Names.Add(namesToAdd(i), refersToAdd(i))
 			Next
 
-			GetSlot(1).Imprimir_Log(_activeIndex, _batchName, 0, _workbook, _excludedNames2(2), _excludedSheetNames(0), _commandNames(1))
+			GetSlot(1).Run(_activeIndex, _batchName, 0, _workbook, _excludedNames2(2), _excludedSheetNames(0), _commandNames(1))
 
 			' Writing each formula back to itself makes Excel parse it again against the rebuilt
 			' names. SpecialCells throws when the sheet has no constant cells, which ends the
@@ -192,14 +192,14 @@ Partial Friend Class CaseInsensitiveMatchers
 			If openedBook IsNot Nothing Then
 				openedBook.Close(False)
 			End If
-			ExcelExportHelper.ResourceStrings.RestoreOptions()
+			ExcelExportHelper.ResourceStrings.PopState()
 		End Try
 	End Sub
 
 	''' <summary>
 	''' Only ever sets the flag to True; otherwise the caller's value stands.
 	''' </summary>
-	Private Sub CheckWorkbookState(ByRef [as] As Boolean)
+	Private Sub CheckWorkbookState(ByRef [as] As Boolean) Handles Workbook.BeforeCloseEvent
 		If EventSource IsNot Nothing Then
 			Try
 				If WorkbookPathHelper.GetWorkbookFileName(ExcelExportHelper.ExcelApplication.ActiveWorkbook) = WorkbookPathHelper.GetWorkbookFileName(_workbook) Then
@@ -207,7 +207,7 @@ Partial Friend Class CaseInsensitiveMatchers
 						Exit Sub
 					End If
 					If CStr(_workbook.ActiveSheet.Name) = _commandItems(0).ResolvedSheet.Name Then
-						If _commandItems(0).IsActive() Then
+						If _commandItems(0).IsExportLocked() Then
 							[as] = True
 						End If
 					End If
@@ -218,12 +218,12 @@ Partial Friend Class CaseInsensitiveMatchers
 	End Sub
 
 	''' <summary>
-	''' The flag is left unchanged if EventSource is Nothing or QueryState throws.
+	''' The flag is left unchanged if EventSource is Nothing or the editing state cannot be read.
 	''' </summary>
-	Private Sub RefreshFlag(ByRef [as] As Boolean)
+	Private Sub RefreshFlag(ByRef [as] As Boolean) Handles Workbook.BeforePrintEvent
 		If EventSource IsNot Nothing Then
 			Try
-				[as] = QueryState()
+				[as] = Me(True)
 			Catch ex As Exception
 			End Try
 		End If
@@ -232,7 +232,7 @@ Partial Friend Class CaseInsensitiveMatchers
 	''' <summary>
 	''' by is written only when [as] is True. No registers the workbook file name and sets it True.
 	''' </summary>
-	Private Sub ConfirmAndSetFlag(ByVal [as] As Boolean, ByRef by As Boolean)
+	Private Sub ConfirmAndSetFlag(ByVal [as] As Boolean, ByRef by As Boolean) Handles Workbook.BeforeSaveEvent
 
 		If [as] Then
 			Try

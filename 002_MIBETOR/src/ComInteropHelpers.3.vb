@@ -8,7 +8,7 @@ Partial Friend Class ComInteropHelpers
 
         Dim value As String
 
-        Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_cacheKey)._OQ
+        Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_cacheKey).Options
 
         If importer Is Nothing Then
             AppModule.ShowMessage("Nevaliden kod ili kriteriq na elementa.", vbOKOnly, AppModule.DefaultCaption)
@@ -55,7 +55,7 @@ Partial Friend Class ComInteropHelpers
         Dim answer As Short
         Dim isNew As Boolean
 
-        Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_cacheKey)._OQ
+        Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_cacheKey).Options
 
         row = Nothing
 
@@ -151,19 +151,19 @@ Partial Friend Class ComInteropHelpers
 
         End If
 
-        If _5y("") Then row("") = Me("")
-        If _5y("") Then row("") = Me("")
-        If _5y("") Then row("") = Me("")
-        If _5y("") Then row("") = Me("")
-        If _5y("") Then row("") = Me("")
-        If _5y("") Then row("") = Me("")
+        If HasDefinedName("") Then row("") = Me("")
+        If HasDefinedName("") Then row("") = Me("")
+        If HasDefinedName("") Then row("") = Me("")
+        If HasDefinedName("") Then row("") = Me("")
+        If HasDefinedName("") Then row("") = Me("")
+        If HasDefinedName("") Then row("") = Me("")
 
         _GW(row, True, 0)
 
         firstValue = ""
         secondValue = ""
 
-        If _5y("") Then
+        If HasDefinedName("") Then
             _nq("", firstValue, secondValue)
             row("") = firstValue
         End If
@@ -245,7 +245,7 @@ Partial Friend Class ComInteropHelpers
 
             ' Any lookup error is swallowed and treated like a missing record.
             Try
-                Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_cacheKey)._OQ
+                Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_cacheKey).Options
                 row = importer.LookupRecord(importer._q1, value)
             Catch ex As Exception
 
@@ -291,7 +291,7 @@ Partial Friend Class ComInteropHelpers
 
             Try
 
-                Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_cacheKey)._OQ
+                Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_cacheKey).Options
                 row = importer.LookupRecord(importer._q1, value)
 
                 If row Is Nothing Then

@@ -102,7 +102,7 @@ Partial Friend Class ComInteropHelpers
 
                 If Not automatic Then
 
-                    importer = ExcelExportHelper.ReportConfigs(_cacheKey).Importer
+                    importer = ExcelExportHelper.ReportConfigs(_cacheKey).Options
                     If importer Is Nothing Then
                         AppModule.ShowMessage([Module].y(Of String)(1608748436), CType([Module].v(Of Integer)(-1370048025), MsgBoxStyle), AppModule.DefaultCaption)
                         Exit Sub
@@ -121,7 +121,7 @@ Partial Friend Class ComInteropHelpers
                             ' The lookup runs only when the caller passed no row. A lookup error
                             ' is shown to the user and ends the run instead of reaching the outer
                             ' handler.
-                            row = ExcelExportHelper.ReportConfigs(_cacheKey).Importer.LookupRecord(TableName, code)
+                            row = ExcelExportHelper.ReportConfigs(_cacheKey).Options.LookupRecord(TableName, code)
 
                             If row Is Nothing Then
 
@@ -145,7 +145,7 @@ Partial Friend Class ComInteropHelpers
             AppModule.InvokeOnMainForm([Module].v(Of String)(1172077695) & ErrorTitle)
 
             '*** DEJO DE ESCUCHAR ***
-            ExcelExportHelper.ResourceStrings.SetOptions(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
+            ExcelExportHelper.ResourceStrings.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False),
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.StatusBarVisible, False),
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False)})
@@ -206,7 +206,7 @@ Partial Friend Class ComInteropHelpers
         ' This runs after both success and caught errors, because no exit follows the point where
         ' the options were switched off.
         ExcelExportHelper.ExcelApplication.CutCopyMode = 0
-        ExcelExportHelper.ResourceStrings.RestoreOptions()
+        ExcelExportHelper.ResourceStrings.PopState()
         AppModule.InvokeOnMainForm("")
 
     End Sub
@@ -219,7 +219,7 @@ Partial Friend Class ComInteropHelpers
 
 #Region "DOM"
 
-        Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_cacheKey).Importer
+        Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_cacheKey).Options
         Dim newRow As TypedDataRow
 
         Dim table As DataTable
@@ -278,11 +278,11 @@ Partial Friend Class ComInteropHelpers
         table.Columns.Add([Module].v(Of String)(-1099427549), Type.GetType([Module].w(Of String)(-471323758)))
 
         '*** INSERTO CON LOS DATOS QUE COMPONEN LOS CAMPOS EN LA TABLA ***
-        ExcelExportHelper.ReportConfigs(_cacheKey).Views(0).Populate(newRow, table.DefaultView)
+        ExcelExportHelper.ReportConfigs(_cacheKey).GetSlot(0)._jx(newRow, table.DefaultView)
 
         ExcelExportHelper.CloseOpenWindows(SessionId, _cacheKey, True)
 
-        ExcelExportHelper.ReportConfigs(_cacheKey).Refresh(AppConstants.ExportKind.Standard)
+        ExcelExportHelper.ReportConfigs(_cacheKey).ReleaseSheet(AppConstants.ExportKind.Standard)
 
     End Sub
 
@@ -295,7 +295,7 @@ Partial Friend Class ComInteropHelpers
 
 #Region "DOM"
 
-        Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_cacheKey).Importer
+        Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_cacheKey).Options
         Dim prefix As String
         Dim found As Excel.Range
         Dim address As String

@@ -63,7 +63,7 @@ Partial Friend Class ComInteropHelpers
             ' Screen updating, events and automatic calculation are switched off during the
             ' writes. The Finally block calls _GL on every exit, including the early Returns and
             ' swallowed exceptions.
-            Call ExcelExportHelper.ResourceStrings._kq({
+            Call ExcelExportHelper.ResourceStrings.PushState({
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False),
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False),
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.Calculation, XlCalculation.xlCalculationManual)})
@@ -125,10 +125,10 @@ Partial Friend Class ComInteropHelpers
                     End If
                 Next
 
-                ' In bound mode, mode 0 ends with _c5, and only _5i goes on to clear the result
-                ' area. Every other mode stops here.
+                ' In bound mode, mode 0 ends with a new document number, and only _5i goes on to
+                ' clear the result area. Every other mode stops here.
                 If _exportMode = 0 Then
-                    _c5()
+                    ReadPageValue()
                     Return
                 End If
                 If _exportMode <> AppConstants.ExportKind._5i Then Return
@@ -161,7 +161,7 @@ Partial Friend Class ComInteropHelpers
                 If (_exportMode = AppConstants.ExportKind._XJ Or _exportMode = AppConstants.ExportKind._nBA) OrElse _exportMode = AppConstants.ExportKind.Detail Then
                     For columnIndex = 0 To importer._in(importer._c1) - 1
                         fieldKey = importer._1DA(importer._c1, columnIndex)
-                        If _5y("" & fieldKey) Then
+                        If HasDefinedName("" & fieldKey) Then
                             columnType = importer._7aA(importer._c1, columnIndex)
                             ' Types 0, 1 and any unlisted type reset to an empty string. Types 2
                             ' and 3 reset to 0.
@@ -190,7 +190,7 @@ Partial Friend Class ComInteropHelpers
             ExcelExportHelper.ExcelApplication.ActiveWindow.ScrollRow = 1
         Catch ex As Exception
         Finally
-            Call ExcelExportHelper.ResourceStrings._GL()
+            Call ExcelExportHelper.ResourceStrings.PopState()
         End Try
     End Sub
 

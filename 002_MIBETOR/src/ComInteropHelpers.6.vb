@@ -204,7 +204,7 @@ Partial Friend Class ComInteropHelpers
             End Try
 
             If or_Campo <> "" Then
-                is_Importer = ExcelExportHelper.ReportConfigs(_cacheKey).ColumnImporter
+                is_Importer = ExcelExportHelper.ReportConfigs(_cacheKey).Options
 
                 If or_Campo Like [Module].y(Of String)(-1521986167) OrElse or_Campo Like [Module].x(Of String)(-995919465) OrElse or_Campo Like [Module].v(Of String)(-1765165594) Then
                     ' The lookup uses the name up to the last marker. The tables are tried in

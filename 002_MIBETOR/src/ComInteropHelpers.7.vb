@@ -98,7 +98,7 @@ Partial Friend Class ComInteropHelpers
 
     ' ********************************************************************************
     ' SubRoutine : HandleRangeChange
-    Private Sub HandleRangeChange(ByVal target As NetOffice.ExcelApi.Range)
+    Private Sub HandleRangeChange(ByVal target As NetOffice.ExcelApi.Range) Handles WatchedSheet.ChangeEvent
         Try
             ApplyNamedCellValue(target)
         Catch ex As Exception
@@ -180,7 +180,7 @@ Partial Friend Class ComInteropHelpers
 
     ' ********************************************************************************
     ' SubRoutine : ProcessSelection
-    Private Sub ProcessSelection()
+    Private Sub ProcessSelection() Handles SecondarySheet.ActivateEvent
         Dim selectedRange As NetOffice.ExcelApi.Range
 
         Try
@@ -210,9 +210,9 @@ Partial Friend Class ComInteropHelpers
         End Try
     End Sub
 
-    Friend Sub ProcessRange(ByVal target As NetOffice.ExcelApi.Range)
+    Friend Sub ProcessRange(ByVal target As NetOffice.ExcelApi.Range) Handles SecondarySheet.SelectionChangeEvent
         Try
-            _cfA(target)
+            ApplyTagFromSelection(target)
         Catch ex As Exception
         End Try
     End Sub

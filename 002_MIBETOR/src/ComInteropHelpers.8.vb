@@ -196,7 +196,7 @@ Partial Friend Class ComInteropHelpers
         End If
     End Sub
 
-    Private Sub ExportSelectedColumn()
+    Private Sub ExportSelectedColumn() Handles TagInfo.Notified
         Dim options As ColumnMetadataImporter
         Dim config As CaseInsensitiveMatchers
         Dim tagText As String
@@ -215,8 +215,8 @@ Partial Friend Class ComInteropHelpers
             options = config.Options
             If options Is Nothing Then Return
 
-            tagText = TagInfo._3P
-            columnIndex = TagInfo._eK
+            tagText = TagInfo.Caption
+            columnIndex = TagInfo.Level
 
             ' A missing tag, or a tag in any of the listed columns, exports the default sheet.
             ' Only options._us exports a numbered sheet, and any other column exports nothing.

@@ -67,14 +67,17 @@ Partial Friend Class ComInteropHelpers
         End Get
     End Property
 
-    Friend WriteOnly Property SelectionEnabled As Boolean
+    Friend Property SelectionEnabled As Boolean
+        Get
+            Return _worksheet.ProtectContents
+        End Get
         Set(value As Boolean)
 
             If _isBound Then
 
                 ' The password comes from the report config. An empty value means the sheet is
                 ' protected or unprotected without a password.
-                Dim password As String = CStr(ExcelExportHelper.ReportConfigs(_cacheKey)._23(AppConstants.SettingKey2._S8))
+                Dim password As String = CStr(ExcelExportHelper.ReportConfigs(_cacheKey).LoadValue(AppConstants.SettingKey2._S8))
 
                 If value Then
 
@@ -124,7 +127,7 @@ Partial Friend Class ComInteropHelpers
     Public ReadOnly Property HasRequiredKeys As Boolean
         Get
             ' And, not AndAlso, so both key checks always run.
-            Return (_5y("241000_VNR") And _5y(""))
+            Return (HasDefinedName("241000_VNR") And HasDefinedName(""))
         End Get
     End Property
 
@@ -152,7 +155,7 @@ Partial Friend Class ComInteropHelpers
 
                 ' The workbook comes from the report config stored under _cacheKey. If that lookup
                 ' fails, Nothing is returned.
-                xl = ExcelExportHelper.ReportConfigs(_cacheKey)._6s
+                xl = ExcelExportHelper.ReportConfigs(_cacheKey).Book
 
                 _worksheet = Nothing
 
@@ -259,7 +262,7 @@ Partial Friend Class ComInteropHelpers
 
         For i = 0 To _keyNames.Length - 1
 
-            If Not _5y(_keyNames(i)) Then
+            If Not HasDefinedName(_keyNames(i)) Then
                 xlX = CStr(xlX & IIf(xlX = "", "", " +") & Separator & _keyNames(i))
             End If
 
@@ -277,7 +280,7 @@ Partial Friend Class ComInteropHelpers
 
             For j = 0 To eu.Length - 1
 
-                If Not _5y(eu(j)) Then
+                If Not HasDefinedName(eu(j)) Then
                     xlX = CStr(xlX & IIf(xlX = "", "", " +") & Separator & eu(j))
                 End If
 
@@ -310,7 +313,7 @@ Partial Friend Class ComInteropHelpers
 
         For i = 0 To _keyNames.Length - 1
 
-            Select Case _5y(_keyNames(i))
+            Select Case HasDefinedName(_keyNames(i))
 
                 Case True
                     Me(_keyNames(i)) = ""

@@ -39,13 +39,28 @@ Partial Friend Class CompactDatabaseForm
         accessApp.CompactRepair(dbPath, tempPath, True)
         accessApp.Quit()
         ' Quit and release Access before touching the files, so its process does not linger.
-        Marshal.ReleaseComObject(accessApp)
+        If Marshal.IsComObject(accessApp) Then Marshal.ReleaseComObject(accessApp)
         accessApp = Nothing
         ' The original is deleted only after CompactRepair returns, so a failed compact leaves it
         ' untouched; the delete must come first because File.Move fails if the target exists.
         File.Delete(dbPath)
         File.Move(tempPath, dbPath)
     End Sub
+
+    ''' <summary>
+    ''' Asks for the database file, starting at the one in the box. Returns "" when cancelled.
+    ''' </summary>
+    Private Function BrowseForDatabase() As String
+        Using dialog As New OpenFileDialog()
+            dialog.CheckFileExists = True
+            If DatabasePathBox.Text <> "" Then
+                dialog.InitialDirectory = Path.GetDirectoryName(DatabasePathBox.Text)
+                dialog.FileName = Path.GetFileName(DatabasePathBox.Text)
+            End If
+            If dialog.ShowDialog() <> DialogResult.OK Then Return ""
+            Return dialog.FileName
+        End Using
+    End Function
 #End Region
 
 #Region "Event handlers"
@@ -70,7 +85,7 @@ Partial Friend Class CompactDatabaseForm
             If StrComp(DatabasePathBox.Text, _originalDbLoc, CompareMethod.Text) = 0 Then
                 Try
                     db = ExcelExportHelper.ReportConfigs.Item(_currentDbKey)
-                    db.Options._Nk() 'close connections
+                    db.Options.ReleaseResources() 'close connections
 
                 Catch ex As Exception
                     AppModule.FormatErrorMessage(0, ex, "Error closing the database connections.", False)
@@ -85,7 +100,7 @@ Partial Friend Class CompactDatabaseForm
                     'create a backup of the database
                     AppModule.InvokeOnMainForm("Backing up and compacting the database: " & DatabasePathBox.Text)
                     CompactDatabase(DatabasePathBox.Text.Trim, True)
-                    db._i8(AppConstants.StorageMode._mCA, _originalDbLoc, "", "", "", "", False, False)
+                    db.ConfigureStorage(AppConstants.StorageMode._mCA, _originalDbLoc, "", "", "", "", False, False)
                 End If
             Catch ex As Exception
                 msg = "The database could not be compacted."
@@ -105,7 +120,7 @@ Partial Friend Class CompactDatabaseForm
                 ' This runs even when compacting failed, so the original database is reopened
                 ' after an error too.
                 If StrComp(DatabasePathBox.Text, _originalDbLoc, CompareMethod.Text) = 0 Then 'if we compacted the original db then clean up
-                    db._i8(AppConstants.StorageMode._mCA, _originalDbLoc, "", "", "", "", False, False)
+                    db.ConfigureStorage(AppConstants.StorageMode._mCA, _originalDbLoc, "", "", "", "", False, False)
                 End If
             Catch ex As Exception
                 AppModule.FormatErrorMessage(0, ex, "Error reopening the database.", False)

@@ -5,7 +5,7 @@ Partial Class CustomerEditForm
     Private _IsClosing As Boolean
 
     Friend Sub New(ByVal entityID As Integer, ByVal table As String, ByVal data As TypedDataRow)
-        MyBase.New(entityID, table, ExcelExportHelper.ReportConfigs.Item(table).ColumnImporter.TableId, CObj(data))
+        MyBase.New(entityID, table, ExcelExportHelper.ReportConfigs.Item(table).Options.TableId, CObj(data))
         Me.InitializeComponent()
     End Sub
 
@@ -28,7 +28,7 @@ Partial Class CustomerEditForm
                 Exit Function
             End If
         Catch ex As Exception
-            AppModule.FormatErrorMessage(EntryKind, ex, , False)
+            AppModule.FormatErrorMessage(EntryKind, ex, "", False)
 
             CanClose = False
             Exit Function
@@ -54,7 +54,7 @@ Partial Class CustomerEditForm
 
             ' LoadRows decides the result, so a failed reload keeps the form open even though the
             ' row was already edited.
-            If ExcelExportHelper.ReportConfigs.Item(TableName).ColumnImporter.LoadRows() Then
+            If ExcelExportHelper.ReportConfigs.Item(TableName).Options.LoadRows() Then
                 If attached AndAlso Not _IsClosing Then
                     IsRecordValid()
                 End If
@@ -63,7 +63,7 @@ Partial Class CustomerEditForm
                 CanClose = False
             End If
         Catch ex As Exception
-            AppModule.FormatErrorMessage(EntryKind, ex, , False)
+            AppModule.FormatErrorMessage(EntryKind, ex, "", False)
 
             CanClose = False
         End Try
@@ -77,10 +77,10 @@ Partial Class CustomerEditForm
 
                 Try
                     If Me.CanClose() Then
-                        ExcelExportHelper.RefreshSheets(False)
+                        ExcelExportHelper._lN(False)
                     End If
                 Catch ex As Exception
-                    AppModule.FormatErrorMessage(EntryKind, ex, , False)
+                    AppModule.FormatErrorMessage(EntryKind, ex, "", False)
                 End Try
 
             Case 20120625
@@ -97,7 +97,7 @@ Partial Class CustomerEditForm
 
                 Try
                     BoundRecord.Delete()
-                    If ExcelExportHelper.ReportConfigs.Item(TableName).ColumnImporter.LoadRows() Then
+                    If ExcelExportHelper.ReportConfigs.Item(TableName).Options.LoadRows() Then
                         ' The form closes only if the reload succeeds.
                         If Me.Visible Then Me.Close()
                     End If
@@ -114,7 +114,7 @@ Partial Class CustomerEditForm
 
     Private Sub CustomerEditForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
         ' This key must match the one RestoreForm uses in Load, or the layout is not restored.
-        ExcelExportHelper.ReportConfigs.Item(TableName).FormLayout.SaveForm("oPlannerDBInfoForDlg", Me)
+        ExcelExportHelper.ReportConfigs.Item(TableName).Config.SaveWindowBounds("oPlannerDBInfoForDlg", Me)
     End Sub
 
     Private Sub CustomerEditForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -125,9 +125,9 @@ Partial Class CustomerEditForm
 
         _IsClosing = False
 
-        ExcelExportHelper.ReportConfigs.Item(TableName).FormLayout.RestoreForm("oPlannerDBInfoForDlg", Me)
+        ExcelExportHelper.ReportConfigs.Item(TableName).Config.RestoreWindowBounds("oPlannerDBInfoForDlg", Me)
         Try
-            With ExcelExportHelper.ReportConfigs.Item(TableName).ColumnImporter
+            With ExcelExportHelper.ReportConfigs.Item(TableName).Options
 
                 ' A negative length throws, and the Catch then skips the remaining caps and
                 ' IsRecordValid.
@@ -142,7 +142,7 @@ Partial Class CustomerEditForm
 
             IsRecordValid()
         Catch ex As Exception
-            AppModule.FormatErrorMessage(EntryKind, ex)
+            AppModule.FormatErrorMessage(EntryKind, ex, "", False)
         End Try
 
     End Sub

@@ -9,7 +9,7 @@ Partial Friend Class CustomerForm
 
 #Region "New"
     Friend Sub New(ByVal kind As Integer, ByVal tableKey As String, ByVal record As TypedDataRow)
-        MyBase.New(kind, tableKey, ExcelExportHelper.ReportConfigs(tableKey)._OQ._c1, record)
+        MyBase.New(kind, tableKey, ExcelExportHelper.ReportConfigs(tableKey).Options._c1, record)
         'This call is required by the designer.
         InitializeComponent()
 
@@ -23,7 +23,7 @@ Partial Friend Class CustomerForm
     ''' was picked. Unknown stage numbers do nothing and return True.
     ''' </summary>
     Friend Overrides Function CanApplyStage(ByVal stage As Integer) As Boolean
-        Dim config As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(TableName)._OQ
+        Dim config As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(TableName).Options
         Dim customerId As String
         Dim customerName As String
         Dim title As String
@@ -38,7 +38,7 @@ Partial Friend Class CustomerForm
                 If AppModule.ShowMessage("Are you sure that you want to delete customer " & customerId & " - " & customerName & "?", MsgBoxStyle.YesNo Or MsgBoxStyle.Question, AppModule.DefaultCaption) = MsgBoxResult.Yes Then
                     Try
                         BoundRecord.Delete()
-                        ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows()
+                        ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows()
                         ' The stage can also run while the form is hidden, so Close is called only
                         ' when the form is visible.
                         If (Me.Visible) Then Me.Close()
@@ -95,7 +95,7 @@ Partial Friend Class CustomerForm
                     title = "Sales (" & customerName & ")"
                     ' Quotes are doubled for the filter: an ID of O'B becomes 'O''B'. Rows are
                     ' newest first.
-                    view = ExcelExportHelper.ReportConfigs(TableName)._OQ.QueryView(config._31, "CustomerID = '" & Replace(customerId, "'", "''") & "'", "SaleDate DESC", True, True)
+                    view = ExcelExportHelper.ReportConfigs(TableName).Options.QueryView(config._31, "CustomerID = '" & Replace(customerId, "'", "''") & "'", "SaleDate DESC", True, True)
                     Dim salesGrid As New DataGridForm(EntryKind, TableName, title, view, BoundRecord)
                     salesGrid.ShowDialog()
                 Catch ex As Exception
@@ -103,7 +103,7 @@ Partial Friend Class CustomerForm
                 End Try
             Case 10
                 Try
-                    Dim sheet As ComInteropHelpers = ExcelExportHelper.ReportConfigs(TableName)._fW(0)
+                    Dim sheet As ComInteropHelpers = ExcelExportHelper.ReportConfigs(TableName).GetSlot(0)
                     sheet.WriteSheetData()
                     sheet._mO(BoundRecord, -1)
                     ExcelExportHelper.CloseOpenWindows(EntryKind, TableName, True)
@@ -122,7 +122,7 @@ Partial Friend Class CustomerForm
                     customerId = CStr(BoundRecord("CustomerID"))
                     customerName = CStr(BoundRecord("CustomerName"))
                     title = "Invoices (" & customerName & ")"
-                    view = ExcelExportHelper.ReportConfigs(TableName)._OQ.QueryView(config._q1, "CustomerID = '" & Replace(customerId, "'", "''") & "'", "", True, True)
+                    view = ExcelExportHelper.ReportConfigs(TableName).Options.QueryView(config._q1, "CustomerID = '" & Replace(customerId, "'", "''") & "'", "", True, True)
                     Dim invoiceGrid As New DataGridForm(EntryKind, TableName, title, view, BoundRecord)
                     invoiceGrid.ShowDialog()
                     IsRecordValid()
@@ -138,7 +138,7 @@ Partial Friend Class CustomerForm
                     ' come back and the "no open invoices" message shows. The FormatCellValue text
                     ' is appended directly after the quoted ID, so it has to carry its own
                     ' connector for the filter to parse.
-                    view = ExcelExportHelper.ReportConfigs(TableName)._OQ.QueryView(config._q1, "CustomerID = '" & Replace(customerId, "'", "''") & "' and CustomerID <> '' " & ExcelExportHelper.FormatCellValue(AppConstants.MissingValues._nf, 2, config.Mode = AppConstants.StorageMode._MF, False), "", True, True)
+                    view = ExcelExportHelper.ReportConfigs(TableName).Options.QueryView(config._q1, "CustomerID = '" & Replace(customerId, "'", "''") & "' and CustomerID <> '' " & ExcelExportHelper.FormatCellValue(AppConstants.MissingValues._nf, 2, config.Mode = AppConstants.StorageMode._MF, False), "", True, True)
                     Dim payment As TypedDataRow = Nothing
                     If view.Count >= 1 Then
                         Dim openInvoices As New DataGridForm(EntryKind, TableName, title, view, BoundRecord)
@@ -188,7 +188,7 @@ Partial Friend Class CustomerForm
         Try
             customerId = Trim(CustomerIdTextBox.Text)
             customerName = Trim(CustomerNameTextBox.Text)
-            config = ExcelExportHelper.ReportConfigs(TableName)._OQ
+            config = ExcelExportHelper.ReportConfigs(TableName).Options
             attached = IsAttached
         Catch ex As Exception
             AppModule.FormatErrorMessage(EntryKind, ex, "", False)
@@ -249,7 +249,7 @@ Partial Friend Class CustomerForm
                 BoundRecord.Table.Rows.Add(BoundRecord)
             End If
 
-            If ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows() Then
+            If ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows() Then
                 If attached Then
                     If saveInProgress = False Then
                         IsRecordValid()
@@ -270,7 +270,7 @@ Partial Friend Class CustomerForm
 #Region "Load"
     Private Sub CustomerForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
 
-        ExcelExportHelper.ReportConfigs(TableName)._V3._ZbA("Customer", Me)
+        ExcelExportHelper.ReportConfigs(TableName).Config.SaveWindowBounds("Customer", Me)
 
     End Sub
     Private Sub CustomerForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles Me.Load
@@ -280,10 +280,10 @@ Partial Friend Class CustomerForm
         ' panel and a 28-pixel button, Y = (60 - 28) / 2 = 16.
         Me.CloseButton.Location = New System.Drawing.Point(MainTabs.Left + MainTabs.Width - Me.CloseButton.Width, CInt((BottomPanel.Height - Me.CloseButton.Height) / 2))
         saveInProgress = False
-        ExcelExportHelper.ReportConfigs(TableName)._V3._yeA("Customer", Me)
+        ExcelExportHelper.ReportConfigs(TableName).Config.RestoreWindowBounds("Customer", Me)
         Dim config As ColumnMetadataImporter
         Try
-            config = ExcelExportHelper.ReportConfigs(TableName)._OQ
+            config = ExcelExportHelper.ReportConfigs(TableName).Options
             ' Column sizes from the config replace the designer limits, including 500 for Notes.
             CustomerIdTextBox.MaxLength = config._4aA(config._c1, "CustomerID")
             CategoryCombo.MaxLength = config._4aA(config._c1, "Category")
@@ -305,7 +305,7 @@ Partial Friend Class CustomerForm
 
             ' A failure in any step above skips the rest, leaving both combos and the validation
             ' step undone.
-            CategoryCombo.DataSource = ExcelExportHelper.ReportConfigs(TableName)._OQ.QueryView(ExcelExportHelper.ReportConfigs(TableName)._OQ._4bA, "", "", True, True)
+            CategoryCombo.DataSource = ExcelExportHelper.ReportConfigs(TableName).Options.QueryView(ExcelExportHelper.ReportConfigs(TableName).Options._4bA, "", "", True, True)
             CategoryCombo.DisplayMember = "Category"
             CategoryCombo.ValueMember = "CategoryID"
             IsRecordValid()

@@ -64,13 +64,13 @@ Partial Friend Class DataGridForm
         Dim config As CaseInsensitiveMatchers = ExcelExportHelper.ReportConfigs(TableName)
         Criteria = config.Options
         _isDirty = config.Options.Mode = AppConstants.StorageMode._MF
-        Dim configValue As Boolean = config.Config
+        Dim configValue As XmlTableStore = config.Config
         config = Nothing
 
         _captionText = caption
 
         CurrentState = state
-        _tableName = Criteria._LbA(CurrentState)
+        _tableName = Criteria.GetTableNameAt(CurrentState)
         If view Is Nothing Then
             _dataView = Criteria.QueryView(CurrentState, "", "", True, False)
         Else

@@ -3,7 +3,7 @@ Option Compare Text
 Partial Friend Class DataGridForm
     Inherits MainForm2
 
-    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
+    Private Sub HandleFormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles MyBase.FormClosing
         If CurrentState = Criteria._c1 Then
             RemoveHandler ItemGrid.RowPrePaint, AddressOf ColorRowByStatus
         ElseIf CurrentState = Criteria._us Then
@@ -183,14 +183,14 @@ Partial Friend Class DataGridForm
         CommandStrip.ResumeLayout()
     End Sub
 
-    Private Sub ClearRecordsFilter(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ClearRecordsFilter(ByVal sender As Object, ByVal e As EventArgs) Handles ResetButton.Click
         Try
             _dataView.RowFilter = ""
         Catch ex As Exception
         End Try
     End Sub
 
-    Private Sub SaveChanges(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SaveChanges(ByVal sender As Object, ByVal e As EventArgs) Handles SetDefaultButton.Click
         Dim store As XmlTableStore
         Dim record As TypedDataRow
         Dim sCode As String = Trim(FieldCombo.Text)
@@ -207,7 +207,7 @@ Partial Friend Class DataGridForm
             Exit Sub
         End If
 
-        store = ExcelExportHelper.ReportConfigs(TableName)._V3
+        store = ExcelExportHelper.ReportConfigs(TableName).Config
         record = store.FindRecordByColumn(_tableName, SortOrder)
         If record Is Nothing Then
             AppModule.ShowMessage("É NECESSÁRIO PREENCHER O FORMULÁRIO!", MsgBoxStyle.Information, AppModule.DefaultCaption)
@@ -251,7 +251,7 @@ Partial Friend Class DataGridForm
         sSql = "" & sField & "" & sTable & "" & condition
         sResult = ""
         sString = ""
-        _ADO = Criteria._6F
+        _ADO = Criteria.Connection
 
         Table = Nothing
         ADO = Nothing

@@ -114,8 +114,27 @@ Partial Friend Class DataGridForm
         End If
     End Sub
 
+    ''' <summary>
+    ''' Rebuilds the left summary panel with the builder that fits the listed table. The panel is
+    ''' only informative, so a failure leaves it as it was.
+    ''' </summary>
+    Private Sub _Fz()
+        Try
+            If _currentRow IsNot Nothing OrElse CurrentState = Criteria._c1 Then
+                RefreshSelectionInfo()
+            ElseIf CurrentState = Criteria._q1 Then
+                WriteSummaryRow()
+            ElseIf CurrentState = Criteria._us OrElse CurrentState = Criteria._pb Then
+                AddTotalsRow()
+            Else
+                BuildDetailRows()
+            End If
+        Catch ex As Exception
+        End Try
+    End Sub
+
     <DebuggerStepThrough()>
-    Private Sub OnGridDataError(ByVal sender As Object, ByVal e As DataGridViewDataErrorEventArgs)
+    Private Sub OnGridDataError(ByVal sender As Object, ByVal e As DataGridViewDataErrorEventArgs) Handles ItemGrid.DataError
         If Not _errorShown Then
             ' Set before the message box so only the first data error is reported. No shown code
             ' resets it, so later errors stay silent.
@@ -218,14 +237,15 @@ Partial Friend Class DataGridForm
         End Try
     End Sub
 
-    Private Sub OnCellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs)
+    Private Sub OnCellClick(ByVal sender As Object, ByVal e As DataGridViewCellEventArgs) Handles ItemGrid.CellDoubleClick
         Try
             ' RowIndex is -1 for a header click, which is ignored.
             If e.RowIndex <> -1 Then
                 If Not _isLoaded Then
-                    ' Runs only while _isLoaded is False. The command runs first, then the rows
-                    ' are refreshed and the form reloaded.
-                    ProcessCommand(0)
+                    ' Browsing: the clicked record opens in its edit dialog. Picking: the selected
+                    ' rows are added and the form closed.
+                    ProcessCommand(0, GetCurrentRecord())
+                Else
                     OnRowsRefresh(Nothing, Nothing)
                     OnFormLoad(Nothing, Nothing)
                 End If
@@ -242,7 +262,7 @@ Partial Friend Class DataGridForm
         ' lookup both depend on CurrentState.
         If ItemBindingSource.Current IsNot Nothing Then
             keyValue = CType(ItemBindingSource.Current, DataRowView).Item(Criteria._NQ(CurrentState))
-            record = Criteria._yx(CurrentState, keyValue)
+            record = Criteria.LookupRecord(CurrentState, keyValue)
         Else
             record = Nothing
         End If

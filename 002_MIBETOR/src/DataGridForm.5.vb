@@ -1,12 +1,12 @@
 Partial Class DataGridForm
     Inherits MainForm2
 
-    Public Sub ProcessCommand(ByVal command As Short)
+    Public Sub ProcessCommand(ByVal command As Short, Optional ByVal current As TypedDataRow = Nothing)
 
         Try
             ' The Finally block runs ._GL() on every exit, including the early Return and any
             ' exception.
-            ExcelExportHelper.ResourceStrings._kq(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() { _
+            ExcelExportHelper.ResourceStrings.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() { _
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False)})
             ' VB starts frm as Nothing, so a state with no case, or the empty _3cA case, opens no
             ' dialog.
@@ -17,45 +17,45 @@ Partial Class DataGridForm
             Select Case CurrentState
                 Case Criteria._us
 
-                    frm = New ProductEditForm(_formId, TableName, Criteria._yx(Criteria._us, ""))
+                    frm = New ProductEditForm(_formId, TableName, If(current, Criteria.LookupRecord(Criteria._us, "")))
 
                 Case Criteria._31
 
-                    frm = New CustomerEditForm(_formId, TableName, Criteria._yx(Criteria._31, -1L))
+                    frm = New CustomerEditForm(_formId, TableName, If(current, Criteria.LookupRecord(Criteria._31, -1L)))
 
                 Case Criteria._KQ
 
-                    frm = New ColumnEditor(_formId, TableName, Criteria._KQ, Criteria._yx(Criteria._KQ, ""))
+                    frm = New SupplierEditForm(_formId, TableName, If(current, Criteria.LookupRecord(Criteria._KQ, "")))
 
                 Case Criteria._Su
 
-                    frm = New ColumnEditor(_formId, TableName, Criteria._Su, Criteria._yx(Criteria._Su, -1))
+                    frm = New ColumnEditor(_formId, TableName, Criteria._Su, If(current, Criteria.LookupRecord(Criteria._Su, -1)))
 
                 Case Criteria._Y3
 
-                    frm = New ColumnEditor(_formId, TableName, Criteria._Y3, Criteria._yx(Criteria._Y3, -1))
+                    frm = New ColumnEditor(_formId, TableName, Criteria._Y3, If(current, Criteria.LookupRecord(Criteria._Y3, -1)))
 
                 Case Criteria._TL
 
-                    frm = New CustomFieldsForm(_formId, TableName, Criteria._yx(Criteria._TL, ""))
+                    frm = New CustomFieldsForm(_formId, TableName, If(current, Criteria.LookupRecord(Criteria._TL, "")))
 
                 Case Criteria._88
 
-                    frm = New CustomFieldsForm(_formId, TableName, Criteria._yx(Criteria._88, ""))
+                    frm = New CustomFieldsForm(_formId, TableName, If(current, Criteria.LookupRecord(Criteria._88, "")))
 
                 Case Criteria._3cA
 
                 Case Criteria._pb
 
-                    frm = New CustomerEditForm(_formId, TableName, Criteria._yx(Criteria._pb, ""))
+                    frm = New CustomerEditForm(_formId, TableName, If(current, Criteria.LookupRecord(Criteria._pb, "")))
 
                 Case Criteria._c1
 
-                    frm = New CustomerForm(_formId, TableName, Criteria._yx(Criteria._c1, ""))
+                    frm = New CustomerForm(_formId, TableName, If(current, Criteria.LookupRecord(Criteria._c1, "")))
 
                 Case Criteria._4bA
 
-                    frm = New ColumnEditor(_formId, TableName, Criteria._4bA, Criteria._yx(Criteria._4bA, -1))
+                    frm = New ColumnEditor(_formId, TableName, Criteria._4bA, If(current, Criteria.LookupRecord(Criteria._4bA, -1)))
 
                 Case Criteria._q1
 
@@ -63,7 +63,7 @@ Partial Class DataGridForm
                     ' returns Nothing are skipped.
                     For Each rwk As DataGridViewRow In ItemGrid.SelectedRows
 
-                        stIn = Criteria._yx(Criteria._q1, rwk.Cells("Item").Value)
+                        stIn = Criteria.LookupRecord(Criteria._q1, rwk.Cells(Criteria._NQ(CurrentState)).Value)
 
                         If stIn IsNot Nothing Then
 
@@ -82,11 +82,11 @@ Partial Class DataGridForm
 
                 Case Criteria._YDA
 
-                    frm = New CustomFieldsForm(_formId, TableName, Criteria._yx(Criteria._YDA, ""))
+                    frm = New CustomFieldsForm(_formId, TableName, If(current, Criteria.LookupRecord(Criteria._YDA, "")))
 
                 Case Criteria._vL
 
-                    frm = New CustomFieldsForm(_formId, TableName, Criteria._yx(Criteria._vL, ""))
+                    frm = New CustomFieldsForm(_formId, TableName, If(current, Criteria.LookupRecord(Criteria._vL, "")))
 
             End Select
 
@@ -109,13 +109,13 @@ Partial Class DataGridForm
 
         Catch ex As Exception
 
-            Criteria._N6()
+            Criteria.RejectChangesAndClear()
             AppModule.ShowMessage("(_bA)" & ex.Message, MsgBoxStyle.Critical,
                 AppModule.DefaultCaption)
 
         Finally
 
-            ExcelExportHelper.ResourceStrings._GL()
+            ExcelExportHelper.ResourceStrings.PopState()
 
         End Try
 

@@ -5,7 +5,7 @@ Imports System.Runtime.InteropServices
 Partial Friend Class DataGridForm
     Inherits MainForm2
 
-    Private Sub OnBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.BindingCompleteEventArgs)
+    Private Sub OnBindingComplete(ByVal sender As Object, ByVal e As System.Windows.Forms.BindingCompleteEventArgs) Handles ItemBindingSource.BindingComplete
         If e.BindingCompleteContext = BindingCompleteContext.DataSourceUpdate Then
             If e.Exception Is Nothing Then
                 ' The pending edit is committed only when pushing the value to the source raised
@@ -15,7 +15,7 @@ Partial Friend Class DataGridForm
         End If
     End Sub
 
-    Private Sub OnToolStripItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs)
+    Private Sub OnToolStripItemClicked(ByVal sender As Object, ByVal e As System.Windows.Forms.ToolStripItemClickedEventArgs) Handles CommandStrip.ItemClicked
         Dim filter As String
         ' Every tool strip item's Tag must convert to an integer, otherwise CInt throws here. Tags
         ' not listed go to ProcessCommand.
@@ -51,12 +51,12 @@ Partial Friend Class DataGridForm
                             AppModule.ShowMessage("", MsgBoxStyle.Exclamation, AppModule.DefaultCaption)
                         End If
                     End If
-                    _dataView = Criteria._cc(CurrentState, filter, "", True, False)
+                    _dataView = Criteria.QueryView(CurrentState, filter, "", True, False)
                     ItemBindingSource.DataSource = _dataView
                     LoadData()
                 Catch EX As Exception
                     AppModule.FormatErrorMessage(_formId, EX, "", False)
-                    Criteria._N6()
+                    Criteria.RejectChangesAndClear()
                 End Try
             Case 2
                 Try
@@ -66,7 +66,7 @@ Partial Friend Class DataGridForm
                 End Try
             Case 5 ' Thêm dòng mới
                 Try
-                    Dim store As XmlTableStore = ExcelExportHelper.ReportConfigs(TableName)._V3
+                    Dim store As XmlTableStore = ExcelExportHelper.ReportConfigs(TableName).Config
                     Dim record As TypedDataRow = store.FindRecordByColumn(_tableName, SortOrder)
                     Dim view As DataView = store.CreateView(record)
                     Call New ColumnPickerForm(_formId, TableName, ItemGrid, view).ShowDialog()
@@ -94,7 +94,7 @@ Partial Friend Class DataGridForm
         End Select
     End Sub
 
-    Private Sub OnRowsRefresh(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnRowsRefresh(ByVal sender As Object, ByVal e As System.EventArgs) Handles AddItemButton.Click
         Dim columnName As String
         Dim summary As String
         Dim index As Integer
@@ -135,11 +135,11 @@ Partial Friend Class DataGridForm
         End If
     End Sub
 
-    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub OnFormLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles CloseButton.Click
         Me.Close()
     End Sub
 
-    Private Sub ResizeGridToFit(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ResizeGridToFit(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         Dim formLeft, formTop, formWidth, formHeight As Integer
         Dim totalWidth, lastColumn As Integer
         ' DoubleBuffered is not public on DataGridView, so it can only be set through reflection
@@ -154,8 +154,8 @@ Partial Friend Class DataGridForm
 
         ' Criteria must be reassigned before the state checks below, because they compare
         ' CurrentState against its members.
-        Criteria = ExcelExportHelper.ReportConfigs(TableName)._OQ
-        Dim record As TypedDataRow = ExcelExportHelper.ReportConfigs(TableName)._V3.FindRecordByColumn(_tableName, SortOrder)
+        Criteria = ExcelExportHelper.ReportConfigs(TableName).Options
+        Dim record As TypedDataRow = ExcelExportHelper.ReportConfigs(TableName).Config.FindRecordByColumn(_tableName, SortOrder)
         Me.Text = _captionText & "" & AppModule.DefaultCaption
         If Not _isLoaded Then
             InitializeToolStrip()

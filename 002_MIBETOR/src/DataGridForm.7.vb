@@ -47,7 +47,7 @@ Partial Class DataGridForm
             Dim aHeaders() As String
             Dim itm As String
 
-            Dim store As XmlTableStore = ExcelExportHelper.ReportConfigs(TableName)._V3
+            Dim store As XmlTableStore = ExcelExportHelper.ReportConfigs(TableName).Config
             oRow = store.FindRecordByColumn(_tableName, SortOrder)
             dv = store.CreateView(oRow)
 
@@ -105,12 +105,26 @@ Partial Class DataGridForm
         _Fz()
     End Sub
 
+    ''' <summary>
+    ''' Fills the operator list for the field chosen in FieldCombo by the field's value kind in
+    ''' _fieldCodes (0 text, otherwise date or number).
+    ''' </summary>
+    Private Sub _Hh(sender As Object, e As EventArgs) Handles FieldCombo.SelectedIndexChanged
+        Dim index As Integer = FieldCombo.Items.IndexOf(FieldCombo.Text)
+        OperatorCombo.Items.Clear()
+        If index >= 0 AndAlso _fieldCodes IsNot Nothing AndAlso index <= UBound(_fieldCodes) AndAlso _fieldCodes(index) <> 0 Then
+            OperatorCombo.Items.AddRange(New Object() {"=", "<>", ">", ">=", "<", "<="})
+        Else
+            OperatorCombo.Items.AddRange(New Object() {"=", "<>", "Like"})
+        End If
+    End Sub
+
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>
-    Private Sub HandleSaveClick(sender As Object, e As EventArgs)
+    Private Sub HandleSaveClick(sender As Object, e As EventArgs) Handles FilterHelpLabel.Click
         ExcelExportHelper.ReportError(_formId, "")
     End Sub
 
-    Private Sub HandleFormLoad(sender As Object, e As EventArgs)
+    Private Sub HandleFormLoad(sender As Object, e As EventArgs) Handles MyBase.Shown
         If Not _isLoaded Then
             Try
                 ' A failure to bring the form to the front is ignored.
@@ -165,13 +179,13 @@ Partial Class DataGridForm
 #Region "Rowfilter and Sort"
     Private Sub ReloadIfMatches(sender As String) Handles Criteria._afA
         ' The names are compared without regard to case.
-        If UCase(Criteria._LbA(CurrentState)) = UCase(sender) Then
+        If UCase(Criteria.GetTableNameAt(CurrentState)) = UCase(sender) Then
             LoadData()
         End If
     End Sub
 
     <System.Runtime.CompilerServices.MethodImpl(System.Runtime.CompilerServices.MethodImplOptions.NoInlining)>
-    Private Sub HandleSortChanged(sender As Object, e As EventArgs)
+    Private Sub HandleSortChanged(sender As Object, e As EventArgs) Handles ItemGrid.Sorted
         Dim colsortStr As String = ItemGrid.SortedColumn.DataPropertyName
         If ItemGrid.SortOrder = System.Windows.Forms.SortOrder.Descending Then
             colsortStr = colsortStr & ""

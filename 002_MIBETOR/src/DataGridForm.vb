@@ -14,7 +14,7 @@ Partial Class DataGridForm
                 ' not try it again.
                 _isDisposed = True
                 If _components IsNot Nothing Then
-                    DisposeObject(_components)
+                    _components.Dispose()
                 End If
             End If
         End If

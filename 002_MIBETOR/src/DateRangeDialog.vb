@@ -1,6 +1,6 @@
 Partial Class DateRangeDialog
     Dim blnClickOK As Boolean = False
-    Public Function ShowPeriodEntry(ByRef d0 As Date, ByVal d1 As Date) As Boolean
+    Public Function ShowPeriodEntry(ByRef d0 As Date, ByRef d1 As Date) As Boolean
         ' Blocks until closed; a closed modal form is not disposed, so the pickers can still be
         ' read.
         Me.ShowDialog()
@@ -13,7 +13,7 @@ Partial Class DateRangeDialog
         ' Day 0 of this month is the last day of last month, so in March this gives February 28 or
         ' 29.
         EndPicker.Value = DateAdd("d", 0, DateSerial(Year(Today), Month(Today), 0))
-        StartPicker.Value = DateAdd("m", 1, EndPicker.Value)
+        StartPicker.Value = DateAdd("m", -1, DateAdd("d", 1, EndPicker.Value))
         blnClickOK = False
     End Sub
     Private Sub CmdOK_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OkButton.Click

@@ -72,6 +72,21 @@ Partial Friend Class DocumentNumbersForm
         End If
     End Function
 
+    ''' <summary>
+    ''' Writes the box's number to the workbook setting when HasChanged says it changed (Unset);
+    ''' Skipped when it did not; Failed when reading or writing throws.
+    ''' </summary>
+    Private Function ApplyNumber(ByVal config As CaseInsensitiveMatchers, ByVal kind As AppConstants.ExportKind, ByVal key As AppConstants.SettingKey2, ByVal box As MaskedTextBox) As ProcessResult
+        Try
+            If Not CBool(HasChanged(config, kind, key, box)) Then Return ProcessResult.Skipped
+            config.SaveValue(key, CStr(CInt(box.Text)))
+            Return ProcessResult.Unset
+        Catch ex As Exception
+            AppModule.FormatErrorMessage(0, ex, "", False)
+            Return ProcessResult.Failed
+        End Try
+    End Function
+
     Private Sub ApplyButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ApplyButton.Click
         Dim quoteResult, purchaseOrderResult As ProcessResult
         Dim config As CaseInsensitiveMatchers = ExcelExportHelper.ReportConfigs(WorkbookPath)
@@ -91,14 +106,14 @@ Partial Friend Class DocumentNumbersForm
 
             ' Exit Sub still runs Finally, but it skips closing the windows after the Try.
             If Not changed Then
-                AppModule.ShowMessage("There are no changes in the current session.", CType(-391756277, MsgBoxStyle), AppModule.DefaultCaption)
+                AppModule.ShowMessage("There are no changes in the current session.", MsgBoxStyle.Information, AppModule.DefaultCaption)
 
                 Exit Sub
             End If
 
             ' Screen updating is turned off only after a change is found. The changed flag pairs
             ' this with the restore in Finally, even when an apply step throws.
-            ExcelExportHelper.ResourceStrings.ApplySettings({New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False)})
+            ExcelExportHelper.ResourceStrings.PushState({New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False)})
             config(False) = True
 
             Dim invoiceResult As ProcessResult = ApplyNumber(config, AppConstants.ExportKind.Invoice, AppConstants.SettingKey2.InvoiceNumber, InvoiceBox)
@@ -110,12 +125,12 @@ Partial Friend Class DocumentNumbersForm
                 config.Reload()
             End If
 
-            AppModule.ShowMessage("", CType(-391756277, MsgBoxStyle), AppModule.DefaultCaption)
+            AppModule.ShowMessage("", MsgBoxStyle.Information, AppModule.DefaultCaption)
         Catch ex As Exception
             AppModule.FormatErrorMessage(0, ex, "", False)
         Finally
             If changed Then
-                ExcelExportHelper.ResourceStrings.RestoreSettings()
+                ExcelExportHelper.ResourceStrings.PopState()
             End If
         End Try
 
@@ -253,7 +268,7 @@ Partial Friend Class DocumentNumbersForm
             Dim currentTime As DateTime = DateTime.Now
             ' CopyFile overwrites a backup taken within the same second.
             Dim stamp As String = currentTime.ToString("yyyyMMdd_HHmmss")
-            Dim backupPath As String = Path.GetDirectoryName(sourcePath) & "\" & Path.GetFileNameWithoutExtension(sourcePath) & " " & stamp & "." & Path.GetExtension(sourcePath)
+            Dim backupPath As String = Path.GetDirectoryName(sourcePath) & "\" & Path.GetFileNameWithoutExtension(sourcePath) & " " & stamp & Path.GetExtension(sourcePath)
 
             ' Copies the file as saved on disk, so unsaved workbook changes are not included.
             My.Computer.FileSystem.CopyFile(sourcePath, backupPath, True)

@@ -28,6 +28,13 @@ Partial Module ExcelInfoReader
 
     End Sub
 
+    ''' <summary>
+    ''' The major version of Excel's version text, e.g. "16.0" gives 16.
+    ''' </summary>
+    Public Function ParseVersion(ByVal versionText As String) As Integer
+        Return CInt(Int(Val(versionText)))
+    End Function
+
     Public Enum ExcelInfoKind As Integer
         Zero = 0
         Six = 6

@@ -128,6 +128,10 @@ Friend Class ExcelStateStack
                                 If app.Calculation <> value Then
                                     app.Calculation = CType(value, XlCalculation)
                                 End If
+                            Case AppConstants.ApplicationOption.DisplayAlerts
+                                If app.CopyObjectsWithCells <> value Then
+                                    app.CopyObjectsWithCells = CBool(value)
+                                End If
                             Case AppConstants.ApplicationOption.Cursor
                                 If app.Cursor <> value Then
                                     app.Cursor = CType(value, XlMousePointer)

@@ -80,7 +80,7 @@ Partial Friend Class ExportForm
         Return result
     End Function
 
-    Private Sub SaveCurrentRecord(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub SaveCurrentRecord(ByVal sender As Object, ByVal e As EventArgs) Handles CustomerClearButton.Click
         Try
             ' Clearing Tag as well as Items makes the next MergeRows call receive Nothing, so the
             ' new selection replaces the old one instead of adding to it.
@@ -92,7 +92,7 @@ Partial Friend Class ExportForm
         End Try
     End Sub
 
-    Private Sub RefreshTable(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub RefreshTable(ByVal sender As Object, ByVal e As EventArgs) Handles CustomerSelectButton.Click
         ' Errors are reported through FormatErrorMessage and not let out of the event handler.
         Try
             LoadReportData(3)
@@ -101,16 +101,16 @@ Partial Friend Class ExportForm
         End Try
     End Sub
 
-    Private Sub DisableEditing(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub DisableEditing(ByVal sender As Object, ByVal e As EventArgs) Handles ProductClearButton.Click
         LstProduct.Items.Clear()
         ExcludeEmptyIdCheck.Enabled = True
         ExcludeEmptyDescriptionCheck.Enabled = True
     End Sub
 
-    Private Sub LoadGridRows(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub LoadGridRows(ByVal sender As Object, ByVal e As EventArgs) Handles ProductSelectButton.Click
         Dim selected As Object()
         Dim i As Integer
-        Dim view As DataView = ExcelExportHelper.ReportConfigs(_connectionKey).Options._ak("" & CStr(0) & "", "").DefaultView
+        Dim view As DataView = ExcelExportHelper.ReportConfigs(_connectionKey).Options.GetDataTable("" & CStr(0) & "", "").DefaultView
         Dim grid As New DataGridForm(_ownerId, _connectionKey, "", view, Nothing)
 
         selected = grid.GetSelectedRecords(True)
@@ -134,15 +134,15 @@ Partial Friend Class ExportForm
         End If
     End Sub
 
-    Private Sub EnableSearch(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub EnableSearch(ByVal sender As Object, ByVal e As EventArgs) Handles CmdPrPaymentTypeClear.Click
         LstPayment.Items.Clear()
         ChkPaymentExcludeCredit.Enabled = True
     End Sub
 
-    Private Sub LoadSelectionList(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub LoadSelectionList(ByVal sender As Object, ByVal e As EventArgs) Handles CmdPrPaymentTypeSelect.Click
         Dim i As Integer
         Dim selected As Object()
-        Dim view As DataView = ExcelExportHelper.ReportConfigs(_connectionKey).Options._ak("", "").DefaultView
+        Dim view As DataView = ExcelExportHelper.ReportConfigs(_connectionKey).Options.GetDataTable("", "").DefaultView
         Dim grid As New DataGridForm(_ownerId, _connectionKey, "", view, Nothing)
 
         selected = grid.GetSelectedRecords(True)
@@ -159,14 +159,14 @@ Partial Friend Class ExportForm
         End If
     End Sub
 
-    Private Sub ClearSearchResults(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ClearSearchResults(ByVal sender As Object, ByVal e As EventArgs) Handles SalesRepClearButton.Click
         LstSalesRep.Items.Clear()
     End Sub
 
-    Private Sub LoadPanelItems(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub LoadPanelItems(ByVal sender As Object, ByVal e As EventArgs) Handles SalesRepSelectButton.Click
         Dim i As Integer
         Dim selected As Object()
-        Dim view As DataView = ExcelExportHelper.ReportConfigs(_connectionKey).Options._ak("", "").DefaultView
+        Dim view As DataView = ExcelExportHelper.ReportConfigs(_connectionKey).Options.GetDataTable("", "").DefaultView
         Dim grid As New DataGridForm(_ownerId, _connectionKey, "", view, Nothing)
 
         selected = grid.GetSelectedRecords(True)
@@ -182,7 +182,7 @@ Partial Friend Class ExportForm
         End If
     End Sub
 
-    Private Sub ReleaseRowsOnClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs)
+    Private Sub ReleaseRowsOnClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
         _currentRow = Nothing
         _customerFilter = Nothing
         _currentItem = Nothing
@@ -191,7 +191,7 @@ Partial Friend Class ExportForm
         Events = Nothing
     End Sub
 
-    Private Sub ApplyFormDefaults(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ApplyFormDefaults(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
         Dim row As TypedDataRow
 
         ReDim _retryCounts(0)
@@ -275,33 +275,33 @@ Partial Friend Class ExportForm
         TxtPaymentDateFrom.Checked = False
         TxtPaymentDateTo.Checked = False
 
-        ' A tab is hidden when its slot's _US is Nothing. The slot numbers match the _filterMode
-        ' cases above.
+        ' A tab is removed when its slot's ResolvedSheet is Nothing. The slot numbers match the
+        ' _filterMode cases above.
         Dim matchers As CaseInsensitiveMatchers = ExcelExportHelper.ReportConfigs(_connectionKey)
-        If matchers.GetSlot(9)._US Is Nothing Then
-            AgingTab.Hide()
+        If matchers.GetSlot(9).ResolvedSheet Is Nothing Then
+            MainTabControl.TabPages.Remove(AgingTab)
         End If
-        If matchers.GetSlot(3)._US Is Nothing Then
-            CustomerTab.Hide()
+        If matchers.GetSlot(3).ResolvedSheet Is Nothing Then
+            MainTabControl.TabPages.Remove(CustomerTab)
         End If
-        If matchers.GetSlot(1)._US Is Nothing Then
-            TpCustomerStatement.Hide()
+        If matchers.GetSlot(1).ResolvedSheet Is Nothing Then
+            MainTabControl.TabPages.Remove(TpCustomerStatement)
         End If
-        If matchers.GetSlot(6)._US Is Nothing Then
-            PaymentTab.Hide()
+        If matchers.GetSlot(6).ResolvedSheet Is Nothing Then
+            MainTabControl.TabPages.Remove(PaymentTab)
         End If
-        If matchers.GetSlot(4)._US Is Nothing Then
-            ProductTab.Hide()
+        If matchers.GetSlot(4).ResolvedSheet Is Nothing Then
+            MainTabControl.TabPages.Remove(ProductTab)
         End If
-        If matchers.GetSlot(2)._US Is Nothing Then
-            SalesTab.Hide()
+        If matchers.GetSlot(2).ResolvedSheet Is Nothing Then
+            MainTabControl.TabPages.Remove(SalesTab)
         End If
-        If matchers.GetSlot(5)._US Is Nothing Then
-            SalesRepTab.Hide()
+        If matchers.GetSlot(5).ResolvedSheet Is Nothing Then
+            MainTabControl.TabPages.Remove(SalesRepTab)
         End If
     End Sub
 
-    Private Sub BrowseForFolder(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub BrowseForFolder(ByVal sender As Object, ByVal e As EventArgs) Handles SaveToButton.Click, CmdAgSaveTo.Click
         Dim target As TextBox
 
         If sender Is CmdAgSaveTo Then
@@ -312,14 +312,14 @@ Partial Friend Class ExportForm
 
         Dim dialog As New FolderBrowserDialog()
         With dialog
-            ' The dialog always opens at the ExportFolder setting, and the chosen path is saved
-            ' under ExportFolder even when the aging folder box is the target.
+            ' The dialog always opens at the ExportFolder setting. The chosen path is saved under
+            ' the setting the target box is loaded from.
             .RootFolder = Environment.SpecialFolder.Desktop
             .SelectedPath = CStr(AppModule.ActiveConfig(AppConstants.SettingKey.ExportFolder))
             .Description = ""
             If .ShowDialog() = DialogResult.OK Then
                 target.Text = .SelectedPath
-                AppModule.ActiveConfig(AppConstants.SettingKey.ExportFolder) = .SelectedPath
+                AppModule.ActiveConfig(IIf(target Is TxtAgFolder, AppConstants.SettingKey.AgingExportFolder, AppConstants.SettingKey.ExportFolder)) = .SelectedPath
             End If
         End With
         dialog.Dispose()
@@ -334,7 +334,7 @@ Partial Friend Class ExportForm
         Return fileName
     End Function
 
-    Private Sub ShowForm(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ShowForm(ByVal sender As Object, ByVal e As EventArgs) Handles CloseButton.Click
         Me.Close()
     End Sub
 

@@ -7,7 +7,7 @@ Imports NetOffice.ExcelApi.Enums
 Partial Friend Class ExportForm
     Inherits MainForm2
 
-    Private Async Sub RunExport()
+    Private Async Sub RunExport() Handles GenerateButton.Click
 
         Dim filter As String
         Dim dateColumn As String
@@ -50,7 +50,7 @@ Partial Friend Class ExportForm
             settings = ExcelExportHelper.ReportConfigs(_connectionKey)
 
             includeTime = False
-            storageIsMf = settings.Options._qo = AppConstants.StorageMode._MF
+            storageIsMf = settings.Options.Mode = AppConstants.StorageMode._MF
             ' The screen updating state is captured before it is turned off, so Finally can tell
             ' whether to restore it.
             IsActive = ExcelExportHelper.ExcelApplication.ScreenUpdating
@@ -190,7 +190,7 @@ Partial Friend Class ExportForm
                             Exit Sub
                         End If
                     End If
-                    If Right(folder, 1) <> "" Then folder &= ""
+                    If Strings.Right(folder, 1) <> "" Then folder &= ""
                 End If
 
                 [Step] = 7
@@ -244,7 +244,7 @@ Partial Friend Class ExportForm
                             Exit Sub
                         End If
                     End If
-                    If Right(folder, 1) <> "" Then folder &= ""
+                    If Strings.Right(folder, 1) <> "" Then folder &= ""
                 End If
 
                 [Step] = 1

@@ -114,7 +114,7 @@ Partial Friend Class ExportForm
 		ApplyPickerFormat(TxtSalesDateTo, config, 0)
 	End Sub
 	
-	Private Sub ClearCustomerSelection(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearCustomerButton.Click
+	Private Sub ClearCustomerSelection(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ClearCustomerButton.Click, CmdAgCustClear.Click
 		_currentItem = Nothing
 		
 		' CmdAgCustClear clears the agent customer list, and any other sender clears the customer
@@ -128,7 +128,7 @@ Partial Friend Class ExportForm
 		End If
 	End Sub
 	
-	Private Sub OnSelectCustomer(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectCustomerButton.Click
+	Private Sub OnSelectCustomer(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SelectCustomerButton.Click, CmdAgCustSelect.Click
 		If sender Is CmdAgCustSelect Then
 			' 9 and 1 are the same list codes that ApplyReport uses for these two lists.
 			LoadReportData(9)
@@ -166,7 +166,7 @@ Partial Friend Class ExportForm
 		
 		Dim i As Integer
 		
-		rsTemp = ExcelExportHelper.ReportConfigs(_connectionKey).Options._ak("" & 0 & "", "").DefaultView
+		rsTemp = ExcelExportHelper.ReportConfigs(_connectionKey).Options.GetDataTable("" & 0 & "", "").DefaultView
 		
 		dataGrid = New DataGridForm(_ownerId, _connectionKey, "", rsTemp, Nothing)
 		selectedRows = dataGrid.GetSelectedRecords(True)

@@ -48,9 +48,9 @@ Friend Class IntegrityChecker
 
             If (dayNumber - lastDownloadDay) > downloadInterval Then
                 Try
-                    Dim tempFile As String = MyServiceAccess.Computer.FileSystem.GetTempFileName
-                    MyServiceAccess.Computer.Network.DownloadFile(downloadUrl, tempFile, "", "", False, dayNumber, True)
-                    MyServiceAccess.Computer.FileSystem.CopyFile(tempFile, savePath, True)
+                    Dim tempFile As String = My.Computer.FileSystem.GetTempFileName
+                    My.Computer.Network.DownloadFile(downloadUrl, tempFile, "", "", False, dayNumber, True)
+                    My.Computer.FileSystem.CopyFile(tempFile, savePath, True)
 
                     AppModule.MainForm.Invoke(New ErrorSink(Sub()
                                                                 AppModule.ActiveConfig(AppConstants.SettingKey.Minimal) = dayNumber
@@ -78,8 +78,8 @@ Friend Class IntegrityChecker
 
             If (dayNumber - lastCheckDay) > checkInterval Then                  'Check due?
                 listData = Resources2.BinaryResource02                           'Built-in list
-                If MyServiceAccess.Computer.FileSystem.FileExists(savePath) Then
-                    fileData = MyServiceAccess.Computer.FileSystem.ReadAllBytes(savePath)   'File read
+                If My.Computer.FileSystem.FileExists(savePath) Then
+                    fileData = My.Computer.FileSystem.ReadAllBytes(savePath)   'File read
                 Else
                     fileData = Nothing
                 End If

@@ -25,7 +25,7 @@ Partial Class InvoiceEditForm
 
                     Try
 
-                        If ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows() Then
+                        If ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows() Then
                             If Visible Then
                                 IsRecordValid()
                             End If
@@ -169,7 +169,7 @@ Partial Class InvoiceEditForm
                 est = True
             End If
 
-            Dim abcd As Boolean = ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows()
+            Dim abcd As Boolean = ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows()
 
             If abcd Then
                 If est Then
@@ -210,14 +210,14 @@ Partial Class InvoiceEditForm
 
             If newStatus = currentStatus Then Return
 
-            importer = ExcelExportHelper.ReportConfigs(TableName)._OQ
+            importer = ExcelExportHelper.ReportConfigs(TableName).Options
             Try
 
                 BoundRecord("StatusTwo") = newStatus
 
             Catch ex As Exception
                 AppModule.ShowMessage("No se pudo cambiar el estado" & vbNewLine & ex.Message, MsgBoxStyle.Exclamation, AppModule.DefaultCaption)
-                importer._N6()
+                importer.RejectChangesAndClear()
                 Return
             End Try
 
@@ -270,7 +270,7 @@ Partial Class InvoiceEditForm
             End If
 
             rowId = InvoiceBodyGrid.CurrentRow.Index
-            importer = ExcelExportHelper.ReportConfigs(TableName)._OQ
+            importer = ExcelExportHelper.ReportConfigs(TableName).Options
 
             Dim lineId As Integer = CInt(InvoiceBodyGrid.CurrentRow.Cells("LineId").Value)
             amount = InvoiceBodyGrid.CurrentRow.Cells("Amount").Value
@@ -323,7 +323,7 @@ Partial Class InvoiceEditForm
 
             row.Delete()
 
-            sheet = ExcelExportHelper.ReportConfigs(TableName)._fW(0)
+            sheet = ExcelExportHelper.ReportConfigs(TableName).GetSlot(0)
             actu = sheet._jx(BoundRecord, CType(CType(InvoiceBodyGrid.DataSource, BindingSource).DataSource, DataView))
 
             ' Each step runs only if the one before it succeeded.
@@ -342,7 +342,7 @@ Partial Class InvoiceEditForm
             End If
 
         Catch ex As Exception
-            importer._N6()
+            importer.RejectChangesAndClear()
             AppModule.FormatErrorMessage(EntryKind, ex, "", False)
         Finally
             Cursor = Cursors.Default
@@ -371,7 +371,7 @@ Partial Class InvoiceEditForm
 
         If _ty() Then
             Try
-                Dim corb As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(TableName)._OQ
+                Dim corb As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(TableName).Options
 
                 Dim oRP As TypedDataRow = corb.LookupRecord(corb._3cA, -1)
 

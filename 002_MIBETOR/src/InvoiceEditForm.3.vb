@@ -23,7 +23,7 @@ Partial Friend Class InvoiceEditForm
 
             ' The same importer is used for the customer lookup, the new payment row and the final
             ' LoadRows.
-            importer = ExcelExportHelper.ReportConfigs(TableName)._OQ
+            importer = ExcelExportHelper.ReportConfigs(TableName).Options
             docNumber = CStr(BoundRecord(""))
             customerRecord = importer.LookupRecord(importer._c1, docNumber)
             If customerRecord Is Nothing Then Return
@@ -72,7 +72,7 @@ Partial Friend Class InvoiceEditForm
             paymentForm.BoundRecord.EndEdit()
             paymentForm.BoundRecord.Table.Rows.Add(paymentForm.BoundRecord)
 
-            saved = ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows()
+            saved = ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows()
 
         Catch ex As Exception
             AppModule.FormatErrorMessage(EntryKind, ex, "", False)
@@ -92,7 +92,7 @@ Partial Friend Class InvoiceEditForm
         If PaymentGrid.CurrentRow IsNot Nothing Then
             Try
                 Dim paymentId As Long = CLng(PaymentGrid.CurrentRow.Cells("").Value)
-                Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(TableName)._OQ
+                Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(TableName).Options
 
                 ' The id comes from the selected grid row. A row that no longer exists is
                 ' reported, and nothing is deleted.
@@ -127,7 +127,7 @@ Partial Friend Class InvoiceEditForm
             End If
 
             paymentId = CLng(PaymentGrid.CurrentRow.Cells("").Value)
-            record = ExcelExportHelper.ReportConfigs(TableName)._OQ.LookupRecord("", paymentId)
+            record = ExcelExportHelper.ReportConfigs(TableName).Options.LookupRecord("", paymentId)
             If record Is Nothing Then Return
 
             ' The comparison ignores case, so deposit payments are refused whatever the case of
@@ -165,13 +165,13 @@ Partial Friend Class InvoiceEditForm
             End If
 
             paymentId = CLng(PaymentGrid.CurrentRow.Cells("").Value)
-            record = ExcelExportHelper.ReportConfigs(TableName)._OQ.LookupRecord("", paymentId)
+            record = ExcelExportHelper.ReportConfigs(TableName).Options.LookupRecord("", paymentId)
             If record Is Nothing Then Return
 
             Try
                 ' The payment is marked with 1, then rows are reloaded and the view refreshed.
                 record("") = 1
-                ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows()
+                ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows()
                 ExcelExportHelper._lN(False)
                 Return
             Catch ex As Exception
@@ -196,7 +196,7 @@ Partial Friend Class InvoiceEditForm
         Select Case stage
             Case 1
                 Try
-                    Dim exporter As ComInteropHelpers = ExcelExportHelper.ReportConfigs(TableName)._fW(0)
+                    Dim exporter As ComInteropHelpers = ExcelExportHelper.ReportConfigs(TableName).GetSlot(0)
                     ' Only a visible form passes its body grid's view. The cast assumes the
                     ' DataSource is a BindingSource over a DataView; any other source throws, and
                     ' the error is reported below.
@@ -254,7 +254,7 @@ Partial Friend Class InvoiceEditForm
 
             Case 5
                 Try
-                    Dim printer As ComInteropHelpers = ExcelExportHelper.ReportConfigs(TableName)._fW(0)
+                    Dim printer As ComInteropHelpers = ExcelExportHelper.ReportConfigs(TableName).GetSlot(0)
                     If Not Me.Visible Then
                         isDone = printer._jx(BoundRecord, Nothing)
                     Else
@@ -283,7 +283,7 @@ Partial Friend Class InvoiceEditForm
                     BoundRecord.Delete()
                     ' The form closes only when the reload succeeds and the form is shown. If the
                     ' reload fails, the deleted row stays pending.
-                    If ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows() Then
+                    If ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows() Then
                         ExcelExportHelper._lN(False)
                         If Me.Visible Then
                             Close()
@@ -297,7 +297,7 @@ Partial Friend Class InvoiceEditForm
 
             Case 7
                 Try
-                    Dim saver As ComInteropHelpers = ExcelExportHelper.ReportConfigs(TableName)._fW(0)
+                    Dim saver As ComInteropHelpers = ExcelExportHelper.ReportConfigs(TableName).GetSlot(0)
                     If Not Me.Visible Then
                         isDone = saver._jx(BoundRecord, Nothing)
                     Else

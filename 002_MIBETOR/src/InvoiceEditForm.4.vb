@@ -18,7 +18,7 @@ Partial Class InvoiceEditForm
             Dim _Position As Integer = InvoiceBodyGrid.CurrentRow.Index
             Dim _FirstDisplayed As Integer = InvoiceBodyGrid.FirstDisplayedScrollingRowIndex
             Try
-                Dim _Importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(TableName).Importer
+                Dim _Importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(TableName).Options
                 Dim _Data As TypedDataRow = _Importer.LookupRecord(_Importer.KeyField, _AssetID)
                 If _Data Is Nothing Then
                     AppModule.ShowMessage("Transfer Not Found " & CStr(_AssetID), MsgBoxStyle.Exclamation, AppModule.DefaultCaption)

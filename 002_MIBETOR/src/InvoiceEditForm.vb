@@ -60,7 +60,7 @@ Partial Friend Class InvoiceEditForm
     Friend Sub New(recordId As Integer, configKey As String, row As TypedDataRow)
         ' The base constructor runs before InitializeComponent, so every control declared here is
         ' still Nothing while it runs.
-        MyBase.New(recordId, configKey, ExcelExportHelper.ReportConfigs(configKey)._OQ._q1, row)
+        MyBase.New(recordId, configKey, ExcelExportHelper.ReportConfigs(configKey).Options._q1, row)
         InitializeComponent()
     End Sub
 End Class

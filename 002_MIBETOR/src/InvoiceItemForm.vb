@@ -8,7 +8,7 @@ Partial Friend Class InvoiceItemForm
 #Region "Constructor"
     ''' <summary> Constructor. </summary>
     Friend Sub New(ByVal DesktopFunctionID As Integer, ByVal DesktopFunctionName As String, ByVal oInvoiceItem As TypedDataRow, ByVal oInvoiceItemForm As InvoiceEditForm)
-        MyBase.New(DesktopFunctionID, DesktopFunctionName, ExcelExportHelper.ReportConfigs(DesktopFunctionName).ColumnImporter.EntryKind, oInvoiceItem)
+        MyBase.New(DesktopFunctionID, DesktopFunctionName, ExcelExportHelper.ReportConfigs(DesktopFunctionName).Options.EntryKind, oInvoiceItem)
 
         Me.oInvoiceItemForm = oInvoiceItemForm
         InitializeComponent()
@@ -20,13 +20,13 @@ Partial Friend Class InvoiceItemForm
     ''' <summary> Saves the entry and refreshes the data for the given stage. </summary>
     Friend Overrides Function CanApplyStage(ByVal RowNum As Integer) As Boolean
 
-        Dim RowState = ExcelExportHelper.ReportConfigs(TableName).ColumnImporter
+        Dim RowState = ExcelExportHelper.ReportConfigs(TableName).Options
         ' Only stage -1 saves and refreshes; any other stage passes through with no action.
         Select Case RowNum
             Case -1
                 Try
                     If CanClose() Then
-                        ExcelExportHelper.RefreshData(True)
+                        ExcelExportHelper._lN(True)
                     End If
                 Catch ex As Exception
                     AppModule.FormatErrorMessage(EntryKind, ex, "", False)
@@ -44,7 +44,7 @@ Partial Friend Class InvoiceItemForm
         ' The product ID is read from the product name box and trimmed, so blank or
         ' whitespace-only input is rejected.
         Dim vProductID As String = Trim(ProductNameBox.Text)
-        With ExcelExportHelper.ReportConfigs(TableName).ColumnImporter
+        With ExcelExportHelper.ReportConfigs(TableName).Options
 
             Try
                 If vProductID = "" Then
@@ -65,7 +65,7 @@ Partial Friend Class InvoiceItemForm
 
                     ' The new product ID is already committed to the row here, so a False from
                     ' LoadRows does not undo it.
-                    If ExcelExportHelper.ReportConfigs(TableName).ColumnImporter.LoadRows() Then
+                    If ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows() Then
                         Return True
                     Else
                         Return False
@@ -88,8 +88,8 @@ Partial Friend Class InvoiceItemForm
     Private Sub CustomFrmClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         oInvoiceItemForm = Nothing
 
-        ' Unregister so the closed form is no longer reached through the form events.
-        ExcelExportHelper.ReportConfigs(TableName).FormEvents.Unregister("FormClosing", Me)
+        ' Saves the window's bounds for its next opening.
+        ExcelExportHelper.ReportConfigs(TableName).Config.SaveWindowBounds("FormClosing", Me)
     End Sub
 
 
@@ -102,13 +102,13 @@ Partial Friend Class InvoiceItemForm
         CloseButton.Location = New Point(MainTabs.Left + MainTabs.Width - CloseButton.Width, CInt((BottomPanel.Height - CloseButton.Height) / 2))
 
         Try
-            ' A failing load handler must not stop the window from opening.
-            ExcelExportHelper.ReportConfigs(TableName).FormEvents.Raise("FormLoad", Me)
+            ' A failing layout restore must not stop the window from opening.
+            ExcelExportHelper.ReportConfigs(TableName).Config.RestoreWindowBounds("FormLoad", Me)
         Catch ex As Exception
         End Try
 
         Try
-            With ExcelExportHelper.ReportConfigs(TableName).ColumnImporter
+            With ExcelExportHelper.ReportConfigs(TableName).Options
                 ProductNameBox.MaxLength = .GetMaxLength(.EntryKind, "ID")
             End With
             IsRecordValid()

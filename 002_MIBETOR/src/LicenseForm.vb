@@ -37,6 +37,28 @@ Friend Class LicenseForm
     End Sub
 
     '-----------------------------------------------------------------------------------
+    ' Purpose             : Shows the values the form was opened with. With a valid key the key
+    '                       entry fields stay hidden until 'Change License Key' is clicked.
+    '-----------------------------------------------------------------------------------
+    Private Sub Form_Load(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+
+        Me.AppNameLabel.Text = origAppName
+        Me.AppVersionLabel.Text = origAppVersion
+        Me.UserNameLabel.Text = origNotes
+        Me.LicenseKeyTextBox.Text = origCurrentLicenseKey
+        Me.ChangeLicenseKeyButton.Enabled = flg_AutoKeyComplete
+
+        If flg_DataComplete Then
+            Me.Height = v_KeyEntered
+            Me.LicenseGroupBox.Visible = False
+        Else
+            Me.Height = v_OriginalHeight
+            Me.LicenseGroupBox.Visible = True
+        End If
+
+    End Sub
+
+    '-----------------------------------------------------------------------------------
     ' Purpose             : Shows or hides the fields for the entry of a new license key.
     '-----------------------------------------------------------------------------------
     Private Sub ChangeLicenseKeyButton_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles ChangeLicenseKeyButton.Click

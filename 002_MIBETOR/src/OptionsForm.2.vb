@@ -25,7 +25,7 @@ Partial Friend Class OptionsForm
     Friend WithEvents ApplyCurrencyFormatCheckBox As System.Windows.Forms.CheckBox
     Friend WithEvents CompactDatabaseButton As System.Windows.Forms.Button
 
-    Private Sub SaveSettings(sender As Object, e As EventArgs)
+    Private Sub SaveSettings(sender As Object, e As EventArgs) Handles MiscApplyButton.Click
         Try
             Dim settings As ColumnMetadataImporter = _settings
             ' Column indices are narrowed to Short for the indexer, so an index above 32767 (say
@@ -39,13 +39,13 @@ Partial Friend Class OptionsForm
             ' Runs only after all five defaults are set, and before the helper reloads settings.
             settings.LoadRows()
 
-            ExcelExportHelper.ReloadSettings(False)
+            ExcelExportHelper._lN(False)
         Catch ex As Exception
             AppModule.FormatErrorMessage(_formId, New Exception("Click(cmdSave)" & vbNewLine & ex.Message), "", False)
         End Try
     End Sub
 
-    Private Sub LaunchEditor(sender As Object, e As EventArgs)
+    Private Sub LaunchEditor(sender As Object, e As EventArgs) Handles EditPaymentTypeButton.Click, MiscEditShipOptionButton.Click, MiscEditCustomerCategoryButton.Click, MiscEditProductCategoryButton.Click, MiscEditSalesRepButton.Click
         Dim columnIndex As Integer
         Dim tableName As String
         ' A sender that is not a Button throws here, outside the Try.
@@ -82,11 +82,11 @@ Partial Friend Class OptionsForm
     Private Sub OpenCompactDialog(sender As Object, e As EventArgs) Handles CompactDatabaseButton.Click
         Dim templateFile = ""
         ' When no importer exists, the compact form gets an empty path.
-        If ExcelExportHelper.ReportConfigs(_connectionKey).ColumnImporter IsNot Nothing Then templateFile = ExcelExportHelper.ReportConfigs(_connectionKey).ColumnImporter.FilePath
+        If ExcelExportHelper.ReportConfigs(_connectionKey).Options IsNot Nothing Then templateFile = ExcelExportHelper.ReportConfigs(_connectionKey).Options.FilePath
         Call New CompactDatabaseForm(_connectionKey, templateFile).ShowDialog()
     End Sub
 
-    Private Sub BackUpDatabase(sender As Object, e As EventArgs)
+    Private Sub BackUpDatabase(sender As Object, e As EventArgs) Handles DbAccessCreateButton.Click
         Dim filePath As String
         Dim fileBytes As Byte()
         Dim connection As OleDbConnection
@@ -119,7 +119,7 @@ Partial Friend Class OptionsForm
         ' Column settings are copied only when the current configuration has an importer with a
         ' connection. Otherwise the new file keeps the template's defaults but is still offered
         ' for opening.
-        If ExcelExportHelper.ReportConfigs(_connectionKey).ColumnImporter IsNot Nothing AndAlso ExcelExportHelper.ReportConfigs(_connectionKey).ColumnImporter.Connection IsNot Nothing Then
+        If ExcelExportHelper.ReportConfigs(_connectionKey).Options IsNot Nothing AndAlso ExcelExportHelper.ReportConfigs(_connectionKey).Options.Connection IsNot Nothing Then
             Dim builder As New OleDbConnectionStringBuilder()
             Try
                 ' The provider depends on process bitness (IntPtr.Size is 4 only in a 32-bit
@@ -134,7 +134,7 @@ Partial Friend Class OptionsForm
                 connection = New OleDbConnection()
                 connection.ConnectionString = builder.ConnectionString
                 connection.Open()
-                ApplyColumnMap(connection, AppConstants.StorageMode.Database, ExcelExportHelper.ReportConfigs(_connectionKey).ColumnImporter)
+                ApplyColumnMap(connection, AppConstants.StorageMode._mCA, ExcelExportHelper.ReportConfigs(_connectionKey).Options)
                 connection.Close()
             Catch ex As Exception
                 AppModule.FormatErrorMessage(_formId, ex, "", False)
@@ -144,7 +144,7 @@ Partial Friend Class OptionsForm
         ' This is reached even when copying column settings failed above.
         If AppModule.ShowMessage("Email template copied. Would you like to open the file to preview the template?", MsgBoxStyle.YesNo, AppModule.DefaultCaption) = MsgBoxResult.Yes Then
             Try
-                ExcelExportHelper.ReportConfigs(_connectionKey).ConfigureStorage(AppConstants.StorageMode.Database, filePath, "", "", "", "", False, True)
+                ExcelExportHelper.ReportConfigs(_connectionKey).ConfigureStorage(AppConstants.StorageMode._mCA, filePath, "", "", "", "", False, True)
                 Me.Close()
                 ExcelExportHelper.CloseOpenWindows(_formId, _connectionKey, True)
             Catch ex As Exception
@@ -153,16 +153,16 @@ Partial Friend Class OptionsForm
         End If
     End Sub
 
-    Private Sub CompactDatabase(sender As Object, e As EventArgs)
+    Private Sub CompactDatabase(sender As Object, e As EventArgs) Handles DbAccessOpenButton.Click
         ' An empty path means the user chose nothing, so storage is left unchanged.
         Dim filePath As String = GetFilePathFromUser()
         If filePath = "" Then Exit Sub
 
         Try
-            ExcelExportHelper.ReportConfigs(_connectionKey).ConfigureStorage(AppConstants.StorageMode.Database, filePath, "", "", "", "", False, True)
+            ExcelExportHelper.ReportConfigs(_connectionKey).ConfigureStorage(AppConstants.StorageMode._mCA, filePath, "", "", "", "", False, True)
             ' The workbook is saved only on Yes. Storage has already been switched either way.
             If AppModule.ShowMessage("" & My.Computer.FileSystem.GetName(_connectionKey) & "", MsgBoxStyle.YesNo, AppModule.DefaultCaption) = MsgBoxResult.Yes Then
-                ExcelExportHelper.ReportConfigs(_connectionKey).Workbook.Save()
+                ExcelExportHelper.ReportConfigs(_connectionKey).Book.Save()
             End If
             ' The form closes even when the workbook was not saved.
             Me.Close()
@@ -171,5 +171,16 @@ Partial Friend Class OptionsForm
             AppModule.FormatErrorMessage(_formId, ex, "", False)
         End Try
     End Sub
+
+    ''' <summary>
+    ''' Asks for an existing database file. Returns "" when the dialog is cancelled.
+    ''' </summary>
+    Private Function GetFilePathFromUser() As String
+        Dim filepicker As New System.Windows.Forms.OpenFileDialog()
+
+        filepicker.CheckFileExists = True
+        If filepicker.ShowDialog() <> Windows.Forms.DialogResult.OK Then Return ""
+        Return filepicker.FileName
+    End Function
 
 End Class

@@ -10,7 +10,7 @@ Partial Friend Class OptionsForm
     ''' Every numeric box except the purchase-order value is checked before anything else, so a bad
     ''' entry stops the method before any record is changed.
     ''' </summary>
-    Private Sub ApplyIdFormats(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ApplyIdFormats(ByVal sender As Object, ByVal e As System.EventArgs) Handles IdApplyButton.Click
         Dim maxLength As Short
         Dim msg As String, suffix As String
 
@@ -94,13 +94,13 @@ Partial Friend Class OptionsForm
                 .RowCount = CInt(IdDigitsBox.Text)
                 .LoadRows()
             End With
-            ExcelExportHelper.RefreshData(False)
+            ExcelExportHelper._lN(False)
         Catch ex As Exception
             AppModule.FormatErrorMessage(_formId, ex, "", False)
         End Try
     End Sub
 
-    Private Sub RefreshDatabaseList(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub RefreshDatabaseList(ByVal sender As Object, ByVal e As System.EventArgs) Handles DbServerNamesComboBox.SelectedIndexChanged
         Dim serverName As String
         Dim connection As OleDbConnection
         Dim builder As OleDbConnectionStringBuilder
@@ -195,7 +195,7 @@ Partial Friend Class OptionsForm
             Try
                 ' An import failure returns False at once, and the Finally block still releases
                 ' the command and the connection.
-                Ok = ImportRows(AppConstants.StorageMode.Database, connection)
+                Ok = ImportRows(AppConstants.StorageMode._MF, connection)
             Catch insEx As Exception
                 AppModule.FormatErrorMessage(_formId, insEx, "", False)
                 Return False
@@ -258,7 +258,7 @@ Partial Friend Class OptionsForm
         End Try
     End Sub
 
-    Private Sub SaveDatabaseSettings(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub SaveDatabaseSettings(ByVal sender As Object, ByVal e As System.EventArgs) Handles DbSqlConnectButton.Click
         Dim builder As OleDbConnectionStringBuilder
         Dim connection As OleDbConnection
         Dim result As Boolean
@@ -333,7 +333,7 @@ Partial Friend Class OptionsForm
         ' The column map is applied for a new database, or when the check of an existing one set
         ' found.
         If DbServerCreateNewDatabaseCheck.Checked OrElse found Then
-            ApplyColumnMap(connection, AppConstants.StorageMode.Database, ExcelExportHelper.ReportConfigs(_connectionKey).ColumnImporter)
+            ApplyColumnMap(connection, AppConstants.StorageMode._MF, ExcelExportHelper.ReportConfigs(_connectionKey).Options)
         End If
 
         connection.Close()
@@ -342,7 +342,7 @@ Partial Friend Class OptionsForm
         ' before the other open windows are closed.
         If result Then
             Try
-                ExcelExportHelper.ReportConfigs(_connectionKey).SaveConnection(AppConstants.StorageMode.Database, Trim(DbDatabaseNameComboBox.Text), Trim(DbServerNamesComboBox.Text), CStr(DbServerAuthenticationCombo.SelectedIndex), ServerLoginNameBox.Text, ServerLoginPasswordBox.Text, RememberServerLoginCheckBox.Checked, True)
+                ExcelExportHelper.ReportConfigs(_connectionKey).ConfigureStorage(AppConstants.StorageMode._MF, Trim(DbDatabaseNameComboBox.Text), Trim(DbServerNamesComboBox.Text), CStr(DbServerAuthenticationCombo.SelectedIndex), ServerLoginNameBox.Text, ServerLoginPasswordBox.Text, RememberServerLoginCheckBox.Checked, True)
                 AppModule.ShowMessage(AppModule.DefaultCaption & "", MsgBoxStyle.Information, AppModule.DefaultCaption)
                 Close()
                 ExcelExportHelper.CloseOpenWindows(_formId, _connectionKey, True)
@@ -351,5 +351,19 @@ Partial Friend Class OptionsForm
             End Try
         End If
     End Sub
+
+    ''' <summary>
+    ''' False, with a message and the focus on the box, when its text is not a number. An empty box
+    ''' passes only when allowEmpty is True.
+    ''' </summary>
+    Private Function ValidateNumericBox(ByVal textBox As TextBox, ByVal fieldName As String, ByVal allowEmpty As Boolean) As Boolean
+        If allowEmpty AndAlso Trim(textBox.Text) = "" Then Return True
+        If Not IsNumeric(Trim(textBox.Text)) Then
+            AppModule.ShowMessage("" & fieldName & "", MsgBoxStyle.Exclamation, AppModule.DefaultCaption)
+            textBox.Focus()
+            Return False
+        End If
+        Return True
+    End Function
 
 End Class

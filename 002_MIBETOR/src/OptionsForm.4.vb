@@ -402,15 +402,15 @@ Partial Friend Class OptionsForm
     End Function
 
     Private Sub HandleRefresh(ByVal sender As Object,
-                              ByVal e As EventArgs)
+                              ByVal e As EventArgs) Handles DbSqlRefreshButton.Click
 
         ' Both arguments are passed as Nothing, so the called handler must not depend on them.
-        _Hw(Nothing, Nothing)
+        LoadServerNames(Nothing, Nothing)
 
     End Sub
 
     Private Sub ToggleControls(ByVal sender As Object,
-                               ByVal e As EventArgs)
+                               ByVal e As EventArgs) Handles DbServerAuthenticationCombo.SelectedIndexChanged
 
         ' Only index 1 enables the login name, password and remember-login controls.
         Dim enabled As Boolean = DbServerAuthenticationCombo.SelectedIndex = 1
@@ -555,11 +555,11 @@ Partial Friend Class OptionsForm
     End Sub
 
     Private Sub OpenDetails(ByVal sender As Object,
-                            ByVal e As EventArgs)
+                            ByVal e As EventArgs) Handles ArchiveDataButton.Click
 
         Dim archive As ArchiveForm = New ArchiveForm
 
-        archive._sC(_formId, _connectionKey)
+        archive.SetReport(_formId, _connectionKey)
 
         archive.ShowDialog()
 
@@ -577,7 +577,7 @@ Partial Friend Class OptionsForm
     End Sub
 
     Private Sub SyncFlagBox(ByVal sender As Object,
-                            ByVal e As EventArgs)
+                            ByVal e As EventArgs) Handles PrintAutoPrintCheck.CheckedChanged
 
         ' The new-invoices option can be set only while auto-print is checked.
         PrintAutoPrintNewInvoicesCheck.Enabled = PrintAutoPrintCheck.CheckState = CheckState.Checked
@@ -585,7 +585,7 @@ Partial Friend Class OptionsForm
     End Sub
 
     Private Sub SyncOptionState(ByVal sender As Object,
-                                ByVal e As EventArgs)
+                                ByVal e As EventArgs) Handles PrintShowDialogCheck.CheckedChanged
 
         ' Copies cannot be entered while the print dialog is shown.
         If PrintShowDialogCheck.CheckState = CheckState.Checked Then
@@ -601,7 +601,7 @@ Partial Friend Class OptionsForm
     End Sub
 
     Private Sub SaveSettings2(ByVal sender As Object,
-                              ByVal e As EventArgs)
+                              ByVal e As EventArgs) Handles PrintApplyButton.Click
 
         Try
 

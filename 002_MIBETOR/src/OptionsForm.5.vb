@@ -6,7 +6,7 @@ Partial Class OptionsForm
     Inherits MainForm2
 
     'サブ識別名称 タブページ制御項目配置と項目初期処理
-    Private Sub ApplyLoadedSettings(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ApplyLoadedSettings(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Me.Load
 
         Dim storageType As Integer
         Dim taxType As Short
@@ -324,7 +324,118 @@ Partial Class OptionsForm
         Return result
     End Function
 
-    Private Overloads Sub OnClosed(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    ''' <summary>
+    ''' Saves the Template page where ApplyLoadedSettings reads it: workbook settings through
+    ''' SaveValue (check states as their numbers), application settings through ActiveConfig. The
+    ''' currency format box is left out: the value it is loaded against is not shown in the code.
+    ''' </summary>
+    Private Sub ApplyTemplateSettings(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles TemplateApplyButton.Click
+        Try
+            With ExcelExportHelper.ReportConfigs(_connectionKey)
+                If ClosingDiscardRadio.Checked Then
+                    .SaveValue(AppConstants.SettingKey2.ClosingAction, "0")
+                ElseIf ClosingSaveRadio.Checked Then
+                    .SaveValue(AppConstants.SettingKey2.ClosingAction, "1")
+                Else
+                    .SaveValue(AppConstants.SettingKey2.ClosingAction, "2")
+                End If
+
+                If ProtectionAutoRadio.Checked Then
+                    AppModule.ActiveConfig(AppConstants.SettingKey.WorkbookProtection) = AppConstants.CheckKeys._DaA
+                ElseIf ProtectionIgnoreRadio.Checked Then
+                    AppModule.ActiveConfig(AppConstants.SettingKey.WorkbookProtection) = AppConstants.CheckKeys._SQ
+                Else
+                    AppModule.ActiveConfig(AppConstants.SettingKey.WorkbookProtection) = AppConstants.CheckKeys._VN
+                End If
+
+                .SaveValue(AppConstants.SettingKey2.TemplatePassword, TemplatePasswordBox.Text)
+                .SaveValue(AppConstants.SettingKey2.PromptPayment, CStr(CInt(PromptPaymentCheck.CheckState)))
+                .SaveValue(AppConstants.SettingKey2.ClearWorksheet, CStr(CInt(ClearWorksheetCheck.CheckState)))
+                .SaveValue(AppConstants.SettingKey2._9y, CStr(CInt(AllowIncompleteLineCheck.CheckState)))
+                .SaveValue(AppConstants.SettingKey2.AllowZeroLineTotal, CStr(CInt(AllowZeroLineTotalCheck.CheckState)))
+                If ZipInSeparateCellCheck.Enabled Then
+                    AppModule.ActiveConfig(AppConstants.SettingKey.ZipInSeparateCell) = ZipInSeparateCellCheck.Checked
+                End If
+                AppModule.ActiveConfig(AppConstants.SettingKey.UpdateCustomer) = UpdateCustomerCheck.Checked
+                .SaveValue(AppConstants.SettingKey2.DisallowNegativeStock, IIf(DisallowNegativeStockCheck.Checked, "1", "0"))
+                AppModule.ActiveConfig(AppConstants.SettingKey.DefaultQuantity) = DefaultQuantityCheckBox.Checked
+                .SaveValue(AppConstants.SettingKey2.IncludeTimeWithDate, IIf(IncludeTimeWithDateCheckBox.Checked, "1", "0"))
+            End With
+            ExcelExportHelper._lN(False)
+        Catch ex As Exception
+            AppModule.FormatErrorMessage(_formId, ex, "", False)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Saves the in-cell lookup choices where ApplyLoadedSettings reads them.
+    ''' </summary>
+    Private Sub ApplyCellLookup(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CellLookupApplyButton.Click
+        Try
+            AppModule.ActiveConfig(AppConstants.SettingKey.LookupInvoiceId) = CellLookupInvoiceIdCheck.Checked
+            AppModule.ActiveConfig(AppConstants.SettingKey.LookupCustomerId) = CellLookupCustomerIdCheck.Checked
+            AppModule.ActiveConfig(AppConstants.SettingKey.LookupProductId) = CellLookupProductIdCheck.Checked
+            ExcelExportHelper._lN(False)
+        Catch ex As Exception
+            AppModule.FormatErrorMessage(_formId, ex, "", False)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Fills the five default combos of the Misc page with the entries of their lists and shows the
+    ''' stored default of each.
+    ''' </summary>
+    Private Sub _j1()
+        FillDefaultCombo(DefaultPaymentTypeCombo, _settings.PaymentTypeColumn)
+        FillDefaultCombo(DefaultShipOptionCombo, _settings.ShipOptionColumn)
+        FillDefaultCombo(DefaultCustomerCategoryCombo, _settings.CustomerCategoryColumn)
+        FillDefaultCombo(DefaultProductCategoryCombo, _settings.ProductCategoryColumn)
+        FillDefaultCombo(DefaultSalesRepCombo, _settings.SalesRepColumn)
+    End Sub
+
+    Private Sub FillDefaultCombo(ByVal combo As ComboBox, ByVal tableIndex As Integer)
+        combo.Items.Clear()
+        For Each entry As DataRowView In _settings.QueryView(tableIndex, "", "", True, False)
+            combo.Items.Add(entry(0).ToString())
+        Next
+        combo.Text = _settings(CShort(tableIndex))
+    End Sub
+
+    ''' <summary>
+    ''' Fills the ID rules of the Database page (prefix and next value of each numbered record, and the
+    ''' digit count) and the names of the database in use.
+    ''' </summary>
+    Private Sub _ps()
+        ShowIdFormat(_settings.CustomerColumn, IdFormatCustomerBox, IdValueCustomerBox)
+        ShowIdFormat(_settings.ProductColumn, IdFormatProductBox, IdValueProductBox)
+        ShowIdFormat(_settings.InvoiceColumn, IdFormatInvoiceBox, IdValueInvoiceBox)
+        ShowIdFormat(_settings.QuoteColumn, IdFormatQuoteBox, IdValueQuoteBox)
+        ShowIdFormat(_settings.PurchaseOrderColumn, IdFormatPurchaseOrderBox, IdValuePurchaseOrderBox)
+        IdDigitsBox.Text = CStr(_settings.RowCount)
+
+        If _settings.Mode = AppConstants.StorageMode._mCA Then
+            DatabaseAccessBox.Text = _settings.FilePath
+            DatabaseConnectionTabs.SelectedTab = DbAccessTabPage
+            ActiveDatabaseNameBox.Text = _settings.FilePath
+            ActiveServerNameBox.Text = ""
+        Else
+            ActiveServerNameBox.Text = _settings.Title
+            DatabaseAccessBox.Text = ""
+            DatabaseConnectionTabs.SelectedTab = DbSqlServerTabPage
+            ActiveDatabaseNameBox.Text = _settings.FilePath
+        End If
+    End Sub
+
+    Private Sub ShowIdFormat(ByVal index As Integer, ByVal formatBox As TextBox, ByVal valueBox As TextBox)
+        Dim value As Integer
+        Dim text As String = ""
+
+        _settings.TryGetRecord(index, value, text)
+        formatBox.Text = text
+        valueBox.Text = CStr(value)
+    End Sub
+
+    Private Overloads Sub OnClosed(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CloseButton.Click
 
         Me.Close()
 

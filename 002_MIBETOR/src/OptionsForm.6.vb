@@ -10,12 +10,12 @@ Partial Friend Class OptionsForm
 
 
     'Nastavenia
-    Private Sub ShowPanels(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ShowPanels(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SendEmailRadio.CheckedChanged, ExtractOnlyRadio.CheckedChanged
         ExtractOnlyOptionsGroup.Visible = ExtractOnlyRadio.Checked
         SendEmailOptionsGroup.Visible = SendEmailRadio.Checked
     End Sub
 
-    Private Sub CopyRowValues(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CopyRowValues(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EmailPresetComboBox.SelectedIndexChanged
         ' And evaluates both sides, so UBound throws if _pageEntries is Nothing. The array must be
         ' assigned before the combo box raises this event. A SelectedIndex of -1 (nothing
         ' selected) skips the copy.
@@ -27,7 +27,7 @@ Partial Friend Class OptionsForm
     End Sub
 
 
-    Private Sub RunWithErrorLogging(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RunWithErrorLogging(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles HelpButton.Click
         Try
             If MainTabControl.SelectedTab Is TemplateTab Then
                 ExcelExportHelper.ReportError(_formId, "")
@@ -61,7 +61,7 @@ Partial Friend Class OptionsForm
         Return True
     End Function
 
-    Private Async Sub OnClickAsync(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Async Sub OnClickAsync(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SendTestEmailButton.Click
         _Ur()
     End Sub
 
@@ -70,7 +70,7 @@ Partial Friend Class OptionsForm
     End Sub
 
 
-    Private Sub EnsureDefaultEntry(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EnsureDefaultEntry(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ShowInvoiceRibbonCheck.CheckedChanged
         ' Writes the setting only while _initialized is False.
         If Not _initialized Then
             AppModule.ActiveConfig(37) = ShowInvoiceRibbonCheck.Checked
@@ -83,7 +83,7 @@ Partial Friend Class OptionsForm
     End Sub
 
 
-    Private Sub FillResourceValues(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FillResourceValues(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EmailApplyButton.Click
         Dim matchers As CaseInsensitiveMatchers
         ' The port is checked before anything is written, so a non-numeric port leaves every
         ' setting unchanged.
@@ -108,13 +108,13 @@ Partial Friend Class OptionsForm
         AppModule.ActiveConfig(23) = RequestReceiptCheckBox.Checked
         matchers = ExcelExportHelper.ReportConfigs(_connectionKey)
         ' CheckState is stored as its number: Unchecked 0, Checked 1, Indeterminate 2.
-        matchers._2R(10, CStr(CInt(RemoveInvoiceRowColCheckBox.CheckState)))
-        matchers._2R(11, CStr(CInt(ExtractProtectCheckBox.CheckState)))
-        matchers._2R(39, ExtractProtectPasswordBox.Text)
+        matchers.SaveValue(10, CStr(CInt(RemoveInvoiceRowColCheckBox.CheckState)))
+        matchers.SaveValue(11, CStr(CInt(ExtractProtectCheckBox.CheckState)))
+        matchers.SaveValue(39, ExtractProtectPasswordBox.Text)
         ExcelExportHelper._lN(True)
     End Sub
 
-    Private Sub ConfirmAndApply(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub ConfirmAndApply(ByVal sender As Object, ByVal e As System.EventArgs) Handles RecalculateDataButton.Click
         If AppModule.ShowMessage("", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, AppModule.DefaultCaption) <> MsgBoxResult.No Then
             Try
                 ExcelExportHelper.ReportConfigs(_connectionKey).GetSlot(0)._Hf(Nothing, True, False)
@@ -124,7 +124,7 @@ Partial Friend Class OptionsForm
         End If
     End Sub
 
-    Private Sub ImportFilesFromFolder(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ImportFilesFromFolder(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ResetFormPropertiesButton.Click
         Dim xxx As String
         ' Only .txt files directly in this folder are removed; subfolders are left alone. If one
         ' delete throws, the remaining files stay and neither the check nor the message runs.
@@ -140,7 +140,7 @@ Partial Friend Class OptionsForm
     ''' the length left by the steps before it. Reordering or removing a check changes what the
     ''' later steps keep.
     ''' </summary>
-    Private Sub BuildDisplayText(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub BuildDisplayText(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OnSheetPickerApplyButton.Click
         Dim RecordID As String = "Seriové číslo"
         If Not OnSheetPickerBillingTargetCheck.Checked Then
             RecordID = "" & Strings.Right(RecordID, 2)
@@ -171,4 +171,23 @@ Partial Friend Class OptionsForm
         AppModule.ActiveConfig(38) = RecordID
         ExcelExportHelper._lN(False)
     End Sub
+
+    ''' <summary>
+    ''' Sends a test e-mail to the From address with the server settings as they stand in the boxes,
+    ''' before they are applied.
+    ''' </summary>
+    Private Sub _Ur()
+        Try
+            System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
+            Dim mailer As New MailSender(EmailFromBox.Text, EmailSmtpServerBox.Text, CInt(Trim(EmailPortBox.Text)), EmailUserNameBox.Text,
+                                         EmailPasswordBox.Text, EmailSslCheckBox.Checked, AppModule.RetryLabel, "")
+            mailer.Send("", New Dictionary(Of String, String), EmailFromBox.Text, EmailBccBox.Text, Nothing, "", RequestReceiptCheckBox.Checked)
+            AppModule.ShowMessage(EmailFromBox.Text, MsgBoxStyle.Information, AppModule.DefaultCaption)
+        Catch ex As Exception
+            AppModule.FormatErrorMessage(_formId, ex, "", False)
+        Finally
+            System.Windows.Forms.Cursor.Current = Cursors.Default
+        End Try
+    End Sub
+
 End Class

@@ -4,7 +4,7 @@ Partial Friend Class OptionsForm
     ''' <summary>
     ''' Nothing awaits an Async Sub, so its failures must be caught here.
     ''' </summary>
-    Private Async Sub TemplateButton_Click(sender As Object, e As EventArgs)
+    Private Async Sub TemplateButton_Click(sender As Object, e As EventArgs) Handles InvoiceTemplateButton.Click, QuoteTemplateButton.Click, PurchaseOrderTemplateButton.Click, AgingReportTemplateButton.Click, StatementTemplateButton.Click
 
         Dim fileName As String
         Dim content As String

@@ -7,7 +7,7 @@ Partial Class OptionsForm
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)
         Try
             If disposing AndAlso _components IsNot Nothing Then
-                DisposeObject(_components)
+                _components.Dispose()
             End If
         Finally
             MyBase.Dispose(disposing)

@@ -6,7 +6,7 @@ Partial Friend Class PaymentForm
     Dim _balanceDue As Decimal
     Dim _currencyName As String
     Friend Sub New(ByVal kind As Integer, ByVal reportName As String, ByVal record As TypedDataRow)
-        MyBase.New(kind, reportName, ExcelExportHelper.ReportConfigs(reportName)._OQ._3cA, record)
+        MyBase.New(kind, reportName, ExcelExportHelper.ReportConfigs(reportName).Options._3cA, record)
         Call InitializeComponent()
     End Sub
 
@@ -34,7 +34,7 @@ Partial Friend Class PaymentForm
 
                         BoundRecord("InUse") = 1
 
-                        If ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows() Then
+                        If ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows() Then
                             ExcelExportHelper._lN(False)
                             Call IsRecordValid()
                         End If
@@ -47,7 +47,7 @@ Partial Friend Class PaymentForm
                 Try
                     If Not IsAttached Then
                         BoundRecord.Delete()
-                        If ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows() Then
+                        If ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows() Then
                             Me.Close()
                         Else
                             AppModule.ShowMessage("The payment could not be deleted.", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, AppModule.DefaultCaption)
@@ -81,7 +81,7 @@ Partial Friend Class PaymentForm
                 ' not yet accepted. Only that change is passed on, and the amount checks below are
                 ' skipped.
                 If BoundRecord("InUse") = 1 And BoundRecord("InUse", DataRowVersion.Original) = 0 Then
-                    If ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows() Then
+                    If ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows() Then
                         Call IsRecordValid()
                         result = True
                     Else
@@ -90,7 +90,7 @@ Partial Friend Class PaymentForm
                     GoTo Done
                 ElseIf BoundRecord("InUse", DataRowVersion.Current) = 1 Then
                     BoundRecord("Notes") = NotesTextBox.Text
-                    If ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows() Then
+                    If ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows() Then
                         ExcelExportHelper._lN(False)
                         result = True
                     Else
@@ -200,7 +200,7 @@ Partial Friend Class PaymentForm
                 End If
             End With
 
-            If ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows() Then
+            If ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows() Then
                 Call IsRecordValid()
                 result = True
                 GoTo Done
@@ -230,7 +230,7 @@ Done:
         Dim importer As ColumnMetadataImporter
 
         Try
-            importer = ExcelExportHelper.ReportConfigs(TableName)._OQ
+            importer = ExcelExportHelper.ReportConfigs(TableName).Options
             PaymentTermComboBox.MaxLength = importer._4aA(importer._3cA, "SALE_INVOICES")
 
             CheckNumberTextBox.MaxLength = importer._4aA(importer._3cA, "IName")
@@ -242,7 +242,7 @@ Done:
             SaveButton.Height = CloseButton.Height
 
             With PaymentTermComboBox
-                .DataSource = ExcelExportHelper.ReportConfigs(TableName)._OQ.QueryView(ExcelExportHelper.ReportConfigs(TableName)._OQ._vL, "", "", True, True)
+                .DataSource = ExcelExportHelper.ReportConfigs(TableName).Options.QueryView(ExcelExportHelper.ReportConfigs(TableName).Options._vL, "", "", True, True)
                 .DisplayMember = "_WH"
                 .ValueMember = "_WH"
 

@@ -22,7 +22,7 @@ Friend Class ProductEditForm
         ' ------------------------------------------------------------------
 
         ' Call the base class form constructor
-        MyBase.New(formId, formName, ExcelExportHelper.ReportConfigs(formName)._OQ._us, record)
+        MyBase.New(formId, formName, ExcelExportHelper.ReportConfigs(formName).Options._us, record)
 
         ' This call is required by the Windows Form Designer.
         InitializeComponent()
@@ -31,7 +31,7 @@ Friend Class ProductEditForm
 
     Private Sub ProductEditForm_FormClosing(sender As Object, e As FormClosingEventArgs) Handles MyBase.FormClosing
 
-        ExcelExportHelper.ReportConfigs(TableName)._V3._ZbA("Product", Me)
+        ExcelExportHelper.ReportConfigs(TableName).Config.SaveWindowBounds("Product", Me)
 
     End Sub
 
@@ -47,11 +47,11 @@ Friend Class ProductEditForm
 
         isStageSaving = False
 
-        config = ExcelExportHelper.ReportConfigs(TableName)._OQ
+        config = ExcelExportHelper.ReportConfigs(TableName).Options
 
         ' Any error here is ignored so the rest of the form still loads.
         Try
-            ExcelExportHelper.ReportConfigs(TableName)._V3._yeA("", Me)
+            ExcelExportHelper.ReportConfigs(TableName).Config.RestoreWindowBounds("", Me)
         Catch ex As Exception
         End Try
 
@@ -102,7 +102,7 @@ Friend Class ProductEditForm
         Dim countText As String
         Dim wasOpen As Boolean
         Dim connection As OleDbConnection
-        Dim config As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(TableName)._OQ
+        Dim config As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(TableName).Options
 
         Select Case stage
 
@@ -118,7 +118,7 @@ Friend Class ProductEditForm
                             BoundRecord.Delete()
                             ' The rows are reloaded so the list no longer shows the deleted
                             ' product.
-                            ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows()
+                            ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows()
                             ' A delete can run while the form is hidden, so Close is called only
                             ' when it is shown.
                             If Visible Then
@@ -187,7 +187,7 @@ Friend Class ProductEditForm
                         Return result
                     End If
 
-                    connection = ExcelExportHelper.ReportConfigs(TableName)._OQ.Connection
+                    connection = ExcelExportHelper.ReportConfigs(TableName).Options.Connection
                     ' State is a flag set, so only the Open bit is tested. A connection that was
                     ' already open is marked so the Finally block leaves it open for its owner.
                     If (connection.State And ConnectionState.Open) <> ConnectionState.Open Then
@@ -208,7 +208,7 @@ Friend Class ProductEditForm
                     countText = CStr(New OleDbCommand(sql, connection).ExecuteNonQuery())
 
                     AppModule.ShowMessage("" & countText, MsgBoxStyle.Information, AppModule.DefaultCaption)
-                    With ExcelExportHelper.ReportConfigs(TableName)._OQ
+                    With ExcelExportHelper.ReportConfigs(TableName).Options
                         ._BBA(._IS)
                     End With
 
@@ -295,7 +295,7 @@ Friend Class ProductEditForm
             ElseIf bSO And sProductID = "" Then
                 ' CShort overflows once RowIndex passes 32767, and the Catch below reports that as
                 ' an error.
-                If Not ExcelExportHelper.ReportConfigs(TableName)._OQ.AppendEntry(CShort(RowIndex), sProductID) Then
+                If Not ExcelExportHelper.ReportConfigs(TableName).Options.AppendEntry(CShort(RowIndex), sProductID) Then
                     AppModule.ShowMessage("", MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, AppModule.DefaultCaption)
                     bS = False
                     Exit Function
@@ -343,7 +343,7 @@ Friend Class ProductEditForm
 
             ' The method returns True only if the reload succeeds. Otherwise the row has been
             ' edited, and perhaps added, but False is returned.
-            If ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows() Then
+            If ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows() Then
                 If bSO Then
                     If Not isStageSaving Then
                         IsRecordValid()

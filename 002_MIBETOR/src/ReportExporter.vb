@@ -50,7 +50,7 @@ Module ReportExporter
             種別名 = "報告"
             本文ファイル = CStr(ExcelExportHelper.ErrorLabel)
             既定本文 = Resources2.TextResource03
-        ElseIf 種別 = 0 AndAlso StrComp(行.Table.TableName, "明細B", CompareMethod.Text) <> 0 Then
+        ElseIf 種別 = 0 AndAlso StrComp(行.Table.TableName, "明細B", CompareMethod.Text) = 0 Then
             'ファイル名用
             ファイル名 = CStr(行("登録名"))
             番号 = CDec(行("番号"))
@@ -84,7 +84,7 @@ Module ReportExporter
                 '処理中の表示
                 AppModule.InvokeOnMainForm("【" & 種別名 & "】画像生成・・・")
 
-                出力先 = 一時フォルダ & ファイル名 & ".pdf"
+                出力先 = 一時フォルダ & ファイル名 & ".png"
                 CaptureSheetImage(値, t, 出力先)
                 ' The workbook holding t is closed unsaved after export, so t cannot be used
                 ' afterwards.
@@ -176,9 +176,9 @@ Module ReportExporter
         AppModule.InvokeOnMainForm(CStr("送信中・・・" & 宛先 & IIf(写し <> "", "／" & 写し, "")))
 
         Try
-            Dim _LL As New MailSender(CStr(AppModule.ActiveConfig(SettingKey.MailHost)), CStr(AppModule.ActiveConfig(SettingKey.MailUser)),
-                                      CInt(AppModule.ActiveConfig(SettingKey.MailPort)), CStr(AppModule.ActiveConfig(SettingKey.MailPassword)),
-                                      CStr(AppModule.ActiveConfig(SettingKey.MailFrom)), CBool(AppModule.ActiveConfig(SettingKey.MailUseSsl)),
+            Dim _LL As New MailSender(CStr(AppModule.ActiveConfig(SettingKey.MailFrom)), CStr(AppModule.ActiveConfig(SettingKey.MailHost)),
+                                      CInt(AppModule.ActiveConfig(SettingKey.MailPort)), CStr(AppModule.ActiveConfig(SettingKey.MailUser)),
+                                      CStr(AppModule.ActiveConfig(SettingKey.MailPassword)), CBool(AppModule.ActiveConfig(SettingKey.MailUseSsl)),
                                       AppModule.RetryLabel, "")
 
             If 種別 = 0 Then
@@ -561,9 +561,9 @@ Module ReportExporter
         Try
             置換 = New Dictionary(Of String, String)
 
-            Dim _LL As New MailSender(CStr(AppModule.ActiveConfig(SettingKey.MailHost)), CStr(AppModule.ActiveConfig(SettingKey.MailUser)),
-                                      CInt(AppModule.ActiveConfig(SettingKey.MailPort)), CStr(AppModule.ActiveConfig(SettingKey.MailPassword)),
-                                      CStr(AppModule.ActiveConfig(SettingKey.MailFrom)), CBool(AppModule.ActiveConfig(SettingKey.MailUseSsl)),
+            Dim _LL As New MailSender(CStr(AppModule.ActiveConfig(SettingKey.MailFrom)), CStr(AppModule.ActiveConfig(SettingKey.MailHost)),
+                                      CInt(AppModule.ActiveConfig(SettingKey.MailPort)), CStr(AppModule.ActiveConfig(SettingKey.MailUser)),
+                                      CStr(AppModule.ActiveConfig(SettingKey.MailPassword)), CBool(AppModule.ActiveConfig(SettingKey.MailUseSsl)),
                                       AppModule.RetryLabel, "")
 
             ' Sample uses its own subject and template. Every other kind uses the Final subject

@@ -138,18 +138,18 @@ Friend Class RibbonCallbacks
                     End If
                 Case "manageWorksheets"
                     Try
-                        Dim fileName As String = CStr(ExcelExportHelper.ExcelApplication.ActiveSheet.Parent.Name)
+                        Dim fileName As String = WorkbookPathHelper.GetWorkbookFileName(ExcelExportHelper.ExcelApplication.ActiveSheet.Parent)
                         If ExcelExportHelper.ReportConfigs.ContainsWorkbook(fileName) Then
-                            enabled = ExcelExportHelper.ReportConfigs(fileName).GetSheetItem(8).Source IsNot Nothing
+                            enabled = ExcelExportHelper.ReportConfigs(fileName).GetSlot(8).ResolvedSheet IsNot Nothing
                         End If
                     Catch ex As Exception
                         enabled = False
                     End Try
                 Case "manageSelectedSheet"
                     Try
-                        Dim fileName As String = CStr(ExcelExportHelper.ExcelApplication.ActiveSheet.Parent.Name)
+                        Dim fileName As String = WorkbookPathHelper.GetWorkbookFileName(ExcelExportHelper.ExcelApplication.ActiveSheet.Parent)
                         If ExcelExportHelper.ReportConfigs.ContainsWorkbook(fileName) Then
-                            enabled = ExcelExportHelper.ReportConfigs(fileName).GetSheetItem(SheetColumn.SelectedSheet).Source IsNot Nothing
+                            enabled = ExcelExportHelper.ReportConfigs(fileName).GetSlot(SheetColumn.SelectedSheet).ResolvedSheet IsNot Nothing
                         End If
                     Catch ex As Exception
                         enabled = False
@@ -184,11 +184,11 @@ Friend Class RibbonCallbacks
                 If currentWorkbook IsNot Nothing AndAlso ExcelExportHelper.ReportConfigs.ContainsWorkbook(WorkbookPathHelper.GetWorkbookFileName(currentWorkbook)) Then
                     Select Case controlId
                         Case AppModule.RemoteAddress
-                            Return Not ExcelExportHelper.ReportConfigs(WorkbookPathHelper.GetWorkbookFileName(currentWorkbook)).IsHidden
+                            Return ExcelExportHelper.ReportConfigs(WorkbookPathHelper.GetWorkbookFileName(currentWorkbook)).ActivePaneVisible
                         Case "manageSelectedSheet"
                             Return ExcelExportHelper.ReportConfigs(WorkbookPathHelper.GetWorkbookFileName(currentWorkbook))(False)
                         Case "manageWorksheets"
-                            Return ExcelExportHelper.ReportConfigs(WorkbookPathHelper.GetWorkbookFileName(currentWorkbook)).GetSheetItem(0).IsCheckedOut
+                            Return ExcelExportHelper.ReportConfigs(WorkbookPathHelper.GetWorkbookFileName(currentWorkbook)).GetSlot(0).IsVisible
                     End Select
                 End If
             End If
@@ -267,13 +267,12 @@ Friend Class RibbonCallbacks
 
             Select Case controlId
                 Case AppModule.RemoteAddress
-                    ' IsHidden stores the inverse of pressed, matching IsToggleActive, which
-                    ' reports Not IsHidden for the same control.
-                    ExcelExportHelper.ReportConfigs(fileName).IsHidden = Not pressed
+                    ' This writes the pane state that IsToggleActive reports for the same control.
+                    ExcelExportHelper.ReportConfigs(fileName).ActivePaneVisible = pressed
                 Case "manageWorksheets"
                     ' The pressed value is not used here. After the action runs, the toggle's
-                    ' state is read back from GetSheetItem(0).IsCheckedOut.
-                    ExcelExportHelper.ReportConfigs(fileName).RunAction(AppModule.UserName, 0, 0)
+                    ' state is read back from GetSlot(0).IsVisible.
+                    ExcelExportHelper.ReportConfigs(fileName).ExportSheet(controlId, 0, 0)
                 Case "manageSelectedSheet"
                     ' This writes the same indexer that IsToggleActive reads for
                     ' manageSelectedSheet.
@@ -304,11 +303,11 @@ Friend Class RibbonCallbacks
             ' the manage actions.
             fileName = WorkbookPathHelper.GetWorkbookFileName(ExcelExportHelper.OpenActiveWorkbook())
             ' Option Compare Text makes this prefix test case-insensitive. Every id starting with
-            ' "manage" goes to RunAction with the id itself, so those buttons need no case of
+            ' "manage" goes to ExportSheet with the id itself, so those buttons need no case of
             ' their own below.
             If Left(controlId, 6) = "manage" Then
                 If ExcelExportHelper.ReportConfigs.ContainsWorkbook(fileName) Then
-                    ExcelExportHelper.ReportConfigs(fileName).RunAction(controlId, 0, 0)
+                    ExcelExportHelper.ReportConfigs(fileName).ExportSheet(controlId, 0, 0)
                 Else
                     AppModule.ShowMessage("The active workbook is not registered.", MsgBoxStyle.Information, AppModule.DefaultCaption)
                 End If
@@ -333,8 +332,10 @@ Friend Class RibbonCallbacks
                     Case "helpAbout"
                         Dim aboutForm As SendEmailForm = New SendEmailForm()
                         aboutForm.ShowDialog()
+                    Case "controlsOptions"
+                        Call New OptionsForm(0, fileName).ShowDialog()
                     Case "helpUsers"
-                        Dim usersForm As DetailForm = New DetailForm(fileName)
+                        Dim usersForm As DocumentNumbersForm = New DocumentNumbersForm(fileName)
                         usersForm.ShowDialog()
                 End Select
             End If

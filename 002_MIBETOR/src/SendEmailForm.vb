@@ -11,6 +11,12 @@ Partial Class SendEmailForm
         AddHandler MyBase.Load, AddressOf SendEmailForm_Load
     End Sub
 
+    Private Sub SendEmailForm_Load(ByVal sender As Object, ByVal e As EventArgs)
+        ' The address and name stored by the last send are offered again.
+        Me.EmailBox.Text = CStr(AppModule.ActiveConfig(AppConstants.SettingKey.Full))
+        Me.NameBox.Text = CStr(AppModule.ActiveConfig(AppConstants.SettingKey.Legacy))
+    End Sub
+
     Private Function LagFeilrapporteringsBeskjed() As String
         Dim strFull As String
         Dim strLegacy As String
@@ -140,8 +146,8 @@ Partial Class SendEmailForm
 
             strLinkedFile = ""
             ' A linked file is attached only when the workbook's storage mode is SeparateFile.
-            If ExcelExportHelper.ReportConfigs(strFileName).GetSetting(AppConstants.SettingKey2.Storage) = AppConstants.StorageMode.SeparateFile Then
-                strLinkedFile = CStr(ExcelExportHelper.ReportConfigs(strFileName).GetSetting(AppConstants.SettingKey2.FileName))
+            If ExcelExportHelper.ReportConfigs(strFileName).LoadValue(AppConstants.SettingKey2.Storage) = AppConstants.StorageMode.SeparateFile Then
+                strLinkedFile = CStr(ExcelExportHelper.ReportConfigs(strFileName).LoadValue(AppConstants.SettingKey2.FileName))
             End If
 
             ' Items.Contains uses String.Equals, not Option Compare Text, so paths differing only

@@ -237,4 +237,80 @@ Partial Friend Class SheetRowScanner
         End Try
         Return False
     End Function
+    ''' <summary>
+    ''' The workbook names of this sheet that start with the prefix, outside the line-item group:
+    ''' one entry per field (the text after the prefix). A cell that holds a formula is marked
+    ''' enabled, so a new document does not overwrite it.
+    ''' </summary>
+    Private Sub LoadPrimaryEntries()
+        LoadEntries(_primaryEntries, False)
+    End Sub
+
+    ''' <summary>
+    ''' The same for the fields of the line-item group: the entry's range is the first line cell of
+    ''' the column, Priority its column number and Index the group.
+    ''' </summary>
+    Private Sub LoadSecondaryEntries()
+        LoadEntries(_secondaryEntries, True)
+    End Sub
+
+    Private Sub LoadEntries(ByVal entries As SortedList(Of String, AppModule.RangeRecord), ByVal lineItems As Boolean)
+        Dim groupColumns() As String = _importer.GetGroupColumns(_groupIndex)
+        Dim book As Workbook = CType(_sheet.Parent, Workbook)
+        Dim field As String
+        Dim target As Range
+
+        entries.Clear()
+        For Each item As Name In book.Names
+            If StrComp(Left(item.Name, Len(_addressPrefix)), _addressPrefix, CompareMethod.Text) <> 0 Then Continue For
+            field = Mid(item.Name, Len(_addressPrefix) + 1)
+            If field = "" OrElse entries.ContainsKey(field) Then Continue For
+            If (groupColumns IsNot Nothing AndAlso Array.IndexOf(groupColumns, field) <> -1) <> lineItems Then Continue For
+
+            Try
+                target = CType(item.RefersToRange.Cells(1, 1), Range)
+                If StrComp(CStr(target.Worksheet.Name), _sheet.Name, CompareMethod.Text) <> 0 Then Continue For
+            Catch ex As Exception
+                ' A name that refers to no range (a constant or a formula) is not a cell.
+                Continue For
+            End Try
+
+            Dim record As New AppModule.RangeRecord
+            record.Label = item.Name
+            record.Caption = field
+            record.Range = target
+            record.Index = If(lineItems, _groupIndex, -1)
+            record.Priority = target.Column
+            record.IsEnabled = CBool(target.HasFormula)
+            record.IsLocked = CBool(target.Locked)
+            entries.Add(field, record)
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Every line row of the matched columns gets the protection of the column's first line cell:
+    ''' formula cells and locked cells are locked, input cells stay open. The sheet must be
+    ''' unprotected while this runs.
+    ''' </summary>
+    Private Sub ApplyRowProtection()
+        If _rowCount < 1 Then Exit Sub
+
+        For Each entry As KeyValuePair(Of String, AppModule.RangeRecord) In _secondaryEntries
+            Dim record As AppModule.RangeRecord = entry.Value
+            If record.Index = _groupIndex Then
+                _sheet.Range(record.Range, record.Range.Offset(_rowCount - 1, 0)).Locked = record.IsEnabled OrElse record.IsLocked
+            End If
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Drops the sheet, the data layer and the scan, when the slot lets go of its sheet.
+    ''' </summary>
+    Friend Sub _dB()
+        _sheet = Nothing
+        _importer = Nothing
+        _matches = Nothing
+        _primaryEntries.Clear()
+        _secondaryEntries.Clear()
+    End Sub
 End Class

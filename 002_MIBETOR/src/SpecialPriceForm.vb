@@ -242,7 +242,7 @@ Partial Friend Class SpecialPriceForm
         Dim connector As ColumnMetadataImporter
         Try
             '--------------------------------
-            connector = ExcelExportHelper.ReportConfigs(_configKey)._OQ
+            connector = ExcelExportHelper.ReportConfigs(_configKey).Options
             _connection = connector.Connection
             ' Remember whether the connection was already open, so that closing the form only
             ' closes it if this form opened it.
@@ -372,7 +372,7 @@ Partial Friend Class SpecialPriceForm
         Dim separatorPosition As Integer
         Dim serializer As XmlSerializer = New XmlSerializer(GetType(MIBETOR.TypeSpecialPriceFormInfo))
 
-        _settingsFile = CStr(ExcelExportHelper.ReportConfigs(_configKey)._V3._30)
+        _settingsFile = CStr(ExcelExportHelper.ReportConfigs(_configKey).Config.FilePath)
         ' The settings file goes in the same folder as the configured path. For example,
         ' "C:\Data\app.mdb" gives "C:\Data\SpecialPrice.xml". With no backslash InStrRev returns 0
         ' and the name is just "SpecialPrice.xml", relative to the current directory.
@@ -432,11 +432,11 @@ Partial Friend Class SpecialPriceForm
         Dim hideFromSearch As Boolean
         '=================================
         LoadFormLayout()
-        Dim connector As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_configKey)._OQ
+        Dim connector As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_configKey).Options
         ' create the table when it does not exist yet
         Try
             If Not connector._qS("tblSpecialPrice") Then
-                Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_configKey)._OQ
+                Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_configKey).Options
                 vendorIdSize = importer._4aA("tblVendors", "VendorID")
                 unitLevelSize = importer._4aA("tblUnitLevels", "UnitLevel")
                 sql = _formInfo.SqlCreateTable

@@ -33,13 +33,13 @@ Friend Class SplashForm
 
         Me.CloseTimer.Enabled = True
         Me.MoveTimer.Enabled = True
-        Dim hConsole As IntPtr = WindowNative.GetConsoleWindow()
+        Dim hConsole As IntPtr = ExcelDna.Integration.ExcelDnaUtil.WindowHandle
         Dim hWnd As New IntPtr
         hWnd = Me.Handle
 
         Dim mrcRect As WindowNative.NativeRect
 
-        ' Own size is read before mrcRect is reused for the console window.
+        ' Own size is read before mrcRect is reused for the host's window.
         WindowNative.GetWindowRect(hWnd.ToInt32, mrcRect)
         nFormWidth = mrcRect.Right - mrcRect.Left
         nFormHeight = mrcRect.Bottom - mrcRect.Top

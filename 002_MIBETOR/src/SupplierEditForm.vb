@@ -6,7 +6,7 @@ Partial Friend Class SupplierEditForm
     Private _isApplying As Boolean
 
     Friend Sub New(ByVal kind As Integer, ByVal table As String, ByVal record As TypedDataRow)
-        MyBase.New(kind, table, ExcelExportHelper.ReportConfigs(table)._OQ._KQ, record)
+        MyBase.New(kind, table, ExcelExportHelper.ReportConfigs(table).Options._KQ, record)
         InitializeComponent()
     End Sub
 
@@ -40,7 +40,7 @@ Partial Friend Class SupplierEditForm
             ' Only an attached record may leave the ID blank; AppendEntry is then called for it,
             ' and a False result stops the close before anything is written.
             If attached And supplierId = "" Then
-                With ExcelExportHelper.ReportConfigs(TableName)._OQ
+                With ExcelExportHelper.ReportConfigs(TableName).Options
                     If Not .AppendEntry(CShort(._KQ), supplierId) Then
                         AppModule.ShowMessage("", MsgBoxStyle.Exclamation, AppModule.DefaultCaption)
                         Return False
@@ -84,7 +84,7 @@ Partial Friend Class SupplierEditForm
             End If
 
             ' The result of this reload decides whether the close goes ahead.
-            If ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows() Then
+            If ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows() Then
                 If attached Then
                     ' During Apply the IsRecordValid call is skipped.
                     If Not _isApplying Then
@@ -127,7 +127,7 @@ Partial Friend Class SupplierEditForm
                 Try
                     BoundRecord.Delete()
 
-                    If ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows() Then
+                    If ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows() Then
                         If Visible Then
                             Close()
                         End If
@@ -150,7 +150,7 @@ Partial Friend Class SupplierEditForm
         ByVal sender As Object, _
         ByVal e As System.Windows.Forms.FormClosingEventArgs) _
         Handles Me.FormClosing
-        ExcelExportHelper.ReportConfigs(TableName)._V3._ZbA("", Me)
+        ExcelExportHelper.ReportConfigs(TableName).Config.SaveWindowBounds("", Me)
     End Sub
 
     ''' <summary>
@@ -167,10 +167,10 @@ Partial Friend Class SupplierEditForm
         _isApplying = False
 
         ''Load values
-        ExcelExportHelper.ReportConfigs(TableName)._V3._yeA("", Me)
+        ExcelExportHelper.ReportConfigs(TableName).Config.RestoreWindowBounds("", Me)
         Try
 
-            With ExcelExportHelper.ReportConfigs(TableName)._OQ
+            With ExcelExportHelper.ReportConfigs(TableName).Options
                 ' If any lookup throws, the remaining boxes keep their designer limits and
                 ' IsRecordValid is not run.
                 Me.SupplierIdBox.MaxLength = ._4aA(._KQ, "")

@@ -107,7 +107,7 @@ Public Class cInvTaskPaneControl
     ''' The list is chosen by visibility, not by sender, in the order invoice, quote, purchase
     ''' order, month-to-date, and falls back to the report list when none of the others is shown.
     ''' </summary>
-    Private Sub PaneListView_MouseClick(sender As Object, e As MouseEventArgs) Handles InvoicePane.MouseClick, ReportPane.MouseClick, QuotePane.MouseClick, PurchaseOrderPane.MouseClick
+    Private Sub PaneListView_MouseClick(sender As Object, e As MouseEventArgs) Handles InvoicePane.MouseClick, ReportPane.MouseClick, QuotePane.MouseClick, PurchaseOrderPane.MouseClick, MtdPane.MouseClick
         Dim clickedTask As ListView
 
         If InvoicePane.Visible Then
@@ -138,7 +138,7 @@ Public Class cInvTaskPaneControl
     End Sub
 #End Region
 
-    Private Sub PaneListView_MouseMove(sender As Object, e As MouseEventArgs) Handles InvoicePane.MouseMove, ReportPane.MouseMove, QuotePane.MouseMove, PurchaseOrderPane.MouseMove
+    Private Sub PaneListView_MouseMove(sender As Object, e As MouseEventArgs) Handles InvoicePane.MouseMove, ReportPane.MouseMove, QuotePane.MouseMove, PurchaseOrderPane.MouseMove, MtdPane.MouseMove
         Dim oSender As ListView = DirectCast(sender, ListView)
 
         If oSender Is Nothing Then Exit Sub

@@ -1,7 +1,7 @@
 ' Stand-in for Excel-DNA's integration library (assembly ExcelDna.Integration), which needs Excel and
 ' its native loader. Only the types and members that the MIBETOR add-in calls, plus what a host
-' (examples/ExcelHost) must set in place of Excel: ExcelDnaUtil.Application and the answer to
-' XlCall.xlSheetNm. Custom task panes are real WinForms controls shown in a plain Form.
+' (examples/ExcelHost) must set in place of Excel: ExcelDnaUtil.Application, ExcelDnaUtil.WindowHandle
+' and the answer to XlCall.xlSheetNm. Custom task panes are real WinForms controls shown in a plain Form.
 Imports System.Windows.Forms
 
 Namespace ExcelDna.Integration
@@ -18,6 +18,9 @@ Namespace ExcelDna.Integration
 
         ''' <summary>The Excel Application object; set by the host before the add-in is opened.</summary>
         Public Shared Property Application As Object
+
+        ''' <summary>The handle of Excel's main window; set by the host to its own main window.</summary>
+        Public Shared Property WindowHandle As IntPtr
 
         ''' <summary>The host has no Function Wizard, so a function is never called from one.</summary>
         Public Shared Function IsInFunctionWizard() As Boolean
@@ -287,13 +290,14 @@ Namespace ExcelDna.Integration.CustomUI
 
         Private Sub EnsureForm()
             If _form IsNot Nothing Then Return
+            Dim screenArea As Drawing.Rectangle = Screen.PrimaryScreen.WorkingArea
+            ' Left docking (the only position the add-in uses): at the left edge of the screen, full height.
+            _height = screenArea.Height
             _form = New Form With {
                 .Text = _title,
                 .ShowInTaskbar = False,
                 .StartPosition = FormStartPosition.Manual,
                 .ClientSize = New Drawing.Size(_width, _height)}
-            Dim screenArea As Drawing.Rectangle = Screen.PrimaryScreen.WorkingArea
-            ' Left docking (the only position the add-in uses): at the left edge of the screen.
             _form.Location = screenArea.Location
             _control.Dock = DockStyle.Fill
             _form.Controls.Add(_control)

@@ -1,0 +1,62 @@
+Imports ExcelDna.Integration
+Imports NetOffice.ExcelApi
+
+''' <summary>
+''' The add-in's start: the host calls AutoOpen once when it loads the add-in and AutoClose when it
+''' unloads it.
+''' </summary>
+Public Class MibetorAddIn
+    Implements IExcelAddIn
+
+    Public Sub AutoOpen() Implements IExcelAddIn.AutoOpen
+        Dim version As Integer
+        Dim bitness As Integer
+        Dim excelPath As String = ""
+        Dim dataFolder As String
+
+        ExcelExportHelper.ExcelApplication = New Application(Nothing, ExcelDnaUtil.Application)
+        ExcelInfoReader.ReadExcelInfo(version, bitness, excelPath)
+        AppModule.TimeoutSeconds = version
+
+        ' Data, templates and the log live under the user's application data.
+        dataFolder = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "MIBETOR")
+        IO.Directory.CreateDirectory(dataFolder)
+        AppModule.DefaultCaption = "MIBETOR"
+        AppModule.RetryLabel = dataFolder & "\"
+        AppModule.LogFileName = dataFolder & "\MIBETOR.log"
+        AppModule.InitialToken = "MIBETOR"
+        AppModule.HostName = "Data"
+        AppModule.RemoteAddress = "taskPane"
+        AppModule.UserName = Environment.UserName
+        AppModule.ScaleFactor = 100
+        AppModule.OpacityRatio = 100
+
+        ' Invoke needs the main form's handle before the first message or status text.
+        AppModule.MainForm = New MainForm()
+        Dim handle As IntPtr = AppModule.MainForm.Handle
+
+        ExcelExportHelper.ReportConfigs = New WorkbookConfigs()
+        ExcelExportHelper.IsExporting = True
+        Call New RibbonCallbacks().InitializeWorkbookState()
+
+        Call New SplashForm().Show()
+
+        For Each book As Workbook In ExcelExportHelper.ExcelApplication.Workbooks
+            ExcelExportHelper.ReportConfigs.Register(WorkbookPathHelper.GetWorkbookFileName(book))
+        Next
+        ' A workbook's own window events build its task pane; the one active now gets it here.
+        If ExcelExportHelper.ExcelApplication.ActiveWorkbook IsNot Nothing Then
+            ExcelExportHelper.ReportConfigs(WorkbookPathHelper.GetWorkbookFileName(ExcelExportHelper.ExcelApplication.ActiveWorkbook)).EnsureTaskPane(ExcelExportHelper.ExcelApplication.ActiveWindow)
+        End If
+        AddHandler ExcelExportHelper.ExcelApplication.WorkbookOpenEvent, AddressOf OnWorkbookOpen
+    End Sub
+
+    Private Sub OnWorkbookOpen(book As Workbook)
+        ExcelExportHelper.ReportConfigs.Register(WorkbookPathHelper.GetWorkbookFileName(book))
+    End Sub
+
+    Public Sub AutoClose() Implements IExcelAddIn.AutoClose
+        ExcelExportHelper.IsExporting = False
+    End Sub
+
+End Class
