@@ -121,9 +121,9 @@ Friend Class ArchiveForm
         Dim sDeleteTargetDay As String
         Dim sCompareOperator As String
 
-        Dim oCB As System.Data.OleDb.OleDbConnectionStringBuilder = New System.Data.OleDb.OleDbConnectionStringBuilder()
-        Dim oConection As System.Data.OleDb.OleDbConnection = New System.Data.OleDb.OleDbConnection()
-        Dim oCommand As System.Data.OleDb.OleDbCommand = New System.Data.OleDb.OleDbCommand()
+        Dim oCB As OleDbConnectionStringBuilder = New OleDbConnectionStringBuilder()
+        Dim oConection As OleDbConnection = New OleDbConnection()
+        Dim oCommand As OleDbCommand = New OleDbCommand()
 
         Dim CommandTextCollection As New List(Of String)
         Dim CommandText As String

@@ -6,8 +6,9 @@ Module AsyncLauncher
     ''' <param name="path">Путь к программе</param>
     Public Async Function StartProcessAsync(ByVal path As String) As Task
         Try
-            ' Starts the program off the calling thread. Failures are reported, not rethrown.
-            Await Task.Run(Sub() Process.Start(path))
+            ' Callers wait on the task from the UI thread, so the program is started here and the
+            ' task is complete before they wait. Failures are reported, not rethrown.
+            Await Task.FromResult(Process.Start(path))
         Catch ex As Exception
             AppModule.FormatErrorMessage(0, ex, "", False)
         End Try

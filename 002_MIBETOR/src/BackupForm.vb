@@ -33,54 +33,54 @@ Partial Friend Class BackupForm
             _tableColumns = New List(Of String)
 
             _tableCaptions.Add("Lookup Table 1")
-            _tableIds.Add(xlType.TableId1)
+            _tableIds.Add(xlType._c1)
             _tableColumns.Add("Column list 1")
 
             _tableCaptions.Add("Lookup Table 2")
-            _tableIds.Add(xlType.TableId2)
+            _tableIds.Add(xlType._31)
             _tableColumns.Add("Column list 2")
 
             _tableCaptions.Add("Lookup Table 3")
-            _tableIds.Add(xlType.TableId3)
+            _tableIds.Add(xlType._us)
             _tableColumns.Add("Column list 3")
 
             _tableCaptions.Add("Lookup Table 4")
-            _tableIds.Add(xlType.TableId4)
+            _tableIds.Add(xlType._q1)
             _tableColumns.Add("Column list 4")
 
             _tableCaptions.Add("Lookup Table 5")
-            _tableIds.Add(xlType.TableId5)
+            _tableIds.Add(xlType._IS)
             _tableColumns.Add("Column list 5")
 
             ' The two entry tables are offered only when slot 8 holds data, and the last four
             ' tables only when slot 9 does, so the list has 5, 7, 9 or 11 entries.
-            If .GetSlot(8).Data IsNot Nothing Then
+            If .GetSlot(8).ResolvedSheet IsNot Nothing Then
                 _tableCaptions.Add("Active Element Entries")
-                _tableIds.Add(xlType.TableId6)
+                _tableIds.Add(xlType._pb)
                 _tableColumns.Add("Column list 6")
 
                 _tableCaptions.Add("Recurring Element Entries")
-                _tableIds.Add(xlType.TableId7)
+                _tableIds.Add(xlType._qA)
                 _tableColumns.Add("Column list 5")
             End If
 
-            If .GetSlot(9).Data IsNot Nothing Then
+            If .GetSlot(9).ResolvedSheet IsNot Nothing Then
                 _tableCaptions.Add("Pivot Table")
-                _tableIds.Add(xlType.TableId8)
+                _tableIds.Add(xlType._Su)
                 _tableColumns.Add("Column list 8")
 
                 _tableCaptions.Add("Lookup Table 9")
-                _tableIds.Add(xlType.TableId9)
+                _tableIds.Add(xlType._N3)
                 _tableColumns.Add("Column list 5")
 
                 _tableCaptions.Add("Lookup Table 10")
-                _tableIds.Add(xlType.TableId10)
+                _tableIds.Add(xlType._KQ)
                 ' An empty column list means IsKnownColumn returns False for every field, so this
                 ' table's grid shows all its columns.
                 _tableColumns.Add("")
 
                 _tableCaptions.Add("Lookup Table 11")
-                _tableIds.Add(xlType.TableId11)
+                _tableIds.Add(xlType._88)
                 _tableColumns.Add("Column list 11")
             End If
 
@@ -178,7 +178,7 @@ Partial Friend Class BackupForm
     ''' </summary>
     Private Sub LoadTableColumns(Optional ByVal columnName As String = "")
 
-        Dim tableName As String = _tableType.GetTableName(_tableId)
+        Dim tableName As String = _tableType.GetTableNameAt(_tableId)
         Dim columnNames() As String
         Dim fieldName As String
         Dim description As String
@@ -194,7 +194,7 @@ Partial Friend Class BackupForm
             columnNames(0) = columnName
         Else
             If _oDatagrid.Rows.Count > 0 Then _oDatagrid.Rows.Clear()
-            columnNames = _tableType.GetColumnNames(_tableId)
+            columnNames = _tableType._I6(_tableId)
         End If
 
         For oS1 = 0 To UBound(columnNames)

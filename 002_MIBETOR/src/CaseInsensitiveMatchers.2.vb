@@ -291,7 +291,7 @@ Partial Friend Class CaseInsensitiveMatchers
             Return
         End If
         If answer = MsgBoxResult.Cancel Then
-            AppModule.ActiveConfig(CType(CInt(""), AppConstants.SettingKey)) = True
+            AppModule.ActiveConfig(AppConstants.SettingKey.SkipNamePrompt) = True
             Return
         End If
 

@@ -165,10 +165,10 @@ Partial Friend Class CaseInsensitiveMatchers
 			GetSlot(1).Run(_activeIndex, _batchName, 0, _workbook, _excludedNames2(2), _excludedSheetNames(0), _commandNames(1))
 
 			' Writing each formula back to itself makes Excel parse it again against the rebuilt
-			' names. SpecialCells throws when the sheet has no constant cells, which ends the
+			' names. SpecialCells throws when the sheet has no formula cells, which ends the
 			' export through the outer handler.
-			For Each celda As Range In sheet.UsedRange.SpecialCells(XlCellType.xlCellTypeConstants)
-				If CBool(celda.HasFormula) Then
+			For Each celda As Range In sheet.UsedRange.SpecialCells(XlCellType.xlCellTypeFormulas)
+				If CBool(celda.HasArray) Then
 					celda.FormulaArray = celda.FormulaArray
 				Else
 					celda.Formula = celda.Formula

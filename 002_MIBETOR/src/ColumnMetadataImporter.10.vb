@@ -267,7 +267,7 @@ Partial Friend Class ColumnMetadataImporter
 
             ' Only needed when a statement changed the table's columns.
             If sql <> "" Then
-                _adapterSessions(tableName).ConfigureAdapter()
+                _updater(tableName).ConfigureAdapter()
             End If
 
             If action = AppConstants.EditAction.Delete Then

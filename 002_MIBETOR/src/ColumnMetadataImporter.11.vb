@@ -115,7 +115,7 @@ Partial Friend Class ColumnMetadataImporter
                     Dim tbl As TypedDataTable = DirectCast(ds.Tables(kv.Key), TypedDataTable)
                     ' Rows come back sorted by the first key column, so each table is written in
                     ' key order.
-                    rows = DirectCast(tbl.Select(Nothing, tbl.PrimaryKey(0).ColumnName, CType(Global.[Module].x(Of Integer)(-311547689), DataViewRowState)), TypedDataRow())
+                    rows = DirectCast(tbl.Select(Nothing, tbl.PrimaryKey(0).ColumnName, CType([Module].x(Of Integer)(-311547689), DataViewRowState)), TypedDataRow())
                     ' The result can be Nothing, which the next check guards against.
                     rows = DistinctRows(rows, aryVw_v_y)
                     If rows IsNot Nothing Then

@@ -29,7 +29,7 @@ Partial Friend Class ColumnMetadataImporter
         Dim keepOpen As Boolean
         Dim columnType As Type = Nothing
         Dim maxLength As UInteger
-        Dim columnFilter As ColumnFilter = Nothing
+        Dim columnFilter As CaseInsensitiveMatchers.ExportContext = Nothing
         Dim errors As String = ""
         Dim schema As DataTable
         Dim command As OleDbCommand
@@ -41,7 +41,7 @@ Partial Friend Class ColumnMetadataImporter
         keepOpen = False
         If IsNumeric(table) Then
             tableIndex = CInt(CStr(table))
-            tableName = _LbA(tableIndex)
+            tableName = GetTableNameAt(tableIndex)
         Else
             tableName = CStr(table)
             tableIndex = _li(tableName)
@@ -165,11 +165,11 @@ Partial Friend Class ColumnMetadataImporter
                         ' Only tables listed in _columnNames2 build the column list; the others
                         ' get no index-column property.
                         If isKnownTable Then
-                            columnFilter = New ColumnFilter(columnFilter)
+                            columnFilter = New CaseInsensitiveMatchers.ExportContext(columnFilter)
                             columnFilter.Pattern = UCase(columnName)
                             ' A column joins the comma list only when ColumnFilter.Matches finds
                             ' no entry for its upper-cased name.
-                            If Array.FindIndex(excludedColumns, AddressOf columnFilter.Matches) = -1 Then
+                            If Array.FindIndex(excludedColumns, AddressOf columnFilter.MatchesPattern) = -1 Then
                                 columnList = columnList & IIf(columnList = "", "", ",") & columnName
                             End If
                         End If

@@ -16,7 +16,7 @@ Partial Friend Class ColumnMetadataImporter
          Dim adapter As OleDbDataAdapter
          Dim view As DataView
          If IsNumeric(tableRef) Then
-            tableName = _LbA(CInt(tableRef))
+            tableName = GetTableNameAt(CInt(tableRef))
          Else
             tableName = CStr(tableRef)
          End If
@@ -28,7 +28,7 @@ Partial Friend Class ColumnMetadataImporter
             End If
             adapter = New OleDbDataAdapter(sql, _connection)
             If intoDataSet Then
-               _BBA(tableName)
+               ClearTableRows(tableName)
                adapter.Fill(_dataSet, tableName)
                view = New DataView(_dataSet.Tables(tableRef), filter, sort, DataViewRowState.CurrentRows)
             Else
@@ -60,7 +60,7 @@ Partial Friend Class ColumnMetadataImporter
       Dim row As TypedDataRow
 
       If IsNumeric(tableRef) Then
-         tableName = _LbA(CInt(tableRef))
+         tableName = GetTableNameAt(CInt(tableRef))
       Else
          tableName = DirectCast(tableRef, String)
       End If

@@ -63,7 +63,7 @@ Partial Class ColumnMetadataImporter
 				If IsDBNull(row("")) Then row("") = 0
 				' With PreventNegative set to 1, the add is refused when the result would drop
 				' below zero, for example 5 + -8 = -3. EndEdit in Finally still runs.
-				If ExcelExportHelper.ReportConfigs(_sourcePath).GetSetting(AppConstants.SettingKey2.PreventNegative) = 1 Then
+				If ExcelExportHelper.ReportConfigs(_sourcePath).LoadValue(AppConstants.SettingKey2.PreventNegative) = 1 Then
 					If row("") + amount < 0 Then Throw New Exception(name & "bad _0JGS")
 				End If
 				row("") = row("") + amount

@@ -29,7 +29,7 @@ Partial Friend Class ColumnMetadataImporter
         Dim text As String
         Try
             text = ""
-            tableName = _LbA(index)
+            tableName = GetTableNameAt(index)
             columnName = _NQ(tableName)
             digits = RowCount
             ' count and text come back from TryGetRecord and are the starting sequence number and

@@ -194,7 +194,7 @@ Partial Class ColumnMetadataImporter
                 For tableIndex = 0 To UBound(ExcelExportHelper.MessageTexts, 1)
 
                     If StrComp(ExcelExportHelper.MessageTexts(tableIndex), "C_b", CompareMethod.Text) <> 0 Then
-                        LoadTable(ExcelExportHelper.MessageTexts(tableIndex))
+                        LoadTableSchema(ExcelExportHelper.MessageTexts(tableIndex))
                     End If
 
                 Next
@@ -355,7 +355,7 @@ Partial Class ColumnMetadataImporter
             End Try
 
         Catch ex As Exception
-            RollbackLoad()
+            RejectChangesAndClear()
             Throw ex
 
         Finally

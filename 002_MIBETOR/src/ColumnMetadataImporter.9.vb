@@ -17,7 +17,7 @@ Partial Friend Class ColumnMetadataImporter
         Dim schema As DataTable
         Dim columnDefinition As String
         Dim maxLength As UInteger
-        Dim table As TypedDataTable = LoadTable([Module].r(Of String)(-1176813232) & sourceTable & [Module].r(Of String)(-1139516635), sourceTable)
+        Dim table As TypedDataTable = GetDataTable([Module].r(Of String)(-1176813232) & sourceTable & [Module].r(Of String)(-1139516635), sourceTable)
         knownColumns = GetTableColumns(sourceTable)
         Dim addedColumns As String = ""
         Dim errors As String = ""
@@ -76,7 +76,7 @@ Partial Friend Class ColumnMetadataImporter
             ' If selecting the column from the target succeeds, it already exists and is skipped.
             ' Any exception is taken to mean it is absent.
             Try
-                LoadTable([Module].u(Of String)(-1324433396) & columnName & [Module].y(Of String)(258578739) & targetTable & [Module].r(Of String)(-1056316534), [Module].w(Of String)(1806471972)).Dispose()
+                GetDataTable([Module].u(Of String)(-1324433396) & columnName & [Module].y(Of String)(258578739) & targetTable & [Module].r(Of String)(-1056316534), [Module].w(Of String)(1806471972)).Dispose()
                 Continue For
             Catch ex As Exception
             End Try
@@ -100,7 +100,7 @@ Partial Friend Class ColumnMetadataImporter
         If addedColumns <> "" Then
             addedColumns = [Module].r(Of String)(-964509526) & addedColumns & [Module].u(Of String)(1140009157)
             sql = [Module].x(Of String)(-279037502) & sourceTable & [Module].w(Of String)(1062174357) & addedColumns
-            table = LoadTable(sql, [Module].w(Of String)(743742155))
+            table = GetDataTable(sql, [Module].w(Of String)(743742155))
 
             For Each row As TypedDataRow In table.Rows
                 ' The last value uses format 2 and the others use 0. The final flag follows

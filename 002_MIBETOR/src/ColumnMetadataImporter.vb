@@ -170,7 +170,7 @@ Partial Friend Class ColumnMetadataImporter
 
         Try
 
-            _hb(tableName).Adapter.FillSchema(_dataSet, SchemaType.Source, tableName)
+            _updater(tableName).Adapter.FillSchema(_dataSet, SchemaType.Source, tableName)
             Dim table As TypedDataTable
             table = CType(CallByName(_dataSet.Tables, [Module].t(Of String)(1527036866), CallType.Get, tableSpec), TypedDataTable)
             Try

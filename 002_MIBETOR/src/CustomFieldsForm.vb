@@ -6,7 +6,7 @@ Partial Friend Class CustomFieldsForm
     Private KeepOpen As Boolean
 
     Friend Sub New(ByVal gametype As Integer, ByVal cGroup As String, ByVal dataRow As TypedDataRow)
-        MyBase.New(gametype, cGroup, ExcelExportHelper.ReportConfigs(cGroup)._OQ._88, dataRow)
+        MyBase.New(gametype, cGroup, ExcelExportHelper.ReportConfigs(cGroup).Options._88, dataRow)
         InitializeComponent()
 
     End Sub
@@ -62,7 +62,7 @@ Partial Friend Class CustomFieldsForm
             End If
 
             ' Returns True only when the reload succeeds. Otherwise False keeps the window open.
-            If ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows() Then
+            If ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows() Then
                 If bNew AndAlso Not KeepOpen Then
                     IsRecordValid()
                 End If
@@ -95,7 +95,7 @@ Partial Friend Class CustomFieldsForm
                     ' Delete and Cancel both delete the bound row. The form closes only if the
                     ' reload succeeds and it is still visible.
                     BoundRecord.Delete()
-                    If ExcelExportHelper.ReportConfigs(TableName)._OQ.LoadRows() AndAlso Me.Visible Then Me.Close()
+                    If ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows() AndAlso Me.Visible Then Me.Close()
                 Catch ex As Exception
                     AppModule.ShowMessage("Line dom 'closing the form" & ex.Message, MsgBoxStyle.Critical + MsgBoxStyle.OkOnly, AppModule.DefaultCaption)
                 End Try
@@ -120,19 +120,19 @@ Partial Friend Class CustomFieldsForm
 
     Private Sub CustomFieldsForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
         ' Uses the same key as the Load handler, so the two must stay identical.
-        ExcelExportHelper.ReportConfigs(TableName)._V3._ZbA("zzStatusInfoPanel", Me)
+        ExcelExportHelper.ReportConfigs(TableName).Config.SaveWindowBounds("zzStatusInfoPanel", Me)
     End Sub
 
     Private Sub CustomFieldsForm_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         NameBox.Select()
         ' Puts the close button's right edge on the tab control's right edge.
-        CloseButton.Location = New System.Drawing.Point(MainTabs.Left + MainTabs.Width - CloseButton.Width, CInt((BottomPanel.Height - CloseButton.Height) / 21))
+        CloseButton.Location = New System.Drawing.Point(MainTabs.Left + MainTabs.Width - CloseButton.Width, CInt((BottomPanel.Height - CloseButton.Height) / 2))
         KeepOpen = False
 
-        ExcelExportHelper.ReportConfigs(TableName)._V3._yeA("zzStatusInfoPanel", Me)
+        ExcelExportHelper.ReportConfigs(TableName).Config.RestoreWindowBounds("zzStatusInfoPanel", Me)
 
         Try
-            With ExcelExportHelper.ReportConfigs(TableName)._OQ
+            With ExcelExportHelper.ReportConfigs(TableName).Options
 
                 NameBox.MaxLength = ._4aA(._31, "Contact_Mobile")
                 AddressBox.MaxLength = ._4aA(._31, "Client_Phone")
@@ -162,5 +162,21 @@ Partial Friend Class CustomFieldsForm
         GridPopulator.ValidateCell(sender, e)
 
     End Sub
+
+    ''' <summary>
+    ''' Shows BoundRecord in the controls: the same columns CanClose saves, and the custom fields.
+    ''' </summary>
+    Friend Overrides Function IsRecordValid() As Boolean
+        With BoundRecord
+            Me.NameBox.Text = CStr(.Item("name"))
+            Me.AddressBox.Text = CStr(.Item("address"))
+            Me.CityStateBox.Text = CStr(.Item("Job_WebPage"))
+            Me.ZipBox.Text = CStr(.Item("Client_Contact_Person"))
+            Me.CountryBox.Text = CStr(.Item("Contact_PhoneNumber"))
+            Me.ContactBox.Text = CStr(.Item("Contact_Mobile"))
+        End With
+        GridPopulator.PopulateGrid(EntryKind, TableName, BoundRecord, Me.CustomFieldGrid, False, New Integer() {150, 100})
+        Return True
+    End Function
 
 End Class

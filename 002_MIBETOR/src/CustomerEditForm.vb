@@ -131,12 +131,12 @@ Partial Class CustomerEditForm
 
                 ' A negative length throws, and the Catch then skips the remaining caps and
                 ' IsRecordValid.
-                Me.NameBox.MaxLength = .customField(CObj(.TableId), "Name")
-                Me.AddressBox.MaxLength = .customField(CObj(.TableId), "Address")
-                Me.CityStateBox.MaxLength = .customField(CObj(.TableId), "CityState")
-                Me.ZipBox.MaxLength = .customField(CObj(.TableId), "ZIP")
-                Me.CountryBox.MaxLength = .customField(CObj(.TableId), "Country")
-                Me.ContactBox.MaxLength = .customField(CObj(.TableId), "Contact")
+                Me.NameBox.MaxLength = ._4aA(CObj(.TableId), "Name")
+                Me.AddressBox.MaxLength = ._4aA(CObj(.TableId), "Address")
+                Me.CityStateBox.MaxLength = ._4aA(CObj(.TableId), "CityState")
+                Me.ZipBox.MaxLength = ._4aA(CObj(.TableId), "ZIP")
+                Me.CountryBox.MaxLength = ._4aA(CObj(.TableId), "Country")
+                Me.ContactBox.MaxLength = ._4aA(CObj(.TableId), "Contact")
 
             End With
 
@@ -157,4 +157,20 @@ Partial Class CustomerEditForm
 
         GridPopulator.ValidateCell(sender, e)
     End Sub
+
+    ''' <summary>
+    ''' Shows BoundRecord in the controls: the same columns CanClose saves, and the custom fields.
+    ''' </summary>
+    Friend Overrides Function IsRecordValid() As Boolean
+        With BoundRecord
+            Me.NameBox.Text = CStr(.Item("Name"))
+            Me.AddressBox.Text = CStr(.Item("Address"))
+            Me.CityStateBox.Text = CStr(.Item("CityState"))
+            Me.ZipBox.Text = CStr(.Item("ZIP"))
+            Me.CountryBox.Text = CStr(.Item("Country"))
+            Me.ContactBox.Text = CStr(.Item("Contact"))
+        End With
+        GridPopulator.PopulateGrid(EntryKind, TableName, BoundRecord, Me.CustomFieldGrid, False, New Integer() {150, 100})
+        Return True
+    End Function
 End Class

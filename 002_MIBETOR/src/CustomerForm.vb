@@ -332,4 +332,29 @@ Partial Friend Class CustomerForm
 
 
 #End Region
+
+#Region "Show"
+    ''' <summary>
+    ''' Shows BoundRecord in the controls: the same columns CanClose saves, and the custom fields.
+    ''' </summary>
+    Friend Overrides Function IsRecordValid() As Boolean
+        Dim status As Integer
+        With BoundRecord
+            CustomerIdTextBox.Text = CStr(.Item("CustomerID"))
+            CustomerNameTextBox.Text = CStr(.Item("CustomerName"))
+            CategoryCombo.Text = CStr(.Item("Category"))
+            status = CInt(.Item("Status"))
+            StatusCombo.SelectedIndex = IIf(status >= 0 And status < StatusCombo.Items.Count, status, -1)
+            AddressTextBox.Text = CStr(.Item("Address"))
+            CityStateTextBox.Text = CStr(.Item("CityState"))
+            ZipTextBox.Text = CStr(.Item("Zip"))
+            CountryTextBox.Text = CStr(.Item("Country"))
+            EmailTextBox.Text = CStr(.Item("Email"))
+            NotesTextBox.Text = CStr(.Item("Notes"))
+            PhoneTextBox.Text = CStr(.Item("Phone"))
+        End With
+        GridPopulator.PopulateGrid(EntryKind, TableName, BoundRecord, CustomFieldGrid, False, New Integer() {150, 100})
+        Return True
+    End Function
+#End Region
 End Class

@@ -132,7 +132,7 @@ Friend Class DataEditForm
         If IsAttached Then
             ' A 0 from this lookup means the key is compared as text, otherwise as a number; an
             ' empty or zero key returns False without searching.
-            If ExcelExportHelper.ReportConfigs(_tableName)._OQ._7aA(_rowIndex, _keyField) = 0 Then
+            If ExcelExportHelper.ReportConfigs(_tableName).Options._7aA(_rowIndex, _keyField) = 0 Then
                 If _originalValue = "" Then Return False
             Else
                 If _originalValue = 0 Then Return False
@@ -155,7 +155,7 @@ Friend Class DataEditForm
             Case AppConstants.EditAction._AI
                 Dim editor As New FieldEditorForm()
 
-                If Not editor._AI(_entryKind, table, index) Then Exit Sub
+                If Not editor.NewColumn(_entryKind, table, index) Then Exit Sub
             Case AppConstants.EditAction._LF
 
                 If grid.CurrentRow Is Nothing Then
@@ -164,7 +164,7 @@ Friend Class DataEditForm
 
                 Dim editor As New FieldEditorForm()
 
-                If Not editor._LF(_entryKind, table, index, grid) Then Exit Sub
+                If Not editor.EditColumn(_entryKind, table, index, grid) Then Exit Sub
             Case AppConstants.EditAction._TP
 
                 If grid.CurrentRow Is Nothing Then
@@ -172,13 +172,13 @@ Friend Class DataEditForm
                 End If
 
                 ' Cancel stops the copy before anything is written.
-                If AppModule.ShowMessage("將複製" & grid.CurrentRow.Cells("Fentisss").Value & "的設備參數，" & vbCrLf & vbCrLf & "請問確認該設備參數正確?", MsgBoxStyle.OkCancel, AppModule.DefaultCaption) = MsgBoxResult.Cancel Then
+                If AppModule.ShowMessage("將複製" & grid.CurrentRow.Cells(0).Value & "的設備參數，" & vbCrLf & vbCrLf & "請問確認該設備參數正確?", MsgBoxStyle.OkCancel, AppModule.DefaultCaption) = MsgBoxResult.Cancel Then
                     Exit Sub
                 End If
 
-                fieldName = ExcelExportHelper.ReportConfigs(table)._OQ._LbA(index)
-                cellValue = CStr(grid.CurrentRow.Cells("Id").Value)
-                result = ExcelExportHelper.ReportConfigs(table)._OQ._qQ(AppConstants.EditAction._TP, fieldName, cellValue, "", 0, 0, "", "", "", 0, "")
+                fieldName = ExcelExportHelper.ReportConfigs(table).Options.GetTableNameAt(index)
+                cellValue = CStr(grid.CurrentRow.Cells(0).Value)
+                result = ExcelExportHelper.ReportConfigs(table).Options.ApplyColumnChange(AppConstants.EditAction._TP, fieldName, cellValue, "", 0, 0, "", "", "", 0, "")
 
                 ' An empty result means nothing is shown.
                 If result <> "" Then
@@ -192,7 +192,7 @@ Friend Class DataEditForm
 
     Private Sub MetaImporter_ErrorRaised(ByVal value As String) Handles _metaImporter._afA
         ' This is a case-insensitive match against this form's field name.
-        If _metaImporter._LbA(_rowIndex).ToUpper() = value.ToUpper() Then
+        If _metaImporter.GetTableNameAt(_rowIndex).ToUpper() = value.ToUpper() Then
             IsRecordValid()
         End If
     End Sub
@@ -260,7 +260,7 @@ Friend Class DataEditForm
         _tableName = table
         _rowIndex = index
 
-        _metaImporter = ExcelExportHelper.ReportConfigs(table)._OQ
+        _metaImporter = ExcelExportHelper.ReportConfigs(table).Options
         _keyField = _metaImporter._NQ(index)
 
         ' The source must be a TypedDataRow or a BindingSource whose Current is a DataRowView;

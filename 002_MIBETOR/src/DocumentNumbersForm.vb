@@ -56,7 +56,7 @@ Partial Friend Class DocumentNumbersForm
                 If storedValue <> 0 Then
                     currentValue = storedValue
                 Else
-                    currentValue = config.GetSlot(CShort(kind)).Tracker.LastNumber
+                    currentValue = config.GetSlot(CShort(kind)).Tracker.MatchCount
                 End If
 
                 If currentValue <> CInt(box.Text) Then

@@ -275,10 +275,10 @@ Partial Friend Class ExportForm
         TxtPaymentDateFrom.Checked = False
         TxtPaymentDateTo.Checked = False
 
-        ' A tab is removed when its slot's ResolvedSheet is Nothing. The slot numbers match the
-        ' _filterMode cases above.
+        ' A tab is removed when its slot's ResolvedSheet is Nothing. The slot numbers are the
+        ' report steps of RunExport (aging is step 7).
         Dim matchers As CaseInsensitiveMatchers = ExcelExportHelper.ReportConfigs(_connectionKey)
-        If matchers.GetSlot(9).ResolvedSheet Is Nothing Then
+        If matchers.GetSlot(7).ResolvedSheet Is Nothing Then
             MainTabControl.TabPages.Remove(AgingTab)
         End If
         If matchers.GetSlot(3).ResolvedSheet Is Nothing Then

@@ -468,7 +468,7 @@ Partial Friend Class ExportForm
                                 ' workbook is closed and its NetOffice wrappers are disposed
                                 ' straight after saving, so COM references do not pile up across
                                 ' customers.
-                                Dim sheet As Worksheet = ExcelExportHelper.ReportConfigs(_connectionKey).GetSlot([Step])._7M(True)
+                                Dim sheet As Worksheet = ExcelExportHelper.ReportConfigs(_connectionKey).GetSlot([Step]).PrepareWorksheet(True, True, True)
                                 sheet.SaveAs(ExcelExportHelper.BuildUniqueFileName(filePath, extension), fileFormat)
                                 Dim book As Workbook = CType(sheet.Parent, Workbook)
                                 book.Close()

@@ -81,8 +81,8 @@ Friend Class FieldEditorForm
         lIsNewField = True
 
         Me.FieldNameBox.Select()
-        lFieldDefinition = ExcelExportHelper.ReportConfigs(lEOSTableName).FieldDefinition
-        lTableName = lFieldDefinition.GetTableName(lEOSField)
+        lFieldDefinition = ExcelExportHelper.ReportConfigs(lEOSTableName).Options
+        lTableName = lFieldDefinition.GetTableNameAt(lEOSField)
         Me.TableNameLabel.Text = "Table: " & lTableName
 
         ' The order of these items fixes the indexes used below and in
@@ -98,12 +98,12 @@ Friend Class FieldEditorForm
             ' can change.
             Me.FieldNameBox.Enabled = False
             Me.FieldTypeCombo.Enabled = False
-            lFieldName = CStr(grdEOSTableFields.CurrentRow.Cells("FieldName").Value)
+            lFieldName = CStr(grdEOSTableFields.CurrentRow.Cells(0).Value)
 
             lDataType = ""
             lSize = 0
             lScale = 0
-            GridPopulator.ParseDataType(CStr(grdEOSTableFields.CurrentRow.Cells("FieldType").Value), lDataType, lSize, lScale)
+            GridPopulator.ParseDataType(CStr(grdEOSTableFields.CurrentRow.Cells(1).Value), lDataType, lSize, lScale)
 
             ' Setting SelectedIndex raises SelectedIndexChanged, which shows or hides the size and
             ' scale fields. A type that matches none of the four falls back to Text.
@@ -313,11 +313,11 @@ Friend Class FieldEditorForm
         lCaption = Trim(Me.FieldCaptionBox.Text)
 
         Try
-            Dim lFieldDefinition As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(lEOSTableName).FieldDefinition
-            Dim lTableName As String = lFieldDefinition.GetTableName(lEOSField)
+            Dim lFieldDefinition As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(lEOSTableName).Options
+            Dim lTableName As String = lFieldDefinition.GetTableNameAt(lEOSField)
             ' lIsEdit True selects the NewColumn action and False selects EditColumn. An empty
             ' string returned from SaveField means success.
-            lErrorCode = lFieldDefinition.SaveField(CType(IIf(lIsEdit, AppConstants.EditAction.NewColumn, AppConstants.EditAction.EditColumn), AppConstants.EditAction), lTableName, lFieldName, lDataType, lSize, lScale, lNotes, lCaption, lDefault, 0, "")
+            lErrorCode = lFieldDefinition.ApplyColumnChange(CType(IIf(lIsEdit, AppConstants.EditAction.NewColumn, AppConstants.EditAction.EditColumn), AppConstants.EditAction), lTableName, lFieldName, lDataType, lSize, lScale, lNotes, lCaption, lDefault, 0, "")
 
             If lErrorCode <> "" Then
                 ' The dialog stays open so the entries can be corrected, and lIsNewField stays

@@ -75,8 +75,8 @@ Partial Friend Class FieldPropertiesForm
         FieldAlignmentBox.Items.Add("Center")
         FieldAlignmentBox.Items.Add("Right")
 
-        strTitle = CStr(mgrid.CurrentRow.Cells("Title").Value)
-        strTypeCell = CStr(mgrid.CurrentRow.Cells("Type").Value)
+        strTitle = CStr(mgrid.CurrentRow.Cells("Column1").Value)
+        strTypeCell = CStr(mgrid.CurrentRow.Cells("Column2").Value)
         strType = ""
         iSize = 0
         iNumericScale = 0
@@ -84,7 +84,7 @@ Partial Friend Class FieldPropertiesForm
         iBinaryLen = CShort(iNumericScale)
         ' After this call, strType, iNumericPrecission and iBinaryLen are read back as the type,
         ' size and scale.
-        GridPopulator._eQ(strTypeCell, strType, iNumericPrecission, iBinaryLen)
+        GridPopulator.ParseDataType(strTypeCell, strType, iNumericPrecission, iBinaryLen)
 
         iNumericScale = iBinaryLen
         iSize = iNumericPrecission
@@ -94,7 +94,7 @@ Partial Friend Class FieldPropertiesForm
 
         ' The same lookup by mintFieldRow is repeated when saving, to find the column being
         ' edited.
-        strColumn = ExcelExportHelper.ReportConfigs(mstrTableCode)._OQ._LbA(mintFieldRow)
+        strColumn = ExcelExportHelper.ReportConfigs(mstrTableCode).Options.GetTableNameAt(mintFieldRow)
         Me.TableNameLabel.Text = "Column: " & strColumn
 
         ' Title and type cannot be edited, so only size, scale and alignment can count as changes
@@ -119,7 +119,7 @@ Partial Friend Class FieldPropertiesForm
 
         FieldSizeBox.Text = CStr(iSize)
         FieldScaleBox.Text = CStr(iNumericScale)
-        FieldAlignmentBox.Text = CStr(mgrid.CurrentRow.Cells("Alignment").Value)
+        FieldAlignmentBox.Text = CStr(mgrid.CurrentRow.Cells("Column3").Value)
         ' These originals are compared on OK to decide whether anything needs saving.
         mintOriginalSize = iSize
         mintOriginalScale = iNumericScale
@@ -302,11 +302,11 @@ Partial Friend Class FieldPropertiesForm
         End If
 
         Try
-            Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(mstrTableCode)._OQ
-            sTitle = importer._LbA(mintFieldRow)
+            Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(mstrTableCode).Options
+            sTitle = importer.GetTableNameAt(mintFieldRow)
             ' An empty string means success. Any other text is an error message, and the dialog
             ' stays open so the values can be corrected.
-            strTmp = importer._qQ(AppConstants.EditAction._LF, sTitle, strTitle, strType, iBinaryLen, iNumericScale, "", "", "", iAlignment, "")
+            strTmp = importer.ApplyColumnChange(AppConstants.EditAction._LF, sTitle, strTitle, strType, iBinaryLen, iNumericScale, "", "", "", iAlignment, "")
 
             If strTmp <> "" Then
                 ShowMessage(strTmp, MsgBoxStyle.OkOnly + MsgBoxStyle.Exclamation, DefaultCaption)

@@ -8,7 +8,7 @@ Partial Module GridPopulator
     Public Sub PopulateGrid(ByVal reportId As Integer, ByVal configKey As String, ByVal sourceRow As TypedDataRow, ByVal grid As DataGridView, ByVal isReadOnly As Boolean, ByVal columnWidths As Integer())
         Dim tableName As String = sourceRow.Table.TableName
 
-        Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(configKey)._OQ
+        Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(configKey).Options
 
         Dim columnNames() As String = importer._I6(tableName)
 
@@ -78,7 +78,7 @@ Partial Module GridPopulator
             If InStr(rowValues(1), [Module].t(Of String)(-726390340), CompareMethod.Text) > 0 Then
 
                 ' Date.MinValue is shown as blank, the same as a null date.
-                If cellValue = Date.MinValue Then
+                If IsDate(cellValue) AndAlso cellValue = Date.MinValue Then
                     cellValue = ""
                 End If
 
@@ -280,7 +280,7 @@ Partial Module GridPopulator
 
         Else
 
-            _eQ(fieldType, fieldFormat, maxLength, scale)
+            ParseDataType(fieldType, fieldFormat, maxLength, scale)
 
             If Len(cellValue) > maxLength Then
                 isInvalid = True
@@ -325,7 +325,7 @@ Partial Module GridPopulator
 
         Else
 
-            _eQ(fieldType, fieldFormat, totalDigits, scale)
+            ParseDataType(fieldType, fieldFormat, totalDigits, scale)
 
             ' Any format other than this one makes the value invalid, whatever its digits.
             If StrComp(fieldFormat, [Module].x(Of String)(-121358893), CompareMethod.Text) <> 0 Then

@@ -187,7 +187,7 @@ Partial Class InvoiceEditForm
     End Function
 
 
-    Private Sub OnPositionChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnPositionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles StatusTwoCombo.SelectionChangeCommitted
 
         Dim currentStatus, newStatus As Short
         Dim importer As ColumnMetadataImporter
@@ -247,7 +247,7 @@ Partial Class InvoiceEditForm
     End Sub
 
 
-    Private Sub OnRecordChanged(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnRecordChanged(ByVal sender As Object, ByVal e As EventArgs) Handles DeleteItemButton.Click
 
         Dim screenUpdating As Boolean
         Dim rowId As Integer
@@ -366,7 +366,7 @@ Partial Class InvoiceEditForm
 
     End Sub
 
-    Private Sub OnAddClicked(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub OnAddClicked(ByVal sender As Object, ByVal e As EventArgs) Handles AddPaymentButton.Click
 
 
         If _ty() Then
@@ -392,5 +392,30 @@ Partial Class InvoiceEditForm
 
 
     End Sub
+
+    ''' <summary>
+    ''' May this invoice's lines and payments be changed? Only a saved invoice of Type 0; the
+    ''' reason is shown otherwise.
+    ''' </summary>
+    Private Function _ty() As Boolean
+        Dim Con As Short
+
+        Try
+            If IsAttached Then
+                AppModule.ShowMessage("Primero guarde el documento.", MsgBoxStyle.Exclamation, AppModule.DefaultCaption) : Return False
+            End If
+
+            Con = CShort(BoundRecord("Type"))
+
+            If Con <> 0 Then
+                AppModule.ShowMessage("El documento no admite cambios: " & IIf(Con = 1, "cancelado", "cerrado"), MsgBoxStyle.Exclamation, AppModule.DefaultCaption) : Return False
+            End If
+        Catch ex As Exception
+            AppModule.FormatErrorMessage(EntryKind, ex, "", False)
+            Return False
+        End Try
+
+        Return True
+    End Function
 
 End Class

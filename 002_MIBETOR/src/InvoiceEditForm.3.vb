@@ -7,7 +7,7 @@ Partial Friend Class InvoiceEditForm
     ''' Creates a payment for this invoice from the customer's deposit. Every early Return leaves
     ''' saved False, so the Finally block refreshes nothing unless LoadRows succeeded.
     ''' </summary>
-    Private Sub CreatePayment(sender As Object, e As EventArgs)
+    Private Sub CreatePayment(sender As Object, e As EventArgs) Handles ApplyCreditButton.Click
         Dim customerRecord As TypedDataRow
         Dim paymentForm As DataEditForm
         Dim importer As ColumnMetadataImporter
@@ -86,7 +86,7 @@ Partial Friend Class InvoiceEditForm
         End Try
     End Sub
 
-    Private Sub DeletePayment(sender As Object, e As EventArgs)
+    Private Sub DeletePayment(sender As Object, e As EventArgs) Handles DeletePaymentButton.Click
         Dim record As TypedDataRow
 
         If PaymentGrid.CurrentRow IsNot Nothing Then
@@ -116,7 +116,7 @@ Partial Friend Class InvoiceEditForm
         End If
     End Sub
 
-    Private Sub EditPayment(sender As Object, e As EventArgs)
+    Private Sub EditPayment(sender As Object, e As EventArgs) Handles EditPaymentButton.Click
         Dim paymentId As Long
         Dim record As TypedDataRow
 
@@ -150,7 +150,7 @@ Partial Friend Class InvoiceEditForm
         End If
     End Sub
 
-    Private Sub ConfirmPayment(sender As Object, e As EventArgs)
+    Private Sub ConfirmPayment(sender As Object, e As EventArgs) Handles VoidPaymentButton.Click
         Dim record As TypedDataRow
         Dim paymentId As Long
 
@@ -207,7 +207,7 @@ Partial Friend Class InvoiceEditForm
                     End If
                     If isDone Then
                         ExcelExportHelper.CloseOpenWindows(EntryKind, TableName, True)
-                        ExcelExportHelper.ReportConfigs(TableName)._oj(AppConstants.ExportKind._aN)
+                        ExcelExportHelper.ReportConfigs(TableName).ReleaseSheet(AppConstants.ExportKind._aN)
                     End If
                     exporter = Nothing
                 Catch ex As Exception
@@ -323,17 +323,97 @@ Partial Friend Class InvoiceEditForm
         Return True
     End Function
 
-    Private Sub OpenPaymentFromGrid(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub OpenPaymentFromGrid(sender As Object, e As DataGridViewCellEventArgs) Handles PaymentGrid.CellDoubleClick
         ' Row index -1 is the header row, so clicking a header opens nothing.
         If e.RowIndex <> -1 Then
             EditPayment(EditPaymentButton, Nothing)
         End If
     End Sub
 
-    Private Sub OpenItemFromGrid(sender As Object, e As DataGridViewCellEventArgs)
+    Private Sub OpenItemFromGrid(sender As Object, e As DataGridViewCellEventArgs) Handles InvoiceBodyGrid.CellDoubleClick
         If e.RowIndex <> -1 Then
             EditSelectedRecord(EditItemButton, Nothing)
         End If
     End Sub
+
+    Private Sub InvoiceEditForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        Try
+            ' The combo index is the status number (OnPositionChanged), in the order of
+            ' SummaryLabels.
+            StatusTwoCombo.Items.Clear()
+            StatusTwoCombo.Items.AddRange(ExcelExportHelper.SummaryLabels)
+            IsRecordValid()
+        Catch ex As Exception
+            AppModule.FormatErrorMessage(EntryKind, ex, "Load", False)
+        End Try
+    End Sub
+
+    ''' <summary>
+    ''' Shows BoundRecord in the controls (the columns CanClose saves), its status and balance, its
+    ''' lines and payments with their count and sums, and the custom fields.
+    ''' </summary>
+    Friend Overrides Function IsRecordValid() As Boolean
+        Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(TableName).Options
+        Dim invoiceFilter As String
+        Dim lines, payments As DataView
+        Dim status As Integer
+        Dim total As Decimal
+
+        With BoundRecord
+            IdTextBox.Text = CStr(.Item("InvoiceId"))
+            If .Item("InvoiceDate") <> Date.MinValue Then InvoiceDatePicker.Value = .Item("InvoiceDate")
+            ShipDatePicker.Checked = (.Item("ShipDate") <> Date.MinValue)
+            If ShipDatePicker.Checked Then ShipDatePicker.Value = .Item("ShipDate")
+            SalesRepNameCombo.Text = CStr(.Item("SalesRepName"))
+            PaymentTermCombo.Text = CStr(.Item("PaymentTerm"))
+            DueDateTextBox.Text = CStr(.Item("DueDate"))
+            ShipViaCombo.Text = CStr(.Item("ShipVia"))
+            OrderIdTextBox.Text = CStr(.Item("OrderId"))
+            CustomerIdTextBox.Text = CStr(.Item("CustomerId"))
+            CustomerNameTextBox.Text = CStr(.Item("CustomerName"))
+            CustomerAddressTextBox.Text = CStr(.Item("CustomerAddress"))
+            CustomerCityStateTextBox.Text = CStr(.Item("CustomerCityState"))
+            CustomerZipTextBox.Text = CStr(.Item("CustomerZip"))
+            CustomerCountryTextBox.Text = CStr(.Item("CustomerCountry"))
+            CustomerEmailTextBox.Text = CStr(.Item("CustomerEmail"))
+            CustomerPhoneTextBox.Text = CStr(.Item("CustomerPhone"))
+            ShipNameTextBox.Text = CStr(.Item("ShipName"))
+            ShipAddressTextBox.Text = CStr(.Item("ShipAddress"))
+            ShipCityStateTextBox.Text = CStr(.Item("ShipCityState"))
+            ShipZipTextBox.Text = CStr(.Item("ShipZip"))
+            ShipCountryTextBox.Text = CStr(.Item("ShipCountry"))
+            ShipContactTextBox.Text = CStr(.Item("ShipContact"))
+            NotesTextBox.Text = CStr(.Item("Notes"))
+
+            status = CInt(.Item("StatusTwo"))
+            StatusLabel.Text = If(status >= 0 And status <= UBound(ExcelExportHelper.SummaryLabels), ExcelExportHelper.SummaryLabels(status), "")
+            StatusTwoCombo.SelectedIndex = IIf(status >= 0 And status < StatusTwoCombo.Items.Count, status, -1)
+            BalanceDueLabel.Text = ExcelExportHelper.FormatDecimal(CDec(.Item("Balance")))
+
+            invoiceFilter = "InvoiceId = '" & Replace(CStr(.Item("InvoiceId")), "'", "''") & "'"
+        End With
+
+        ' The lines are bound through a BindingSource over a DataView, the shape the line and
+        ' sheet code casts the grid's DataSource to.
+        lines = importer.QueryView(importer.EntryKind, invoiceFilter, "", True, True)
+        InvoiceBodyGrid.DataSource = New BindingSource(lines, "")
+        total = 0
+        For Each line As DataRowView In lines
+            If IsNumeric(line("Amount")) Then total += CDec(line("Amount"))
+        Next
+        ItemsCountLabel.Text = CStr(lines.Count)
+        ItemsTotalLabel.Text = ExcelExportHelper.FormatDecimal(total)
+
+        payments = importer.QueryView(importer._3cA, invoiceFilter, "", True, True)
+        PaymentGrid.DataSource = payments
+        total = 0
+        For Each payment As DataRowView In payments
+            If IsNumeric(payment("AppliedAmount")) Then total += CDec(payment("AppliedAmount"))
+        Next
+        PaymentsLabel.Text = ExcelExportHelper.FormatDecimal(total)
+
+        GridPopulator.PopulateGrid(EntryKind, TableName, BoundRecord, CustomFieldGrid, True, New Integer() {150, 100})
+        Return True
+    End Function
 
 End Class

@@ -5,21 +5,21 @@ Partial Class InvoiceEditForm
     ''' Opens the current invoice line in the item dialog, then brings the grid back to the same row
     ''' and scroll position.
     ''' </summary>
-    Private Sub EditSelectedRecord(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub EditSelectedRecord(ByVal sender As Object, ByVal e As System.EventArgs) Handles EditItemButton.Click
         Dim _AssetID As Long
-        If CanEditRecords() Then
+        If _ty() Then
             If InvoiceBodyGrid.CurrentRow Is Nothing Then
                 AppModule.ShowMessage("No row selected.", MsgBoxStyle.Information, AppModule.DefaultCaption)
                 Exit Sub
             End If
-            _AssetID = CLng(InvoiceBodyGrid.CurrentRow.Cells("Asset ID").Value)
+            _AssetID = CLng(InvoiceBodyGrid.CurrentRow.Cells("LineId").Value)
             ' Row position and scroll offset are taken before the dialog opens, because the dialog
             ' may reload the grid.
             Dim _Position As Integer = InvoiceBodyGrid.CurrentRow.Index
             Dim _FirstDisplayed As Integer = InvoiceBodyGrid.FirstDisplayedScrollingRowIndex
             Try
                 Dim _Importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(TableName).Options
-                Dim _Data As TypedDataRow = _Importer.LookupRecord(_Importer.KeyField, _AssetID)
+                Dim _Data As TypedDataRow = _Importer.LookupRecord(_Importer.EntryKind, _AssetID)
                 If _Data Is Nothing Then
                     AppModule.ShowMessage("Transfer Not Found " & CStr(_AssetID), MsgBoxStyle.Exclamation, AppModule.DefaultCaption)
                     Exit Sub
@@ -45,7 +45,7 @@ Partial Class InvoiceEditForm
         End If
     End Sub
 
-    Private Sub OnCellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub OnCellDoubleClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles CustomFieldGrid.CellDoubleClick
         ' Row index -1 is the column header, so double-clicking a header does nothing.
         If e.RowIndex <> -1 Then
             If CustomFieldGrid.CurrentRow IsNot Nothing Then
@@ -54,7 +54,7 @@ Partial Class InvoiceEditForm
         End If
     End Sub
 
-    Private Sub ClearCellValue(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
+    Private Sub ClearCellValue(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs) Handles CustomFieldGrid.CellEndEdit
         CustomFieldGrid.Rows(e.RowIndex).ErrorText = String.Empty
     End Sub
 
@@ -72,7 +72,7 @@ Partial Class InvoiceEditForm
     End Sub
 
     Private Sub ForwardCellClick(ByVal sender As Object, ByVal e As System.Windows.Forms.DataGridViewCellEventArgs)
-        OpenCurrentItem(Nothing, Nothing)
+        EditSelectedRecord(Nothing, Nothing)
     End Sub
 
     Private Sub HandleEmptyEvent(ByVal sender As Object, ByVal e As System.EventArgs)

@@ -102,14 +102,14 @@ Partial Friend Class InvoiceItemForm
         CloseButton.Location = New Point(MainTabs.Left + MainTabs.Width - CloseButton.Width, CInt((BottomPanel.Height - CloseButton.Height) / 2))
 
         Try
-            ' A failing layout restore must not stop the window from opening.
+            ' A failing load handler must not stop the window from opening.
             ExcelExportHelper.ReportConfigs(TableName).Config.RestoreWindowBounds("FormLoad", Me)
         Catch ex As Exception
         End Try
 
         Try
             With ExcelExportHelper.ReportConfigs(TableName).Options
-                ProductNameBox.MaxLength = .GetMaxLength(.EntryKind, "ID")
+                ProductNameBox.MaxLength = ._4aA(.EntryKind, "ID")
             End With
             IsRecordValid()
         Catch ex As Exception
@@ -117,10 +117,27 @@ Partial Friend Class InvoiceItemForm
 
     End Sub
 
-    ''' <summary> Clears the error text of the row of the clicked cell.</summary>
-    Private Sub CustomerDataGridClick(sender As Object, e As DataGridViewCellEventArgs)
+    ''' <summary> Clears the error text of the row of the edited cell.</summary>
+    Private Sub CustomerDataGridClick(sender As Object, e As DataGridViewCellEventArgs) Handles ItemsGrid.CellEndEdit
         ItemsGrid.Rows(e.RowIndex).ErrorText = String.Empty
     End Sub
 #End Region
+
+    ''' <summary>
+    ''' Shows the line's product and amount, the invoice it belongs to, and the custom fields.
+    ''' </summary>
+    Friend Overrides Function IsRecordValid() As Boolean
+        ProductNameBox.Text = CStr(BoundRecord("Product_ID"))
+        LineTotalBox.Text = CStr(BoundRecord("Amount"))
+        If oInvoiceItemForm IsNot Nothing Then
+            With oInvoiceItemForm.BoundRecord
+                InvoiceIdLabel.Text = "Invoice Id: " & CStr(.Item("InvoiceId"))
+                DescriptionLabel.Text = CStr(.Item("CustomerId"))
+                CustomerNameLabel.Text = CStr(.Item("CustomerName"))
+            End With
+        End If
+        GridPopulator.PopulateGrid(EntryKind, TableName, BoundRecord, ItemsGrid, True, New Integer() {150, 100})
+        Return True
+    End Function
 
 End Class

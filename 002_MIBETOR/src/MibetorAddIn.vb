@@ -18,14 +18,15 @@ Public Class MibetorAddIn
         ExcelInfoReader.ReadExcelInfo(version, bitness, excelPath)
         AppModule.TimeoutSeconds = version
 
-        ' Data, templates and the log live under the user's application data.
-        dataFolder = IO.Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "MIBETOR")
-        IO.Directory.CreateDirectory(dataFolder)
+        ' Settings, data, templates and the log live under the user's application data, in the
+        ' folder that SettingsStore names ConfigPath.
         AppModule.DefaultCaption = "MIBETOR"
-        AppModule.RetryLabel = dataFolder & "\"
-        AppModule.LogFileName = dataFolder & "\MIBETOR.log"
         AppModule.InitialToken = "MIBETOR"
         AppModule.HostName = "Data"
+        dataFolder = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\" & AppModule.InitialToken & "\" & AppModule.HostName & "\"
+        IO.Directory.CreateDirectory(dataFolder)
+        AppModule.RetryLabel = dataFolder
+        AppModule.LogFileName = dataFolder & "MIBETOR.log"
         AppModule.RemoteAddress = "taskPane"
         AppModule.UserName = Environment.UserName
         AppModule.ScaleFactor = 100
@@ -35,18 +36,16 @@ Public Class MibetorAddIn
         AppModule.MainForm = New MainForm()
         Dim handle As IntPtr = AppModule.MainForm.Handle
 
-        ExcelExportHelper.ReportConfigs = New WorkbookConfigs()
         ExcelExportHelper.IsExporting = True
         Call New RibbonCallbacks().InitializeWorkbookState()
 
         Call New SplashForm().Show()
 
-        For Each book As Workbook In ExcelExportHelper.ExcelApplication.Workbooks
-            ExcelExportHelper.ReportConfigs.Register(WorkbookPathHelper.GetWorkbookFileName(book))
-        Next
-        ' A workbook's own window events build its task pane; the one active now gets it here.
-        If ExcelExportHelper.ExcelApplication.ActiveWorkbook IsNot Nothing Then
-            ExcelExportHelper.ReportConfigs(WorkbookPathHelper.GetWorkbookFileName(ExcelExportHelper.ExcelApplication.ActiveWorkbook)).EnsureTaskPane(ExcelExportHelper.ExcelApplication.ActiveWindow)
+        ' InitializeWorkbookState registered the open workbooks. A workbook's own window events
+        ' build its task pane; the one active now gets it here.
+        Dim active As Workbook = ExcelExportHelper.ExcelApplication.ActiveWorkbook
+        If active IsNot Nothing AndAlso ExcelExportHelper.ReportConfigs.ContainsWorkbook(WorkbookPathHelper.GetWorkbookFileName(active)) Then
+            ExcelExportHelper.ReportConfigs(WorkbookPathHelper.GetWorkbookFileName(active)).EnsureTaskPane(ExcelExportHelper.ExcelApplication.ActiveWindow)
         End If
         AddHandler ExcelExportHelper.ExcelApplication.WorkbookOpenEvent, AddressOf OnWorkbookOpen
     End Sub

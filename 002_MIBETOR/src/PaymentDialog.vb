@@ -43,6 +43,20 @@ Friend Class PaymentDialog
         Return _newAmount
     End Function
 
+    Private Sub OkButton_Click(sender As Object, e As EventArgs)
+        ' The amount must be a number above zero; otherwise the dialog stays open.
+        If Not IsNumeric(Trim(AmountTextBox.Text)) OrElse CDec(Trim(AmountTextBox.Text)) <= 0 Then
+            AppModule.ShowMessage("Amount is not valid.", MsgBoxStyle.OkOnly + MsgBoxStyle.Information, AppModule.DefaultCaption)
+            AmountTextBox.Focus()
+            Me.DialogResult = DialogResult.None
+            Exit Sub
+        End If
+        _newAmount = CDec(Trim(AmountTextBox.Text))
+        _paymentDate = DatePicker.Value
+        _notes = NotesTextBox.Text
+        Me.Close()
+    End Sub
+
     Private Sub cmdCancel_Click(sender As Object, e As EventArgs) Handles CancelButton.Click
         _newAmount = 0.0
         Me.Close()

@@ -263,4 +263,31 @@ Done:
     End Sub
 #End Region
 
+    ''' <summary>
+    ''' Shows BoundRecord in the controls, and the customer and balance due of its invoice, the
+    ''' balance CanClose checks the amount against.
+    ''' </summary>
+    Friend Overrides Function IsRecordValid() As Boolean
+        Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(TableName).Options
+        Dim invoice As TypedDataRow = Nothing
+
+        With BoundRecord
+            InvoiceIdLabel.Text = CStr(.Item("InvoiceID"))
+            If .Item("PaymentDate") <> Date.MinValue Then CreatedDatePicker.Value = .Item("PaymentDate")
+            PaymentTermComboBox.Text = CStr(.Item("PaymentTerm"))
+            CheckNumberTextBox.Text = CStr(.Item("CheckNumber"))
+            AmountTextBox.Text = CStr(.Item("Amount"))
+            NotesTextBox.Text = CStr(.Item("Notes"))
+        End With
+
+        If InvoiceIdLabel.Text <> "" Then invoice = importer.LookupRecord(importer._q1, InvoiceIdLabel.Text)
+        If invoice IsNot Nothing Then
+            CustomerIdValueLabel.Text = CStr(invoice("CustomerId"))
+            CustomerNameLabel.Text = CStr(invoice("CustomerName"))
+            _balanceDue = CDec(invoice("Balance"))
+        End If
+        BalanceDueLabel.Text = ExcelExportHelper.FormatDecimal(_balanceDue)
+        Return True
+    End Function
+
 End Class

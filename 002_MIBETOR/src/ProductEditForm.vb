@@ -209,7 +209,7 @@ Friend Class ProductEditForm
 
                     AppModule.ShowMessage("" & countText, MsgBoxStyle.Information, AppModule.DefaultCaption)
                     With ExcelExportHelper.ReportConfigs(TableName).Options
-                        ._BBA(._IS)
+                        .ClearTableRows(._IS)
                     End With
 
                 Catch ex As Exception
@@ -362,6 +362,16 @@ Friend Class ProductEditForm
         bS = False
         Return bS
 
+    End Function
+
+    Friend Overrides Function IsRecordValid() As Boolean
+        ' Shows the columns CanClose saves under a name (the others are named by hidden text),
+        ' and the custom fields.
+        CategoryCombo.Text = CStr(BoundRecord("ProductCategory"))
+        StockBox.Text = CStr(BoundRecord("Stock"))
+        TaxableCheck.Checked = CBool(BoundRecord("IsTaxable"))
+        GridPopulator.PopulateGrid(EntryKind, TableName, BoundRecord, CustomFieldGrid, False, New Integer() {150, 100})
+        Return True
     End Function
 
 End Class

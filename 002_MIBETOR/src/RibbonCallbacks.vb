@@ -53,7 +53,7 @@ Friend Class RibbonCallbacks
             End Try
             ' This runs after the Try block whether initialization succeeded or was reported as an
             ' error.
-            ExcelExportHelper.IsCancelled = True
+            ExcelExportHelper.IsInitialized = True
         End If
     End Sub
 
@@ -149,7 +149,7 @@ Friend Class RibbonCallbacks
                     Try
                         Dim fileName As String = WorkbookPathHelper.GetWorkbookFileName(ExcelExportHelper.ExcelApplication.ActiveSheet.Parent)
                         If ExcelExportHelper.ReportConfigs.ContainsWorkbook(fileName) Then
-                            enabled = ExcelExportHelper.ReportConfigs(fileName).GetSlot(SheetColumn.SelectedSheet).ResolvedSheet IsNot Nothing
+                            enabled = ExcelExportHelper.ReportConfigs(fileName).GetSlot(AppConstants.ExportKind.Invoice).ResolvedSheet IsNot Nothing
                         End If
                     Catch ex As Exception
                         enabled = False
@@ -330,7 +330,7 @@ Friend Class RibbonCallbacks
                             AppModule.ShowMessage("The Contact types of support website was not possible to open. Error: " & ex.Message, MsgBoxStyle.Information, AppModule.DefaultCaption)
                         End Try
                     Case "helpAbout"
-                        Dim aboutForm As SendEmailForm = New SendEmailForm()
+                        Dim aboutForm As LicenseForm = New LicenseForm(AppModule.DefaultCaption, AppModule.BuildVersionString(), CStr(AppModule.ActiveConfig(AppConstants.SettingKey.Legacy)), CStr(AppModule.ActiveConfig(AppConstants.SettingKey.Full)), False, True)
                         aboutForm.ShowDialog()
                     Case "controlsOptions"
                         Call New OptionsForm(0, fileName).ShowDialog()

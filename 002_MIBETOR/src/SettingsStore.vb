@@ -36,6 +36,30 @@ Partial Friend Class SettingsStore
   Dim _appFolder As String
   Dim _subFolder As String
   Dim _dataFile As String
+  ''' <summary>
+  ''' Sizes the slots for the schema, finds the folders, loads the defaults and then the stored
+  ''' values. useFile keeps the Computed slots also in the data file in the per-user folder.
+  ''' </summary>
+  Friend Sub New(ByVal useFile As Boolean, ByVal appFolder As String, ByVal subFolder As String, ByVal items As List(Of AppConstants.ItemRecord))
+    _useFile = useFile
+    _appFolder = appFolder
+    _subFolder = subFolder
+    _section = "Settings"
+    _allowedKeysName = "AllowedChanges"
+    _upperBound = -1
+    For Each item As AppConstants.ItemRecord In items
+      If item._sX > _upperBound Then _upperBound = CShort(item._sX)
+    Next
+    ReDim _values(_upperBound)
+    ReDim _names(_upperBound)
+    ReDim _defaults(_upperBound)
+    ReDim _types(_upperBound)
+    ReDim _origins(_upperBound)
+    InitPaths()
+    _dataFile = ConfigPath & "Settings.dat"
+    LoadItems(items)
+    SyncSettings()
+  End Sub
   Private Sub LoadItems(ByVal items As List(Of AppConstants.ItemRecord))
 
     For Each item As AppConstants.ItemRecord In items
@@ -115,7 +139,7 @@ Partial Friend Class SettingsStore
             For i = LBound(entries, 1) To UBound(entries, 1)
               entryName = Trim(entries(i, 0))
               If StrComp(entryName, _allowedKeysName, CompareMethod.Text) <> 0 Then
-                For index = 0 To _the_fields_modell_upper_bound
+                For index = 0 To _upperBound
                   If StrComp(entryName, _names(index), CompareMethod.Text) = 0 Then
                     _values(index) = ConvertValue(entries(i, 1), CType(_types(index), VariantType))
                     Exit For
@@ -141,7 +165,7 @@ Partial Friend Class SettingsStore
         If found Then
           allowedNames = Split(allowedList, ",", -1, CompareMethod.Text)
           needSave = False
-          For i = 0 To _the_fields_modell_upper_bound
+          For i = 0 To _upperBound
             If _origins(i) = AppConstants.Origin.Computed Then
               ' A registry value that differs from the file counts as a change only for Computed
               ' slots.
@@ -174,7 +198,7 @@ Partial Friend Class SettingsStore
           Next
         Else
           needSave = False
-          For i = 0 To _the_fields_modell_upper_bound
+          For i = 0 To _upperBound
             If _origins(i) = AppConstants.Origin.Computed Then
               ' The registry section was empty or unreadable, so the file values are used as they
               ' are.
@@ -184,7 +208,7 @@ Partial Friend Class SettingsStore
         End If
       Else
         needSave = False
-        For i = 0 To _the_fields_modell_upper_bound
+        For i = 0 To _upperBound
           If _origins(i) = AppConstants.Origin.Computed Then
             ' With no file yet, one is written only when some Computed value differs from its
             ' default.
@@ -246,7 +270,7 @@ Partial Friend Class SettingsStore
   End Sub
   Default Public Property Item(ByVal key As AppConstants.SettingKey) As Object
     Get
-      If key >= 0 AndAlso key < _upperBound Then
+      If key >= 0 AndAlso key <= _upperBound Then
         If key = AppConstants.SettingKey.FileContent Then
           If _values(AppConstants.SettingKey.FilePath) = "" OrElse _values(AppConstants.SettingKey.FileName) = "" Then
             Return Nothing
@@ -294,7 +318,7 @@ Partial Friend Class SettingsStore
     Dim count As Integer
     count = 0
     Try
-      For i As Integer = 0 To _the_fields_modell_upper_bound
+      For i As Integer = 0 To _upperBound
         If _origins(i) = AppConstants.Origin.Computed Then
           names(count) = _names(i)
           values(count) = _values(i)

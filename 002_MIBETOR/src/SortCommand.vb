@@ -43,7 +43,7 @@ Partial Friend Class SortCommand
 
         ' These tables are offered only when this slot is set, which keeps the two lists the same
         ' length either way.
-        If oNeedHandler.GetSlot(8)._US IsNot Nothing Then
+        If oNeedHandler.GetSlot(8).ResolvedSheet IsNot Nothing Then
             _ItemsIID.Add("Dimensions")
             _IDs.Add(CT._pb)
             _ItemsIID.Add("Reports")
@@ -52,7 +52,7 @@ Partial Friend Class SortCommand
 
         ' "Reports" can appear twice in the combo, but each entry keeps its own ID because
         ' selection goes by index, not by text.
-        If oNeedHandler.GetSlot(8 + 12)._US IsNot Nothing Then
+        If oNeedHandler.GetSlot(9).ResolvedSheet IsNot Nothing Then
             _ItemsIID.Add("Publish Books")
             _IDs.Add(CT._Su)
             _ItemsIID.Add("HC")
@@ -207,7 +207,7 @@ Partial Friend Class SortCommand
                 '
                 '-----------------------------------------------------------------------------------
                 Dim oNeedAdd As New FieldEditorForm
-                If Not oNeedAdd._AI(_nGAddinIID, tabName, Nid) Then
+                If Not oNeedAdd.NewColumn(_nGAddinIID, tabName, Nid) Then
                     Exit Sub
                 End If
 
@@ -221,7 +221,7 @@ Partial Friend Class SortCommand
                 If odGrid.CurrentRow Is Nothing Then Exit Sub
 
                 Dim oNeedEdit As New FieldEditorForm
-                If Not oNeedEdit._LF(_nGAddinIID, tabName, Nid, odGrid) Then Exit Sub
+                If Not oNeedEdit.EditColumn(_nGAddinIID, tabName, Nid, odGrid) Then Exit Sub
 
             Case AppConstants.EditAction._TP
                 '-----------------------------------------------------------------------------------
@@ -234,10 +234,10 @@ Partial Friend Class SortCommand
                 ' Only Cancel stops the delete; OK continues.
                 If AppModule.ShowMessage(CStr("Are you sure you want to delete the table entry -- " & odGrid.CurrentRow.Cells("itemName").Value & "?" & vbCrLf & vbCrLf & "This action cannot be undone."), MsgBoxStyle.OkCancel Or MsgBoxStyle.Question, AppModule.DefaultCaption) = MsgBoxResult.Cancel Then Exit Sub
 
-                Dim name As String = ExcelExportHelper.ReportConfigs(tabName).Options._LbA(Nid)
+                Dim name As String = ExcelExportHelper.ReportConfigs(tabName).Options.GetTableNameAt(Nid)
                 Dim currVal As String = CStr(odGrid.CurrentRow.Cells("ItemName").Value)
 
-                Dim ent As String = ExcelExportHelper.ReportConfigs(tabName).Options._qQ(AppConstants.EditAction._TP _
+                Dim ent As String = ExcelExportHelper.ReportConfigs(tabName).Options.ApplyColumnChange(AppConstants.EditAction._TP _
                                                               , name _
                                                               , currVal, "", 0, 0, "", "", "", 0, "")
                 ' A non-empty result is a message for the user.

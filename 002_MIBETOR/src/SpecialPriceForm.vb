@@ -49,7 +49,7 @@ Partial Friend Class SpecialPriceForm
         _configKey = configKey
         ' This call is required for windows form Designer
         InitializeComponent()
-        ' The row must have VendorID and VendorName columns; Load reads both.
+        ' The row is the customer's (CustomerForm stage 5); Load reads its ID and name.
         _vendorRow = vendorRow
     End Sub
 
@@ -265,8 +265,9 @@ Partial Friend Class SpecialPriceForm
             _searchOperators(3) = ">="
             _searchOperators(4) = "<"
             _searchOperators(5) = "<="
-            Me._vendorId = CStr(_vendorRow("VendorID"))
-            Me._vendorName = CStr(_vendorRow("VendorName"))
+            OperatorComboBoxProperty.Items.AddRange(_searchOperators)
+            Me._vendorId = CStr(_vendorRow("CustomerID"))
+            Me._vendorName = CStr(_vendorRow("CustomerName"))
             '
             Me.CustomerIdTextBoxProperty.Text = _vendorId
             Me.CustomerNameTextBoxProperty.Text = _vendorName
@@ -556,6 +557,48 @@ Partial Friend Class SpecialPriceForm
         End If
     End Sub
     ''
+    Private Sub FieldComboBoxProperty_Validating(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles FieldComboBoxProperty.Validating
+        ' Only a field of the list (or none) may be left in the box.
+        If FieldComboBoxProperty.Text <> "" AndAlso FieldComboBoxProperty.Items.IndexOf(FieldComboBoxProperty.Text) < 0 Then
+            AppModule.ShowMessage("Unknown field: " & FieldComboBoxProperty.Text, MsgBoxStyle.Exclamation, AppModule.DefaultCaption)
+            e.Cancel = True
+        End If
+    End Sub
+    ''
+    Private Sub FilterButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles FilterButtonProperty.Click
+        Dim fieldName As String = FieldComboBoxProperty.Text
+        Dim value As String = Trim(SearchValueTextBoxProperty.Text)
+        Dim filter As String
+
+        If fieldName = "" OrElse OperatorComboBoxProperty.SelectedIndex < 0 OrElse Not _priceTable.Columns.Contains(fieldName) Then Exit Sub
+        ' The value is quoted by the kind of the column: dates in #, numbers as they are, text in
+        ' quotes.
+        Select Case GetColumnKind(fieldName)
+            Case AppConstants.ColumnKind._XI
+                If Not IsDate(value) Then Exit Sub
+                value = "#" & CDate(value).ToString("MM/dd/yyyy", Globalization.CultureInfo.InvariantCulture) & "#"
+            Case AppConstants.ColumnKind._laA
+                If Not IsNumeric(value) Then Exit Sub
+                value = CDec(value).ToString(Globalization.CultureInfo.InvariantCulture)
+            Case Else
+                value = "'" & Replace(value, "'", "''") & "'"
+        End Select
+        filter = "[" & fieldName & "] " & _searchOperators(OperatorComboBoxProperty.SelectedIndex) & " " & value
+        Try
+            _priceTable.DefaultView.RowFilter = filter
+            Me.Text = _formTitle & " - " & filter
+        Catch ex As Exception
+            AppModule.ShowMessage(ex.Message, MsgBoxStyle.Exclamation, AppModule.DefaultCaption)
+        End Try
+    End Sub
+    ''
+    Private Sub SetAsDefaultButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles SetAsDefaultButtonProperty.Click
+        ' Kept as "Field, OperatorIndex", the form LoadGrid reads; SaveFormLayout writes it on
+        ' closing.
+        If FieldComboBoxProperty.Text = "" OrElse OperatorComboBoxProperty.SelectedIndex < 0 Then Exit Sub
+        _formInfo.DefaultSearchOption = FieldComboBoxProperty.Text & ", " & CStr(OperatorComboBoxProperty.SelectedIndex)
+    End Sub
+    ''
     Public Sub HandleColumnToggleClick(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim button As ToolStripButton
 
@@ -575,7 +618,7 @@ Partial Friend Class SpecialPriceForm
 
         If dataType Is GetType(Date) Then
             kind = AppConstants.ColumnKind._XI
-        ElseIf dataType Is GetType(Decimal) Or dataType Is GetType(Integer) Or dataType Is GetType(Short) Or dataType Is GetType(Byte) Then
+        ElseIf dataType Is GetType(Decimal) Or dataType Is GetType(Double) Or dataType Is GetType(Integer) Or dataType Is GetType(Short) Or dataType Is GetType(Byte) Then
             kind = AppConstants.ColumnKind._laA
         ElseIf dataType Is GetType(String) Then
             kind = AppConstants.ColumnKind._fS

@@ -210,4 +210,13 @@ Partial Friend Class SupplierEditForm
 
 #End Region
 
+    ''' <summary>
+    ''' Shows the custom fields of BoundRecord (the other columns are named by hidden text).
+    ''' </summary>
+    Friend Overrides Function IsRecordValid() As Boolean
+        GridPopulator.PopulateGrid(EntryKind, TableName, BoundRecord, Me.CustomFieldGrid, False, New Integer() {150, 100})
+        Return True
+    End Function
+
+
 End Class

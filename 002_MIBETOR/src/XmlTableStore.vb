@@ -117,7 +117,7 @@ Friend Class XmlTableStore
         Try
             ' If there is no catalog file yet, an empty four-column table is made in memory; it is
             ' written only when a row is added.
-            If Not MyServiceAccess.Computer.FileSystem.FileExists(AppModule.RetryLabel & _fileName) Then
+            If Not My.Computer.FileSystem.FileExists(AppModule.RetryLabel & _fileName) Then
                 _catalog = New TypedDataTable
                 _catalog.TableName = ""
                 _catalog.Columns.Add("", GetType(Integer))
@@ -175,7 +175,7 @@ Friend Class XmlTableStore
             Return Nothing
         End Try
 
-        If Not MyServiceAccess.Computer.FileSystem.FileExists(_definitionFile) Then
+        If Not My.Computer.FileSystem.FileExists(_definitionFile) Then
             Return Nothing
         End If
 
@@ -384,10 +384,10 @@ Friend Class XmlTableStore
         Next
 
         fileName = baseName & ""
-        If MyServiceAccess.Computer.FileSystem.FileExists(AppModule.RetryLabel & fileName) Then
+        If My.Computer.FileSystem.FileExists(AppModule.RetryLabel & fileName) Then
             baseName = baseName & ""
             fileName = String.Format(baseName, counter)
-            While MyServiceAccess.Computer.FileSystem.FileExists(AppModule.RetryLabel & fileName)
+            While My.Computer.FileSystem.FileExists(AppModule.RetryLabel & fileName)
                 counter = counter + 1
                 fileName = String.Format(baseName, counter)
             End While
