@@ -322,17 +322,17 @@ Module AppConstants
         Apply = 8
         Delete = 9
         _ui = 10
+        cEnum_SaveWindow = 11
+        cEnum_DeleteWindow = 12
+        cEnum_CancelWindow = 13
+        cEnum_BillWindow = 14
         _Mw = 99
         oCanCancel = 20040511
 
         _JR = Save
         _Xr = Apply
         _bA = Save
-        cEnum_SaveWindow = Save
-        cEnum_SaveAndDoNothing = Save
-        cEnum_CancelWindow = Cancel
-        cEnum_BillWindow = Apply
-        cEnum_DeleteWindow = Delete
+        cEnum_SaveAndDoNothing = cEnum_SaveWindow
     End Enum
 
     ''' <summary>

@@ -206,8 +206,8 @@ Partial Friend Class BackupForm
                 If IsKnownColumn(fieldName) Then Continue For
             End If
 
-            columnIndex = _tableType.GetColumnIndex(tableName, fieldName)
-            description = _tableType.GetColumnDescription(tableName, columnIndex)
+            columnIndex = _tableType.GetFieldIndex(tableName, fieldName)
+            description = _tableType._e6(tableName, columnIndex)
             alignmentText = ""
             alignment = CType(_tableType.GetColumnAlignment(tableName, columnIndex), DataGridViewContentAlignment)
             ' Alignments other than these three middle values show as blank text.
@@ -229,7 +229,7 @@ Partial Friend Class BackupForm
                     ' Rows match by name without regard to case; if none matches, the grid is left
                     ' unchanged.
                     If StrComp(fieldName, CStr(gridRow.Cells("Column1").Value), CompareMethod.Text) = 0 Then
-                        gridRow.Cells("Column2").Value = _tableType.GetColumnDescription(tableName, columnIndex)
+                        gridRow.Cells("Column2").Value = _tableType._e6(tableName, columnIndex)
                         gridRow.Cells("Column3").Value = alignmentText
                         Exit For
                     End If

@@ -616,7 +616,7 @@ Partial Friend Class CaseInsensitiveMatchers    '  ********   Partial class file
             Dim items As ComInteropHelpers()
             Try
                 If Me.Stage = AppConstants.StorageMode._MF Then
-                    Me.Context.SaveValue(AppConstants.SettingKey2._Uq, ConcatPaths("", Me.Context.EventSource._yz))
+                    Me.Context.SaveValue(AppConstants.SettingKey2._Uq, ConcatPaths("", Me.Context.EventSource.FilePath))
                 Else
                     fileName = GetFileNameWithoutExtension(Me.FilePath)
                     Me.Context.SaveValue(AppConstants.SettingKey2._Uq, fileName)

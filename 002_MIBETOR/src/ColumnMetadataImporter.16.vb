@@ -95,9 +95,17 @@ Partial Friend Class ColumnMetadataImporter
     End Function
 
     ''' <summary>
-    ''' The names of the table's columns, in column order.
+    ''' The table's user-defined columns: the list ImportColumnMetadata stores on the table of the
+    ''' columns that are not among the table's standard columns (_columnMap); Nothing when there are none.
     ''' </summary>
     Public Function _I6(ByVal tableRef As Object) As String()
+        Return CType(ResolveTable(tableRef).ExtendedProperties(_indexColumns), String())
+    End Function
+
+    ''' <summary>
+    ''' The names of all the table's columns, in column order.
+    ''' </summary>
+    Public Function GetFieldNames(ByVal tableRef As Object) As String()
         Dim table As TypedDataTable = ResolveTable(tableRef)
         Dim names(table.Columns.Count - 1) As String
         For index As Integer = 0 To table.Columns.Count - 1
@@ -129,6 +137,52 @@ Partial Friend Class ColumnMetadataImporter
     ''' </summary>
     Public Function _e6(ByVal tableRef As Object, ByVal columnRef As Object) As String
         Return CStr(FindColumn(tableRef, columnRef).ExtendedProperties(LabelColumn))
+    End Function
+
+    ''' <summary>
+    ''' The column's caption (its name when the metadata gave it none); "" when there is no such column.
+    ''' </summary>
+    Public Function _P5(ByVal tableRef As Object, ByVal columnRef As Object) As String
+        Dim column As DataColumn = FindColumn(tableRef, columnRef)
+        If column Is Nothing Then Return ""
+        Return column.Caption
+    End Function
+
+    ''' <summary>
+    ''' The column's default value as text: the value ImportColumnMetadata stored under KeyName, which
+    ''' FillRowValues gives new rows; "" when none.
+    ''' </summary>
+    Public Function _3m(ByVal tableRef As Object, ByVal columnRef As Object) As String
+        Dim column As DataColumn = FindColumn(tableRef, columnRef)
+        If column Is Nothing OrElse Not column.ExtendedProperties.ContainsKey(KeyName) Then Return ""
+        Return CStr(column.ExtendedProperties(KeyName))
+    End Function
+
+    ''' <summary>
+    ''' The notes stored for the column (the description ImportColumnMetadata keeps under _captionKey); "" when none.
+    ''' </summary>
+    Public Function GetNotes(ByVal tableRef As Object, ByVal columnRef As Object) As String
+        Dim column As DataColumn = FindColumn(tableRef, columnRef)
+        If column Is Nothing OrElse Not column.ExtendedProperties.ContainsKey(_captionKey) Then Return ""
+        Return CStr(column.ExtendedProperties(_captionKey))
+    End Function
+
+    ''' <summary>
+    ''' The column's stored alignment (the position ApplyColumnChange saves, read back by
+    ''' ImportColumnMetadata under _groupColumn): Excel's left, centre and right (-4131, -4108, -4152)
+    ''' as the grid's MiddleLeft, MiddleCenter and MiddleRight; MiddleLeft for anything else.
+    ''' </summary>
+    Public Function GetColumnAlignment(ByVal tableRef As Object, ByVal columnRef As Object) As Integer
+        Dim column As DataColumn = FindColumn(tableRef, columnRef)
+        Dim position As Integer = 0
+        If column IsNot Nothing AndAlso column.ExtendedProperties.ContainsKey(_groupColumn) Then position = CInt(column.ExtendedProperties(_groupColumn))
+        Select Case position
+            Case -4108
+                Return DataGridViewContentAlignment.MiddleCenter
+            Case -4152
+                Return DataGridViewContentAlignment.MiddleRight
+        End Select
+        Return DataGridViewContentAlignment.MiddleLeft
     End Function
 
     ''' <summary>
@@ -165,46 +219,218 @@ Partial Friend Class ColumnMetadataImporter
     End Function
 
 #Region "Table indexes"
-    ' Each of these names stands for one of the tables OpenConnection indexes (C_c, C_d … Counter,
-    ' ColumnMetadataImporter.8.vb). Which table each one stood for is not in the code: the names were
-    ' renamed file by file and the table names are placeholders. Each is -1, the index of no table,
-    ' until that is known.
-    Public ReadOnly Property _c1 As Integer = -1
-    Public ReadOnly Property _31 As Integer = -1
-    Public ReadOnly Property _us As Integer = -1
-    Public ReadOnly Property _q1 As Integer = -1
-    Public ReadOnly Property _IS As Integer = -1
-    Public ReadOnly Property _pb As Integer = -1
-    Public ReadOnly Property _qA As Integer = -1
-    Public ReadOnly Property _Su As Integer = -1
-    Public ReadOnly Property _N3 As Integer = -1
-    Public ReadOnly Property _KQ As Integer = -1
-    Public ReadOnly Property _88 As Integer = -1
-    Public ReadOnly Property _TL As Integer = -1
-    Public ReadOnly Property _3cA As Integer = -1
-    Public ReadOnly Property _4bA As Integer = -1
-    Public ReadOnly Property _Y3 As Integer = -1
-    Public ReadOnly Property _YDA As Integer = -1
-    Public ReadOnly Property _vL As Integer = -1
-    Public ReadOnly Property SourceTable As Integer = -1
-    Public ReadOnly Property DetailTable As Integer = -1
-    Public ReadOnly Property TargetTable As Integer = -1
+    ' The table indexes the forms use, under the names each file gives them. Each returns one of the
+    ' indexes OpenConnection takes (ColumnMetadataImporter.8.vb), chosen by what the code does with
+    ' it: the six numbered record kinds are the tables of the document-number columns (customers,
+    ' products, invoices, quotes, purchase orders, suppliers), the five lists with a default entry
+    ' are the tables of the default columns (payment terms and customer categories are the defaults
+    ' FillRowValues gives new invoices and customers), the customers' sales and the invoices are the
+    ' tables RemoveRecord renames a customer in, products hold the stock TrySetValue books; the rest
+    ' by the form that opens them. The database template (Database/schema.sql) has these tables.
+
+    ' C_c, customers
+    Public ReadOnly Property _c1 As Integer
+        Get
+            Return _recordCount
+        End Get
+    End Property
+    Public ReadOnly Property CustomerColumn As Integer
+        Get
+            Return _recordCount
+        End Get
+    End Property
+
+    ' C_d, the customers' sales / CustomerEditForm's table
+    Public ReadOnly Property _31 As Integer
+        Get
+            Return ContextId
+        End Get
+    End Property
+    Public ReadOnly Property TableId As Integer
+        Get
+            Return ContextId
+        End Get
+    End Property
+
+    ' C_e, payment terms
+    Public ReadOnly Property _vL As Integer
+        Get
+            Return FirstColumnIndex
+        End Get
+    End Property
+    Public ReadOnly Property PaymentTypeColumn As Integer
+        Get
+            Return FirstColumnIndex
+        End Get
+    End Property
+
+    ' C_f, invoices
+    Public ReadOnly Property _q1 As Integer
+        Get
+            Return _firstColumn
+        End Get
+    End Property
+    Public ReadOnly Property InvoiceColumn As Integer
+        Get
+            Return _firstColumn
+        End Get
+    End Property
+    Public ReadOnly Property TargetTable As Integer
+        Get
+            Return _firstColumn
+        End Get
+    End Property
+
+    ' C_ff
+    Public ReadOnly Property _qA As Integer
+        Get
+            Return _batchId
+        End Get
+    End Property
+
+    ' C_g, invoice lines
+    Public ReadOnly Property _IS As Integer
+        Get
+            Return _batchIndex
+        End Get
+    End Property
+    Public ReadOnly Property EntryKind As Integer
+        Get
+            Return _batchIndex
+        End Get
+    End Property
+    Public ReadOnly Property KeyField As Integer
+        Get
+            Return _batchIndex
+        End Get
+    End Property
+    Public ReadOnly Property DetailTable As Integer
+        Get
+            Return _batchIndex
+        End Get
+    End Property
+
+    ' C_ax, product categories
+    Public ReadOnly Property _TL As Integer
+        Get
+            Return _indexColumn
+        End Get
+    End Property
+    Public ReadOnly Property ProductCategoryColumn As Integer
+        Get
+            Return _indexColumn
+        End Get
+    End Property
+
+    ' C_a, products
+    Public ReadOnly Property _us As Integer
+        Get
+            Return _objectHandle
+        End Get
+    End Property
+    Public ReadOnly Property ProductColumn As Integer
+        Get
+            Return _objectHandle
+        End Get
+    End Property
+
+    ' C_z, customer categories
+    Public ReadOnly Property _4bA As Integer
+        Get
+            Return SecondColumnIndex
+        End Get
+    End Property
+    Public ReadOnly Property CustomerCategoryColumn As Integer
+        Get
+            Return SecondColumnIndex
+        End Get
+    End Property
+
+    ' C_w, shipping options
+    Public ReadOnly Property _Y3 As Integer
+        Get
+            Return _endRow
+        End Get
+    End Property
+    Public ReadOnly Property ShipOptionColumn As Integer
+        Get
+            Return _endRow
+        End Get
+    End Property
+
+    ' C_v, sales reps
+    Public ReadOnly Property _YDA As Integer
+        Get
+            Return _typeColumn
+        End Get
+    End Property
+    Public ReadOnly Property SalesRepColumn As Integer
+        Get
+            Return _typeColumn
+        End Get
+    End Property
+
+    ' C_h, quotes
+    Public ReadOnly Property _pb As Integer
+        Get
+            Return _titleColumn
+        End Get
+    End Property
+    Public ReadOnly Property QuoteColumn As Integer
+        Get
+            Return _titleColumn
+        End Get
+    End Property
+    Public ReadOnly Property SourceTable As Integer
+        Get
+            Return _titleColumn
+        End Get
+    End Property
+
+    ' C_s, payments
+    Public ReadOnly Property _3cA As Integer
+        Get
+            Return _labelColumn
+        End Get
+    End Property
+
+    ' C_k, purchase orders
+    Public ReadOnly Property _Su As Integer
+        Get
+            Return _valueColumn
+        End Get
+    End Property
+    Public ReadOnly Property PurchaseOrderColumn As Integer
+        Get
+            Return _valueColumn
+        End Get
+    End Property
+
+    ' C_l, custom fields
+    Public ReadOnly Property _88 As Integer
+        Get
+            Return _orderColumn
+        End Get
+    End Property
+
+    ' C_n, suppliers
+    Public ReadOnly Property _KQ As Integer
+        Get
+            Return _countColumn
+        End Get
+    End Property
+
+    ' Counter
+    Public ReadOnly Property _N3 As Integer
+        Get
+            Return _flagColumn
+        End Get
+    End Property
+
+    ' No code shows which table these stood for; each is -1, the index of no table.
     Public ReadOnly Property ExtendedTable As Integer = -1
     Public ReadOnly Property AlternateTable As Integer = -1
     Public ReadOnly Property DefaultColumns As Integer = -1
-    Public ReadOnly Property CustomerColumn As Integer = -1
-    Public ReadOnly Property ProductColumn As Integer = -1
-    Public ReadOnly Property InvoiceColumn As Integer = -1
-    Public ReadOnly Property QuoteColumn As Integer = -1
-    Public ReadOnly Property PurchaseOrderColumn As Integer = -1
-    Public ReadOnly Property PaymentTypeColumn As Integer = -1
-    Public ReadOnly Property ShipOptionColumn As Integer = -1
-    Public ReadOnly Property CustomerCategoryColumn As Integer = -1
-    Public ReadOnly Property ProductCategoryColumn As Integer = -1
-    Public ReadOnly Property SalesRepColumn As Integer = -1
-    Public ReadOnly Property TableId As Integer = -1
-    Public ReadOnly Property KeyField As Integer = -1
-    Public ReadOnly Property EntryKind As Integer = -1
 #End Region
 
     Partial Friend Class AdapterSession

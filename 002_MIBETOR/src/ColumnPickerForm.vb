@@ -47,4 +47,15 @@ Partial Class ColumnPickerForm
     Private Sub cmdClose_Click(sender As Object, e As EventArgs) Handles CloseButton.Click
         Me.Close()
     End Sub
+    ' The grid's columns, checked when shown; a check shows or hides that column of the list.
+    Private Sub FormExportColumns_Load(sender As Object, e As EventArgs) Handles Me.Load
+        If dgv Is Nothing Then Return
+        For Each column As DataGridViewColumn In dgv.Columns
+            ColumnsListBox.Items.Add(column.HeaderText, column.Visible)
+        Next
+    End Sub
+    Private Sub lstColumns_ItemCheck(sender As Object, e As ItemCheckEventArgs) Handles ColumnsListBox.ItemCheck
+        If dgv Is Nothing Then Return
+        dgv.Columns(e.Index).Visible = (e.NewValue = CheckState.Checked)
+    End Sub
 End Class

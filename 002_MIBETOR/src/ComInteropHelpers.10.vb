@@ -149,7 +149,7 @@ Partial Friend Class ComInteropHelpers
     ''' Puts a looked-up record (a product, a customer) into line lineIndex of the sheet, or into
     ''' the header cells when lineIndex is 0.
     ''' </summary>
-    Private Sub _mO(ByVal row As TypedDataRow, ByVal lineIndex As Short)
+    Friend Sub _mO(ByVal row As TypedDataRow, ByVal lineIndex As Short)
         _GW(row, False, lineIndex)
     End Sub
 

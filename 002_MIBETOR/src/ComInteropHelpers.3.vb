@@ -211,12 +211,12 @@ Partial Friend Class ComInteropHelpers
         ElseIf silent Then
 
             ' _N6 runs before the failure is reported in both modes.
-            importer._N6()
+            importer.RejectChangesAndClear()
             Throw New Exception(Err.Description)
 
         Else
 
-            importer._N6()
+            importer.RejectChangesAndClear()
             AppModule.ShowMessage("" & _footerText & "" & Err.Description, vbExclamation + vbOKOnly, AppModule.DefaultCaption)
             Exit Sub
 

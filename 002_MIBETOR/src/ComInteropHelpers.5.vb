@@ -21,7 +21,7 @@ Partial Friend Class ComInteropHelpers
         If key = "" Then Exit Sub
 
         importer = ExcelExportHelper.ReportConfigs(_cacheKey).Options
-        If Not importer._qS("") Then Exit Sub
+        If Not importer.TestQuery("") Then Exit Sub
         connection = importer.Connection
         If connection Is Nothing Then Exit Sub
         isStorage = importer.Mode = AppConstants.StorageMode._MF

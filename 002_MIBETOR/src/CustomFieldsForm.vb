@@ -128,6 +128,8 @@ Partial Friend Class CustomFieldsForm
         ' Puts the close button's right edge on the tab control's right edge.
         CloseButton.Location = New System.Drawing.Point(MainTabs.Left + MainTabs.Width - CloseButton.Width, CInt((BottomPanel.Height - CloseButton.Height) / 2))
         KeepOpen = False
+        ExcelExportHelper.AddToolbarButton(CommToolStrip, AppConstants.ActionKind.cEnum_SaveWindow)
+        ExcelExportHelper.AddToolbarButton(CommToolStrip, AppConstants.ActionKind.cEnum_DeleteWindow)
 
         ExcelExportHelper.ReportConfigs(TableName).Config.RestoreWindowBounds("zzStatusInfoPanel", Me)
 

@@ -124,6 +124,7 @@ Partial Class CustomerEditForm
         Me.CloseButton.Location = New Point(Me.MainTabs.Left() + Me.MainTabs.Width() - Me.CloseButton.Width(), CInt((Me.BottomPanel.Height() - Me.CloseButton.Height()) / 2))
 
         _IsClosing = False
+        For Each stage As Integer In New Integer() {20040511, 20120625, 20011012} : ExcelExportHelper.AddToolbarButton(CommToolStrip, stage) : Next
 
         ExcelExportHelper.ReportConfigs.Item(TableName).Config.RestoreWindowBounds("oPlannerDBInfoForDlg", Me)
         Try

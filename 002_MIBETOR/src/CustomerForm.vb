@@ -280,6 +280,7 @@ Partial Friend Class CustomerForm
         ' panel and a 28-pixel button, Y = (60 - 28) / 2 = 16.
         Me.CloseButton.Location = New System.Drawing.Point(MainTabs.Left + MainTabs.Width - Me.CloseButton.Width, CInt((BottomPanel.Height - Me.CloseButton.Height) / 2))
         saveInProgress = False
+        For Each stage As Integer In New Integer() {4, 99, 100, 5, 6, 8, 9, 10, 11, 20, 21, 50} : ExcelExportHelper.AddToolbarButton(CommToolStrip, stage) : Next
         ExcelExportHelper.ReportConfigs(TableName).Config.RestoreWindowBounds("Customer", Me)
         Dim config As ColumnMetadataImporter
         Try

@@ -231,7 +231,6 @@ Friend Class DataEditForm
     End Sub
 
     Private Sub DataEditForm_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
-        _record = Nothing
         ' Clearing the WithEvents field detaches the _afA handler.
         _metaImporter = Nothing
     End Sub

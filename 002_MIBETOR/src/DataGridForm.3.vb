@@ -223,8 +223,8 @@ Partial Friend Class DataGridForm
     Private Function LookUpValue(ByVal condition As String) As String
         Dim sString As String
         Dim sSql As String
-        Dim _ADO As System.Data.OleDb.OleDbConnection = Nothing
-        Dim ADO As System.Data.OleDb.OleDbDataAdapter = Nothing
+        Dim _ADO As OleDb.OleDbConnection = Nothing
+        Dim ADO As OleDb.OleDbDataAdapter = Nothing
         Dim Table As TypedDataTable = Nothing
         Dim sResult As String = ""
         Dim sField As String = ""
@@ -256,7 +256,7 @@ Partial Friend Class DataGridForm
         Table = Nothing
         ADO = Nothing
         Try
-            ADO = New System.Data.OleDb.OleDbDataAdapter(sSql, _ADO)
+            ADO = New OleDb.OleDbDataAdapter(sSql, _ADO)
             Table = New TypedDataTable
             ADO.Fill(Table)
         Catch ex As Exception

@@ -4,7 +4,7 @@ Partial Class DataGridForm
     Public Sub ProcessCommand(ByVal command As Short, Optional ByVal current As TypedDataRow = Nothing)
 
         Try
-            ' The Finally block runs ._GL() on every exit, including the early Return and any
+            ' The Finally block runs PopState on every exit, including the early Return and any
             ' exception.
             ExcelExportHelper.ResourceStrings.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() { _
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False)})

@@ -54,7 +54,7 @@ Partial Class DataGridForm
     Friend WithEvents cmdSearchWithinResults As System.Windows.Forms.ToolStripButton
     Friend WithEvents mbs As System.Windows.Forms.BindingSource
     Private _formId As Integer
-    Private TableName As String
+    Friend TableName As String
     Private CurrentState As Short
     Private _captionText As String
     Private _isDataBound As Boolean

@@ -176,27 +176,41 @@ Module ExcelExportHelper
     End Function
 
     ''' <summary>
-    ''' Adds a toolbar button whose Tag and Name are the action number (the list windows run the
-    ''' action from the Tag).
+    ''' Adds a toolbar button whose Tag and Name are the action number (the windows run the action
+    ''' from the Tag) and returns it, so a caller can give it its own caption.
     ''' </summary>
-    Friend Sub AddToolbarButton(ByVal strip As ToolStrip, ByVal action As Integer)
-        Dim button As New ToolStripButton(ToolbarCaption(action))
+    Friend Function AddToolbarButton(ByVal strip As ToolStrip, ByVal action As Integer) As ToolStripButton
+        Dim button As New ToolStripButton(ToolbarCaption(action, TypeOf strip.FindForm() Is DataGridForm))
         button.Tag = action
         button.Name = CStr(action)
         button.DisplayStyle = ToolStripItemDisplayStyle.Text
         strip.Items.Add(button)
-    End Sub
+        Return button
+    End Function
 
-    Private Function ToolbarCaption(ByVal action As Integer) As String
-        Select Case action
-            Case 1 : Return "Refresh"
-            Case 2 : Return "Export"
-            Case 5 : Return "Columns"
-            Case 8 : Return "Help"
-            Case 10 : Return "Colors"
-            Case 11 : Return "Sort"
-            Case 12 : Return "Copy"
-        End Select
+    ''' <summary>
+    ''' The caption of a list-window action (DataGridForm's toolbar handler) or of a record-window
+    ''' stage (AppConstants.ActionKind).
+    ''' </summary>
+    Private Function ToolbarCaption(ByVal action As Integer, ByVal isList As Boolean) As String
+        If isList Then
+            Select Case action
+                Case 1 : Return "Refresh"
+                Case 2 : Return "Export"
+                Case 5 : Return "Columns"
+                Case 8 : Return "Help"
+                Case 10 : Return "Colors"
+                Case 11 : Return "Sort"
+                Case 12 : Return "Copy"
+            End Select
+        Else
+            Select Case action
+                Case AppConstants.ActionKind.Save, AppConstants.ActionKind.cEnum_SaveWindow : Return "Save"
+                Case AppConstants.ActionKind.Apply, AppConstants.ActionKind.cEnum_BillWindow : Return "Apply"
+                Case AppConstants.ActionKind.Delete, AppConstants.ActionKind.cEnum_DeleteWindow : Return "Delete"
+                Case AppConstants.ActionKind.Cancel, AppConstants.ActionKind.cEnum_CancelWindow : Return "Cancel"
+            End Select
+        End If
         Return CStr(action)
     End Function
 
@@ -271,7 +285,7 @@ Module ExcelExportHelper
         Dim forms As New List(Of Form)
         For Each form As Form In System.Windows.Forms.Application.OpenForms
             If TypeOf form Is DataGridForm Then
-                forms.Add(form)
+                If StrComp(CType(form, DataGridForm).TableName, key, CompareMethod.Text) = 0 Then forms.Add(form)
             ElseIf closeEditors AndAlso TypeOf form Is DataEditForm Then
                 If StrComp(CType(form, DataEditForm).TableName, key, CompareMethod.Text) = 0 Then forms.Add(form)
             End If

@@ -41,7 +41,8 @@ Friend Class InitPhase
     End Sub
 
     ''' <summary>
-    ''' Registers every open workbook, so each gets its controller (ReportConfigs).
+    ''' Registers every open workbook of the add-in (one with the settings sheet), so each gets its
+    ''' controller (ReportConfigs).
     ''' </summary>
     Friend Sub LoadReports()
         If ExcelExportHelper.ReportConfigs Is Nothing Then
@@ -49,15 +50,27 @@ Friend Class InitPhase
         End If
         For Each book As Workbook In ExcelExportHelper.ExcelApplication.Workbooks
             Try
-                ExcelExportHelper.ReportConfigs.Register(WorkbookPathHelper.GetWorkbookFileName(book))
+                If HasSettingsSheet(book) Then
+                    ExcelExportHelper.ReportConfigs.Register(WorkbookPathHelper.GetWorkbookFileName(book))
+                End If
             Catch ex As Exception
                 AppModule.FormatErrorMessage(0, ex, book.Name, False)
             End Try
         Next
     End Sub
 
+    Friend Shared Function HasSettingsSheet(ByVal book As Workbook) As Boolean
+        For Each sheet As Worksheet In book.Worksheets
+            If StrComp(sheet.Name, ExcelExportHelper.SheetName, CompareMethod.Text) = 0 Then Return True
+        Next
+        Return False
+    End Function
+
+    ''' <summary>
+    ''' The tables ColumnMetadataImporter loads, in the order it adds them ("C_b" first).
+    ''' </summary>
     Private Function DatabaseTableNames() As String()
-        Return New String() {}
+        Return New String() {"C_b", "C_c", "C_d", "C_e", "C_f", "C_ff", "C_g", "C_ax", "C_a", "C_z", "C_w", "C_v", "C_h", "C_s", "C_k", "C_l", "C_n", "Counter"}
     End Function
 
 End Class

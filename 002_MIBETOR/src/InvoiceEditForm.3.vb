@@ -337,6 +337,7 @@ Partial Friend Class InvoiceEditForm
     End Sub
 
     Private Sub InvoiceEditForm_Load(ByVal sender As Object, ByVal e As EventArgs) Handles Me.Load
+        For Each stage As Integer In New Integer() {4, 5, 7, 9, 10, 11} : ExcelExportHelper.AddToolbarButton(CommToolStrip, stage) : Next
         Try
             ' The combo index is the status number (OnPositionChanged), in the order of
             ' SummaryLabels.

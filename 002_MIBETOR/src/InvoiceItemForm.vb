@@ -97,6 +97,7 @@ Partial Friend Class InvoiceItemForm
     Private Sub CustomFrmLoad(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
 
         ProductNameBox.Select()
+        ExcelExportHelper.AddToolbarButton(CommToolStrip, -1)
         ' Right-aligns the button with the tabs and centres it vertically, e.g. panel 42, button
         ' 23 gives 9.5, which CInt rounds to 10.
         CloseButton.Location = New Point(MainTabs.Left + MainTabs.Width - CloseButton.Width, CInt((BottomPanel.Height - CloseButton.Height) / 2))

@@ -50,8 +50,13 @@ Public Class MibetorAddIn
         AddHandler ExcelExportHelper.ExcelApplication.WorkbookOpenEvent, AddressOf OnWorkbookOpen
     End Sub
 
+    ''' <summary>
+    ''' A workbook opened later is registered as the ones open at start are.
+    ''' </summary>
     Private Sub OnWorkbookOpen(book As Workbook)
-        ExcelExportHelper.ReportConfigs.Register(WorkbookPathHelper.GetWorkbookFileName(book))
+        If InitPhase.HasSettingsSheet(book) Then
+            ExcelExportHelper.ReportConfigs.Register(WorkbookPathHelper.GetWorkbookFileName(book))
+        End If
     End Sub
 
     Public Sub AutoClose() Implements IExcelAddIn.AutoClose

@@ -228,6 +228,7 @@ Done:
         CloseButton.Location = New System.Drawing.Point(PaymentTabs.Left + PaymentTabs.Width - CloseButton.Width, CInt((BottomPanel.Height - CloseButton.Height) / 2))
 
         Dim importer As ColumnMetadataImporter
+        For Each stage As Integer In New Integer() {AppConstants._pb._ig, AppConstants._pb._4v, AppConstants._pb._nA, AppConstants._pb._cN} : ExcelExportHelper.AddToolbarButton(CommToolStrip, stage) : Next
 
         Try
             importer = ExcelExportHelper.ReportConfigs(TableName).Options

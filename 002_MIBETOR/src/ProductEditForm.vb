@@ -46,6 +46,7 @@ Friend Class ProductEditForm
         CloseButton.Location = New Point(MainTabControl.Left + MainTabControl.Width - CloseButton.Width, CInt((BottomPanel.Height - CloseButton.Height) / 2))
 
         isStageSaving = False
+        For Each stage As Integer In New Integer() {8, 9, 4, 6, 7} : ExcelExportHelper.AddToolbarButton(CommToolStrip, stage) : Next
 
         config = ExcelExportHelper.ReportConfigs(TableName).Options
 

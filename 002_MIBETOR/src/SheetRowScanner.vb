@@ -82,7 +82,7 @@ Partial Friend Class SheetRowScanner
         Dim matchers As CaseInsensitiveMatchers = ExcelExportHelper.ReportConfigs(_configKey)
         _importer = matchers.Options
         If _importer Is Nothing Then Return Nothing
-        _groupIndex = _importer.GetGroupIndex(_groupName)
+        _groupIndex = _importer._li(_groupName)
         Dim printArea As Range = ExcelExportHelper.GetPrintArea(_sheet)
         If printArea Is Nothing Then
             Throw New ApplicationException("" & _sheetCaption & "")
@@ -153,7 +153,7 @@ Partial Friend Class SheetRowScanner
         Return Nothing
     End Function
     Private Function VerifyGroupColumns() As Boolean
-        Dim columnNames() As String = _importer.GetGroupColumns(_groupIndex)
+        Dim columnNames() As String = _importer.GetFieldNames(_groupIndex)
         For k As Integer = 0 To columnNames.Length - 1
             Dim headerRange As Range = Nothing
             Try
@@ -207,7 +207,7 @@ Partial Friend Class SheetRowScanner
                 Dim columnName As String = entry.Value
                 Dim cellValue As Object = cellValues(columnName & "!" & CStr(row))
                 If Not IsDBNull(cellValue) AndAlso Not IsNothing(cellValue) Then
-                    Select Case importer.GetColumnKind(sheetType, columnName)
+                    Select Case importer._7aA(sheetType, columnName)
                         Case 0
                             If Trim(CStr(cellValue)) <> "" Then Return row
                         Case 1 To 3
@@ -255,7 +255,7 @@ Partial Friend Class SheetRowScanner
     End Sub
 
     Private Sub LoadEntries(ByVal entries As SortedList(Of String, AppModule.RangeRecord), ByVal lineItems As Boolean)
-        Dim groupColumns() As String = _importer.GetGroupColumns(_groupIndex)
+        Dim groupColumns() As String = _importer.GetFieldNames(_groupIndex)
         Dim book As Workbook = CType(_sheet.Parent, Workbook)
         Dim field As String
         Dim target As Range

@@ -436,7 +436,7 @@ Partial Friend Class SpecialPriceForm
         Dim connector As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_configKey).Options
         ' create the table when it does not exist yet
         Try
-            If Not connector._qS("tblSpecialPrice") Then
+            If Not connector.TestQuery("tblSpecialPrice") Then
                 Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_configKey).Options
                 vendorIdSize = importer._4aA("tblVendors", "VendorID")
                 unitLevelSize = importer._4aA("tblUnitLevels", "UnitLevel")

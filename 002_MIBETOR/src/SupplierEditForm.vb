@@ -165,6 +165,7 @@ Partial Friend Class SupplierEditForm
 
         ' The flag is cleared whenever the form loads.
         _isApplying = False
+        For Each stage As Integer In New Integer() {AppConstants.ActionKind.Apply, AppConstants.ActionKind.Delete} : ExcelExportHelper.AddToolbarButton(CommToolStrip, stage) : Next
 
         ''Load values
         ExcelExportHelper.ReportConfigs(TableName).Config.RestoreWindowBounds("", Me)

@@ -21,23 +21,84 @@ CREATE TABLE C_b (
 INSERT INTO C_b (C_c, C_a, C_f, C_h, C_k, C_n, C_e, C_ax, C_z, C_w, C_v)
     VALUES (1, 1, 1, 1, 1, 1, '', '', '', '', '');
 
--- The other tables the data layer indexes (ColumnMetadataImporter.8.vb).
-CREATE TABLE C_c (ID INTEGER PRIMARY KEY AUTOINCREMENT);
-CREATE TABLE C_d (ID INTEGER PRIMARY KEY AUTOINCREMENT);
-CREATE TABLE C_e (ID INTEGER PRIMARY KEY AUTOINCREMENT);
-CREATE TABLE C_f (ID INTEGER PRIMARY KEY AUTOINCREMENT);
+-- The other tables the data layer indexes (ColumnMetadataImporter.8.vb), each with the table-index
+-- names the forms use for it (ColumnMetadataImporter.16.vb) and the columns the code names for it.
+-- Where the code names no key column (its name is a blanked literal) the key is ID: text for the
+-- numbered record kinds and the lists opened with LookupRecord(table, ""), an AutoNumber for the
+-- tables opened with LookupRecord(table, -1).
+
+-- C_c: customers (_c1, CustomerColumn; CustomerForm).
+CREATE TABLE C_c (
+    CustomerID VARCHAR(20) PRIMARY KEY, CustomerName VARCHAR(100), Category VARCHAR(50), Status LONG,
+    Address VARCHAR(255), CityState VARCHAR(100), Zip VARCHAR(20), Country VARCHAR(50),
+    Email VARCHAR(100), Phone VARCHAR(50), Notes MEMO
+);
+-- C_d: the customers' sales and CustomerEditForm's table (_31, TableId; CustomerForm.vb:98,
+-- CustomFieldsForm.vb:140-145, CustomerEditForm.vb:134-139).
+CREATE TABLE C_d (
+    ID INTEGER PRIMARY KEY AUTOINCREMENT, CustomerID VARCHAR(20), SaleDate DATETIME,
+    Name VARCHAR(100), Address VARCHAR(255), CityState VARCHAR(100), ZIP VARCHAR(20), Country VARCHAR(50),
+    Contact VARCHAR(100), Contact_Mobile VARCHAR(50), Client_Phone VARCHAR(50), Job_Address VARCHAR(255),
+    Job_WebPage VARCHAR(255), Contact_PhoneNumber VARCHAR(50), Primary_Contact VARCHAR(100)
+);
+-- C_e: payment terms (_vL, PaymentTypeColumn; PaymentForm.vb:245-246, CustomFieldsForm).
+CREATE TABLE C_e (
+    ID VARCHAR(50) PRIMARY KEY, _WH VARCHAR(50), name VARCHAR(100), address VARCHAR(255), Job_WebPage VARCHAR(255),
+    Client_Contact_Person VARCHAR(100), Contact_PhoneNumber VARCHAR(50), Contact_Mobile VARCHAR(50)
+);
+-- C_f: invoices (_q1, InvoiceColumn; InvoiceEditForm).
+CREATE TABLE C_f (
+    InvoiceId VARCHAR(20) PRIMARY KEY, Type LONG, StatusTwo LONG, Balance CURRENCY, CompanyCode VARCHAR(50),
+    InvoiceDate DATETIME, ShipDate DATETIME, SalesRepName VARCHAR(50), PaymentTerm VARCHAR(50), DueDate DATETIME,
+    ShipVia VARCHAR(50), OrderId VARCHAR(50), CustomerId VARCHAR(20), CustomerName VARCHAR(100),
+    CustomerAddress VARCHAR(255), CustomerCityState VARCHAR(100), CustomerZip VARCHAR(20), CustomerCountry VARCHAR(50),
+    CustomerEmail VARCHAR(100), CustomerPhone VARCHAR(50), ShipName VARCHAR(100), ShipAddress VARCHAR(255),
+    ShipCityState VARCHAR(100), ShipZip VARCHAR(20), ShipCountry VARCHAR(50), ShipContact VARCHAR(100), Notes MEMO
+);
+-- C_ff (_qA); the value columns the stock handlers read from it (ColumnMetadataImporter.5.vb).
 CREATE TABLE C_ff (ID INTEGER PRIMARY KEY AUTOINCREMENT, VALUE_KEY VARCHAR(50), VALUE CURRENCY);
-CREATE TABLE C_g (ID INTEGER PRIMARY KEY AUTOINCREMENT, PROCESSED LONG);
-CREATE TABLE C_ax (ID INTEGER PRIMARY KEY AUTOINCREMENT);
-CREATE TABLE C_a (ID INTEGER PRIMARY KEY AUTOINCREMENT);
-CREATE TABLE C_z (ID INTEGER PRIMARY KEY AUTOINCREMENT);
+-- C_g: invoice lines (_IS, EntryKind; InvoiceItemForm), with the columns the stock handlers use.
+CREATE TABLE C_g (
+    LineId INTEGER PRIMARY KEY AUTOINCREMENT, InvoiceId VARCHAR(20), ID VARCHAR(50), Product_ID VARCHAR(50),
+    Amount CURRENCY, PROCESSED LONG, VALUE_KEY VARCHAR(50), VALUE CURRENCY
+);
+-- C_ax: product categories (_TL, ProductCategoryColumn; ProductEditForm, CustomFieldsForm).
+CREATE TABLE C_ax (
+    ID VARCHAR(50) PRIMARY KEY, name VARCHAR(100), address VARCHAR(255), Job_WebPage VARCHAR(255),
+    Client_Contact_Person VARCHAR(100), Contact_PhoneNumber VARCHAR(50), Contact_Mobile VARCHAR(50)
+);
+-- C_a: products (_us, ProductColumn; ProductEditForm).
+CREATE TABLE C_a (ID VARCHAR(20) PRIMARY KEY, ProductCategory VARCHAR(50), Stock DOUBLE, IsTaxable YESNO);
+-- C_z: customer categories (_4bA, CustomerCategoryColumn; CustomerForm.vb:308).
+CREATE TABLE C_z (CategoryID INTEGER PRIMARY KEY AUTOINCREMENT, Category VARCHAR(50));
+-- C_w: shipping options (_Y3, ShipOptionColumn).
 CREATE TABLE C_w (ID INTEGER PRIMARY KEY AUTOINCREMENT);
-CREATE TABLE C_v (ID INTEGER PRIMARY KEY AUTOINCREMENT);
-CREATE TABLE C_h (ID INTEGER PRIMARY KEY AUTOINCREMENT);
-CREATE TABLE C_s (ID INTEGER PRIMARY KEY AUTOINCREMENT);
-CREATE TABLE C_k (ID INTEGER PRIMARY KEY AUTOINCREMENT);
-CREATE TABLE C_l (ID INTEGER PRIMARY KEY AUTOINCREMENT);
-CREATE TABLE C_n (ID INTEGER PRIMARY KEY AUTOINCREMENT);
+-- C_v: sales reps (_YDA, SalesRepColumn; CustomFieldsForm).
+CREATE TABLE C_v (
+    ID VARCHAR(50) PRIMARY KEY, name VARCHAR(100), address VARCHAR(255), Job_WebPage VARCHAR(255),
+    Client_Contact_Person VARCHAR(100), Contact_PhoneNumber VARCHAR(50), Contact_Mobile VARCHAR(50)
+);
+-- C_h: quotes (_pb, QuoteColumn), opened in CustomerEditForm.
+CREATE TABLE C_h (
+    ID VARCHAR(20) PRIMARY KEY, Name VARCHAR(100), Address VARCHAR(255), CityState VARCHAR(100), ZIP VARCHAR(20),
+    Country VARCHAR(50), Contact VARCHAR(100)
+);
+-- C_s: payments (_3cA; PaymentForm, InvoiceEditForm).
+CREATE TABLE C_s (
+    ID INTEGER PRIMARY KEY AUTOINCREMENT, InvoiceID VARCHAR(20), PaymentDate DATETIME, PaymentTerm VARCHAR(50),
+    CheckNumber VARCHAR(50), Amount CURRENCY, AppliedAmount CURRENCY, EntryDate DATETIME, InUse LONG, Notes MEMO,
+    SALE_INVOICES VARCHAR(50), IName VARCHAR(50), INotes VARCHAR(255)
+);
+-- C_k: purchase orders (_Su, PurchaseOrderColumn).
+CREATE TABLE C_k (ID VARCHAR(20) PRIMARY KEY);
+-- C_l: custom fields (_88; CustomFieldsForm).
+CREATE TABLE C_l (
+    ID VARCHAR(50) PRIMARY KEY, name VARCHAR(100), address VARCHAR(255), Job_WebPage VARCHAR(255),
+    Client_Contact_Person VARCHAR(100), Contact_PhoneNumber VARCHAR(50), Contact_Mobile VARCHAR(50)
+);
+-- C_n: suppliers (_KQ; SupplierEditForm).
+CREATE TABLE C_n (ID VARCHAR(20) PRIMARY KEY);
+-- Counter (_N3).
 CREATE TABLE Counter (ID INTEGER PRIMARY KEY AUTOINCREMENT);
 
 -- The item record the stock handlers look up (ColumnMetadataImporter.5.vb).

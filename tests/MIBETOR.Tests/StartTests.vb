@@ -1,0 +1,90 @@
+Imports System.IO
+Imports ExcelDna.Integration
+Imports ExcelDna.Integration.CustomUI
+Imports Microsoft.Win32.TaskScheduler
+Imports MIBETOR
+Imports Xunit
+
+''' <summary>Jobs A1-A4: the start, the weekly backup registration, the ribbon, DisplayImage.</summary>
+Public Class StartTests
+    Private ReadOnly Host As AddInHost = AddInHost.Instance
+
+    Private Class Control
+        Implements IRibbonControl
+        Public Sub New(id As String)
+            Me.Id = id
+        End Sub
+        Public ReadOnly Property Id As String Implements IRibbonControl.Id
+        Public ReadOnly Property Tag As String Implements IRibbonControl.Tag
+    End Class
+
+    Private Class RibbonUi
+        Implements IRibbonUI
+        Public Invalidated As Integer
+        Public Sub Invalidate() Implements IRibbonUI.Invalidate
+            Invalidated += 1
+        End Sub
+        Public Sub InvalidateControl(ControlID As String) Implements IRibbonUI.InvalidateControl
+            Invalidated += 1
+        End Sub
+    End Class
+
+    <Fact>
+    Public Sub StartLoadsTheSettingsAndRegistersTheWorkbook()
+        Host.Run(Sub()
+                     Assert.True(ExcelExportHelper.IsInitialized)
+                     Assert.NotNull(AppModule.ActiveConfig)
+                     Assert.Equal(16, AppModule.TimeoutSeconds)
+                     Assert.True(ExcelExportHelper.ReportConfigs.ContainsWorkbook(WorkbookPathHelper.GetWorkbookFileName(Host.Book)))
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub StartRegistersTheWeeklyBackupThatTheBackupProgramRuns()
+        Host.Run(Sub() Assert.True(CBool(AppModule.ActiveConfig(AppConstants.SettingKey.BackupScheduled))))
+        Assert.False(File.Exists(AddInHost.BackupOptionsFile))
+        Using ts As New TaskService()
+            Dim action = CType(ts.FindTask("MIBETOR-WEEKLY BACKUP").Definition.Actions(0), ExecAction)
+            Assert.EndsWith("MibetorBackup.exe", action.Path)
+        End Using
+
+        MibetorBackup.mBackupProc.ExecuteBackup()
+
+        Assert.Single(Directory.GetFiles(Path.Combine(AddInHost.Folder, "backup"), "Mibetor-BackupFile-*.zip"))
+        Assert.Contains("Backup finished successfully.", File.ReadAllText(Path.Combine(AddInHost.Folder, "backup.log")))
+    End Sub
+
+    <Fact>
+    Public Sub RibbonAnswersAndTheTaskPaneToggleRoundTrips()
+        Host.Run(Sub()
+                     Dim ribbon As New MibetorRibbon()
+                     Assert.Contains("id=""" & AppModule.RemoteAddress & """", ribbon.GetCustomUI("Microsoft.Excel.Workbook"))
+                     ribbon.OnLoad(New RibbonUi())
+                     Assert.NotNull(ribbon.GetImage(New Control("backup")))
+                     Assert.True(ribbon.GetEnabled(New Control("backup")))
+                     Dim pane As New Control(AppModule.RemoteAddress)
+                     ribbon.OnToggle(pane, True)
+                     Assert.True(ribbon.GetPressed(pane))
+                     ribbon.OnToggle(pane, False)
+                     Assert.False(ribbon.GetPressed(pane))
+                 End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub DisplayImagePutsThePictureOverTheCellAndReplacesIt()
+        Dim picture = Path.Combine(AddInHost.Folder, "logo.png")
+        Using image As New System.Drawing.Bitmap(8, 8)
+            image.Save(picture, System.Drawing.Imaging.ImageFormat.Png)
+        End Using
+        Host.Run(Sub()
+                     Dim target As New ExcelReference(1, 1, 1, 1, New IntPtr(1))
+                     Dim shapes = CType(Host.Book.Worksheets(1), NetOffice.ExcelApi.Worksheet).Shapes
+                     Assert.Equal("", Functions.DisplayImage(picture, target))
+                     Assert.Equal("", Functions.DisplayImage(picture, target))
+                     Assert.Equal(1, shapes.Count)
+                     Assert.Equal("$B$2", shapes(1).TopLeftCell.Address)
+                     Assert.NotEqual("", Functions.DisplayImage(Path.Combine(AddInHost.Folder, "missing.png"), target))
+                     Assert.Equal(0, shapes.Count)
+                 End Sub)
+    End Sub
+End Class
