@@ -77,7 +77,7 @@ Partial Class CaseInsensitiveMatchers
         End Get
     End Property
     Protected Sub OnPaneVisibleChanged(ByVal pane As CustomTaskPane)
-        If AppModule.RibbonUi IsNot Nothing Then AppModule.RibbonUi.InvalidateControl(AppModule.RemoteAddress)
+        If AppModule.RibbonUi IsNot Nothing Then AppModule.RibbonUi.InvalidateControl("\a")
     End Sub
     Private Sub PersistPaneKey() Handles Workbook.ActivateEvent
         ExcelExportHelper.EmptyString = _batchName

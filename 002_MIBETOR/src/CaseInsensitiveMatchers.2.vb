@@ -291,7 +291,7 @@ Partial Friend Class CaseInsensitiveMatchers
             Return
         End If
         If answer = MsgBoxResult.Cancel Then
-            AppModule.ActiveConfig(AppConstants.SettingKey.SkipNamePrompt) = True
+            AppModule.ActiveConfig(CType(CInt(""), AppConstants.SettingKey)) = True
             Return
         End If
 

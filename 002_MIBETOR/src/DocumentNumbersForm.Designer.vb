@@ -116,7 +116,7 @@ Partial Class DocumentNumbersForm
         Me.HintLabel.Size = New System.Drawing.Size(604415402, 679556278)
         Me.HintLabel.TabIndex = 0
         Me.HintLabel.Text = "Quality Accreditation Number: 4260"
-        Me.HintLabel.TextAlign = CType(258216707, System.Drawing.ContentAlignment)
+        Me.HintLabel.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'LogoBox
         '
@@ -178,14 +178,14 @@ Partial Class DocumentNumbersForm
         'SubtitleLabel
         '
         Me.SubtitleLabel.Dock = System.Windows.Forms.DockStyle.Fill
-        Me.SubtitleLabel.Font = New System.Drawing.Font("", -391161780.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.SubtitleLabel.Font = New System.Drawing.Font("", Me.SubtitleLabel.Font.Size, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.SubtitleLabel.Location = New System.Drawing.Point(-311547689, 0)
         Me.SubtitleLabel.Margin = New System.Windows.Forms.Padding(0)
         Me.SubtitleLabel.Name = "Label3"
         Me.SubtitleLabel.Size = New System.Drawing.Size(-1819561854, 538703489)
         Me.SubtitleLabel.TabIndex = 0
         Me.SubtitleLabel.Text = "III"
-        Me.SubtitleLabel.TextAlign = CType(-224879098, System.Drawing.ContentAlignment)
+        Me.SubtitleLabel.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'IconBox
         '
@@ -383,7 +383,7 @@ Partial Class DocumentNumbersForm
         '
         Me.StepTitleLabel.AutoSize = True
         Me.StepTitleLabel.BackColor = System.Drawing.Color.Transparent
-        Me.StepTitleLabel.Font = New System.Drawing.Font("", -665991920.0!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.StepTitleLabel.Font = New System.Drawing.Font("", Me.StepTitleLabel.Font.Size, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.StepTitleLabel.Location = New System.Drawing.Point(5, -524665948)
         Me.StepTitleLabel.Name = "lblStepTitle"
         Me.StepTitleLabel.Size = New System.Drawing.Size(-1421358539, 1343032871)

@@ -228,7 +228,7 @@ Partial Class ExportForm
         Me.LblReports.Size = New System.Drawing.Size([Module].u(Of Integer)(-67656925), [Module].r(Of Integer)(152410736))
         Me.LblReports.TabIndex = 0
         Me.LblReports.Text = [Module].v(Of String)(-682630857)
-        Me.LblReports.TextAlign = CType([Module].s(Of Integer)(367772429), System.Drawing.ContentAlignment)
+        Me.LblReports.TextAlign = System.Drawing.ContentAlignment.TopLeft
         '
         'HelpButton
         '
