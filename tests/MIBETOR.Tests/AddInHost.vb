@@ -22,6 +22,9 @@ Public NotInheritable Class AddInHost
     Public Shared ReadOnly Folder As String = Path.Combine(Path.GetTempPath(), "mibetor-tests-" & Process.GetCurrentProcess().Id)
     Public Shared ReadOnly BackupOptionsFile As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "BackupSettings", "BackupOptions.xml")
     Public Shared ReadOnly BackedUpFile As String = Path.Combine(Folder, "customers.xlsx")
+    Public Shared ReadOnly BackupOptions As String = "<cBackupOptionsData><Enabled>true</Enabled><DaysOfWeek>34</DaysOfWeek>" &
+        "<FilesToBackup>" & BackedUpFile & "</FilesToBackup><DestinationFolder>" & Path.Combine(Folder, "backup") &
+        "</DestinationFolder><LogFile>" & Path.Combine(Folder, "backup.log") & "</LogFile></cBackupOptionsData>"
 
     Public Shared ReadOnly Property Instance As AddInHost
         Get
@@ -40,9 +43,7 @@ Public NotInheritable Class AddInHost
         ' program is installed.
         File.WriteAllText(BackedUpFile, "data")
         Directory.CreateDirectory(Path.GetDirectoryName(BackupOptionsFile))
-        File.WriteAllText(BackupOptionsFile, "<cBackupOptionsData><Enabled>true</Enabled><DaysOfWeek>34</DaysOfWeek>" &
-            "<FilesToBackup>" & BackedUpFile & "</FilesToBackup><DestinationFolder>" & Path.Combine(Folder, "backup") &
-            "</DestinationFolder><LogFile>" & Path.Combine(Folder, "backup.log") & "</LogFile></cBackupOptionsData>")
+        File.WriteAllText(BackupOptionsFile, BackupOptions)
         SaveSetting("MIBETOR", "MIBETOR", "Version", AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c, "\"c) & "\")
 
         Dim ready As New ManualResetEvent(False)

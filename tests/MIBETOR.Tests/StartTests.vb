@@ -55,6 +55,33 @@ Public Class StartTests
     End Sub
 
     <Fact>
+    Public Sub BackupOptionsStayForALaterStartWhenTheBackupProgramIsMissing()
+        Dim programFolder = GetSetting("MIBETOR", "MIBETOR", "Version", "")
+        File.WriteAllText(AddInHost.BackupOptionsFile, AddInHost.BackupOptions)
+        Try
+            SaveSetting("MIBETOR", "MIBETOR", "Version", Path.Combine(AddInHost.Folder, "nowhere") & "\")
+            Call New BackupScheduler().ApplySchedule()
+            Assert.True(File.Exists(AddInHost.BackupOptionsFile))
+        Finally
+            SaveSetting("MIBETOR", "MIBETOR", "Version", programFolder)
+        End Try
+        Call New BackupScheduler().ApplySchedule()
+        Assert.False(File.Exists(AddInHost.BackupOptionsFile))
+    End Sub
+
+    <Fact>
+    Public Sub ErrorsAreFormattedForTheLogOrShown()
+        Dim ex As New Exception("outer", New Exception("inner"))
+        Host.Run(Sub()
+                     Host.TakeMessages()
+                     Assert.Equal("saving,outer,inner", AppModule.FormatErrorMessage(0, ex, "saving", True))
+                     Assert.Empty(Host.TakeMessages())
+                     Assert.Equal("", AppModule.FormatErrorMessage(0, ex, "saving", False))
+                     Assert.Equal({"saving" & vbCrLf & "outer,inner"}, Host.TakeMessages())
+                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub RibbonAnswersAndTheTaskPaneToggleRoundTrips()
         Host.Run(Sub()
                      Dim ribbon As New MibetorRibbon()
