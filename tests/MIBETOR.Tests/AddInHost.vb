@@ -95,6 +95,23 @@ Public NotInheritable Class AddInHost
         If failure IsNot Nothing Then Throw New Exception(failure.Message, failure)
     End Sub
 
+    ''' <summary>Runs <paramref name="drive"/> on the first tick after <paramref name="show"/> opened its modal dialog.</summary>
+    Public Shared Sub WithDialog(Of T As Form)(drive As Action(Of T), show As Action)
+        Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
+        AddHandler timer.Tick, Sub()
+                                   Dim open = System.Windows.Forms.Application.OpenForms.OfType(Of T)().FirstOrDefault()
+                                   If open Is Nothing OrElse Not open.Visible Then Return
+                                   timer.Stop()
+                                   drive(open)
+                               End Sub
+        timer.Start()
+        Try
+            show()
+        Finally
+            timer.Dispose()
+        End Try
+    End Sub
+
     ' A message box is a form of its own under Mono: its text is kept and it is answered.
     Private Sub CloseMessageBoxes(sender As Object, e As EventArgs)
         For Each open As Form In System.Windows.Forms.Application.OpenForms.Cast(Of Form)().ToArray()
@@ -106,5 +123,24 @@ Public NotInheritable Class AddInHost
                 open.Close()
             End If
         Next
+    End Sub
+End Class
+
+''' <summary>A ribbon control as the host hands it to a callback.</summary>
+Public Class FakeRibbonControl
+    Implements ExcelDna.Integration.CustomUI.IRibbonControl
+    Public Sub New(id As String)
+        Me.Id = id
+    End Sub
+    Public ReadOnly Property Id As String Implements ExcelDna.Integration.CustomUI.IRibbonControl.Id
+    Public ReadOnly Property Tag As String Implements ExcelDna.Integration.CustomUI.IRibbonControl.Tag
+End Class
+
+''' <summary>The host's ribbon as the onLoad callback gets it.</summary>
+Public Class FakeRibbonUi
+    Implements ExcelDna.Integration.CustomUI.IRibbonUI
+    Public Sub Invalidate() Implements ExcelDna.Integration.CustomUI.IRibbonUI.Invalidate
+    End Sub
+    Public Sub InvalidateControl(ControlID As String) Implements ExcelDna.Integration.CustomUI.IRibbonUI.InvalidateControl
     End Sub
 End Class

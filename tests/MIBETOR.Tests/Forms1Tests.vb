@@ -176,30 +176,26 @@ Public Class Forms1Tests
     Public Sub PeriodDialogReturnsLastMonthAsShownOnOkAndFalseOnCancel()
         Host.Run(Sub()
                      Dim first, last As Date
-                     Dim drive As Action(Of Func(Of DateRangeDialog, Button)) =
-                         Sub(pick)
-                             Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
-                             AddHandler timer.Tick, Sub()
-                                                        Dim open = System.Windows.Forms.Application.OpenForms.OfType(Of DateRangeDialog)().FirstOrDefault()
-                                                        If open Is Nothing OrElse Not open.Visible Then Return
-                                                        timer.Dispose()
-                                                        pick(open).PerformClick()
-                                                    End Sub
-                             timer.Start()
-                         End Sub
+                     Dim shown As Boolean
                      Dim lastMonthEnd = DateSerial(Year(Today), Month(Today), 0)
 
-                     drive(Function(d) d.OkButton)
-                     Using dialog As New DateRangeDialog()
-                         Assert.True(dialog.ShowPeriodEntry(first, last))
-                     End Using
+                     AddInHost.WithDialog(Of DateRangeDialog)(Sub(d) d.OkButton.PerformClick(),
+                                                              Sub()
+                                                                  Using dialog As New DateRangeDialog()
+                                                                      shown = dialog.ShowPeriodEntry(first, last)
+                                                                  End Using
+                                                              End Sub)
+                     Assert.True(shown)
                      Assert.Equal(New Date(lastMonthEnd.Year, lastMonthEnd.Month, 1), first.Date)
                      Assert.Equal(lastMonthEnd, last.Date)
 
-                     drive(Function(d) d.CancelButton)
-                     Using dialog As New DateRangeDialog()
-                         Assert.False(dialog.ShowPeriodEntry(first, last))
-                     End Using
+                     AddInHost.WithDialog(Of DateRangeDialog)(Sub(d) d.CancelButton.PerformClick(),
+                                                              Sub()
+                                                                  Using dialog As New DateRangeDialog()
+                                                                      shown = dialog.ShowPeriodEntry(first, last)
+                                                                  End Using
+                                                              End Sub)
+                     Assert.False(shown)
                  End Sub)
     End Sub
 

@@ -12,21 +12,15 @@ Public Class Forms2Tests
 
     ''' <summary>Shows the dialog as CreatePayment does and runs <paramref name="drive"/> once it is open.</summary>
     Private Shared Function ShowPayment(drive As Action(Of PaymentDialog), ByRef payDate As Date, ByRef notes As String) As Decimal
-        Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   Dim open = System.Windows.Forms.Application.OpenForms.OfType(Of PaymentDialog)().FirstOrDefault()
-                                   If open Is Nothing OrElse Not open.Visible Then Return
-                                   timer.Stop()
-                                   drive(open)
-                               End Sub
-        timer.Start()
-        Try
-            Using dialog As New PaymentDialog()
-                Return dialog.ShowPayment("C1", "Alfa", 300D, "INV1", 500D, 300D, payDate, notes)
-            End Using
-        Finally
-            timer.Dispose()
-        End Try
+        Dim amount As Decimal, shownDate As Date = payDate, shownNotes As String = notes
+        AddInHost.WithDialog(drive, Sub()
+                                        Using dialog As New PaymentDialog()
+                                            amount = dialog.ShowPayment("C1", "Alfa", 300D, "INV1", 500D, 300D, shownDate, shownNotes)
+                                        End Using
+                                    End Sub)
+        payDate = shownDate
+        notes = shownNotes
+        Return amount
     End Function
 
     <Fact>

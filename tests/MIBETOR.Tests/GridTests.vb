@@ -9,23 +9,6 @@ Imports Xunit
 Public Class GridTests
     Private ReadOnly Host As AddInHost = AddInHost.Instance
 
-    ''' <summary>Runs <paramref name="drive"/> on the first tick after <paramref name="show"/> opened its modal dialog.</summary>
-    Private Shared Sub WithDialog(Of T As Form)(drive As Action(Of T), show As Action)
-        Dim timer As New System.Windows.Forms.Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   Dim open = System.Windows.Forms.Application.OpenForms.OfType(Of T)().FirstOrDefault()
-                                   If open Is Nothing OrElse Not open.Visible Then Return
-                                   timer.Stop()
-                                   drive(open)
-                               End Sub
-        timer.Start()
-        Try
-            show()
-        Finally
-            timer.Dispose()
-        End Try
-    End Sub
-
     <Fact>
     Public Sub StatusColoursAreStoredOnOkAndKeptOnCancel()
         Host.Run(Sub()
@@ -36,7 +19,7 @@ Public Class GridTests
 
                          ' The list passes its table name; a name none of the groups has shows the invoice colours.
                          Using dialog As New StatusColorSettingsForm()
-                             WithDialog(Of StatusColorSettingsForm)(Sub(f)
+                             AddInHost.WithDialog(Of StatusColorSettingsForm)(Sub(f)
                                                                         shown = f.InvoicePaidLabel.BackColor
                                                                         tabs = f.SettingsTabs.TabPages.Count
                                                                         f.InvoicePaidLabel.BackColor = Color.Red
@@ -49,7 +32,7 @@ Public Class GridTests
                          Assert.Equal(Color.Red.ToArgb(), CInt(AppModule.ActiveConfig(AppConstants.SettingKey.InvoicePaidColor)))
 
                          Using dialog As New StatusColorSettingsForm()
-                             WithDialog(Of StatusColorSettingsForm)(Sub(f)
+                             AddInHost.WithDialog(Of StatusColorSettingsForm)(Sub(f)
                                                                         f.InvoicePaidLabel.BackColor = Color.Blue
                                                                         f.CancelButton.PerformClick()
                                                                     End Sub, Sub() result = dialog.EditTarget("C_f"))
@@ -71,7 +54,7 @@ Public Class GridTests
                          grid.Columns("CustomerName").Visible = False
                          Dim listed As New List(Of String), checkedBefore As Integer
                          Using picker As New ColumnPickerForm(0, "Book1", grid, Nothing)
-                             WithDialog(Of ColumnPickerForm)(Sub(f)
+                             AddInHost.WithDialog(Of ColumnPickerForm)(Sub(f)
                                                                  listed.AddRange(f.ColumnsListBox.Items.Cast(Of String)())
                                                                  checkedBefore = f.ColumnsListBox.CheckedItems.Count
                                                                  f.ColumnsListBox.SetItemChecked(0, False)

@@ -13,23 +13,6 @@ Imports Xunit
 Public Class MatchersTests
     Private ReadOnly Host As AddInHost = AddInHost.Instance
 
-    Private Class Control
-        Implements IRibbonControl
-        Public Sub New(id As String)
-            Me.Id = id
-        End Sub
-        Public ReadOnly Property Id As String Implements IRibbonControl.Id
-        Public ReadOnly Property Tag As String Implements IRibbonControl.Tag
-    End Class
-
-    Private Class RibbonUi
-        Implements IRibbonUI
-        Public Sub Invalidate() Implements IRibbonUI.Invalidate
-        End Sub
-        Public Sub InvalidateControl(ControlID As String) Implements IRibbonUI.InvalidateControl
-        End Sub
-    End Class
-
     ''' <summary>Opens a fresh invoice workbook (document sheet "" and "Settings"), runs the body on it, closes it.</summary>
     Private Sub WithInvoiceBook(body As Action(Of Workbook, CaseInsensitiveMatchers))
         Dim file As String = Path.Combine(AddInHost.Folder, "invoice-" & Guid.NewGuid().ToString("N") & ".xml")
@@ -58,8 +41,8 @@ Public Class MatchersTests
                             Next
                             ' Its window got the task pane: the pane follows the ribbon toggle.
                             Dim ribbon As New MibetorRibbon()
-                            ribbon.OnLoad(New RibbonUi())
-                            Dim pane As New Control(AppModule.RemoteAddress)
+                            ribbon.OnLoad(New FakeRibbonUi())
+                            Dim pane As New FakeRibbonControl(AppModule.RemoteAddress)
                             ribbon.OnToggle(pane, True)
                             Assert.True(config.ActivePaneVisible)
                             ribbon.OnToggle(pane, False)
@@ -71,8 +54,8 @@ Public Class MatchersTests
     Public Sub RibbonEditModeUnprotectsAndProtectsTheDocumentSheets()
         WithInvoiceBook(Sub(book, config)
                             Dim ribbon As New MibetorRibbon()
-                            ribbon.OnLoad(New RibbonUi())
-                            Dim edit As New Control("manageSelectedSheet")
+                            ribbon.OnLoad(New FakeRibbonUi())
+                            Dim edit As New FakeRibbonControl("manageSelectedSheet")
                             Dim sheet As Worksheet = config.GetSlot(0).ResolvedSheet
                             Assert.True(ribbon.GetEnabled(edit))
 
@@ -87,7 +70,7 @@ Public Class MatchersTests
                             Assert.False(CBool(Host.Excel.ActiveWindow.DisplayGridlines))
 
                             ' The pick-button toggle goes through the workbook's dispatcher.
-                            Dim picks As New Control("manageWorksheets")
+                            Dim picks As New FakeRibbonControl("manageWorksheets")
                             Dim before As Boolean = ribbon.GetPressed(picks)
                             ribbon.OnToggle(picks, Not before)
                             Assert.Equal(Not before, ribbon.GetPressed(picks))

@@ -9,26 +9,6 @@ Imports Xunit
 Public Class StartTests
     Private ReadOnly Host As AddInHost = AddInHost.Instance
 
-    Private Class Control
-        Implements IRibbonControl
-        Public Sub New(id As String)
-            Me.Id = id
-        End Sub
-        Public ReadOnly Property Id As String Implements IRibbonControl.Id
-        Public ReadOnly Property Tag As String Implements IRibbonControl.Tag
-    End Class
-
-    Private Class RibbonUi
-        Implements IRibbonUI
-        Public Invalidated As Integer
-        Public Sub Invalidate() Implements IRibbonUI.Invalidate
-            Invalidated += 1
-        End Sub
-        Public Sub InvalidateControl(ControlID As String) Implements IRibbonUI.InvalidateControl
-            Invalidated += 1
-        End Sub
-    End Class
-
     <Fact>
     Public Sub StartLoadsTheSettingsAndRegistersTheWorkbook()
         Host.Run(Sub()
@@ -86,10 +66,10 @@ Public Class StartTests
         Host.Run(Sub()
                      Dim ribbon As New MibetorRibbon()
                      Assert.Contains("id=""" & AppModule.RemoteAddress & """", ribbon.GetCustomUI("Microsoft.Excel.Workbook"))
-                     ribbon.OnLoad(New RibbonUi())
-                     Assert.NotNull(ribbon.GetImage(New Control("backup")))
-                     Assert.True(ribbon.GetEnabled(New Control("backup")))
-                     Dim pane As New Control(AppModule.RemoteAddress)
+                     ribbon.OnLoad(New FakeRibbonUi())
+                     Assert.NotNull(ribbon.GetImage(New FakeRibbonControl("backup")))
+                     Assert.True(ribbon.GetEnabled(New FakeRibbonControl("backup")))
+                     Dim pane As New FakeRibbonControl(AppModule.RemoteAddress)
                      ribbon.OnToggle(pane, True)
                      Assert.True(ribbon.GetPressed(pane))
                      ribbon.OnToggle(pane, False)
