@@ -407,29 +407,6 @@ Namespace NetOffice.ExcelApi
             Return s
         End Function
 
-        Public Function AddTextbox(orientation As MsoTextOrientation, left As Single, top As Single, width As Single, height As Single) As Shape
-            Dim s As Shape = AddShapeOf("TextBox", MsoShapeType.msoTextBox, left, top, width, height)
-            s.TextState.Orientation = orientation
-            Return s
-        End Function
-
-        Public Function AddShape(type As MsoAutoShapeType, left As Single, top As Single, width As Single, height As Single) As Shape
-            Dim kind As String = If(type = MsoAutoShapeType.msoShapeOval, "Oval", If(type = MsoAutoShapeType.msoShapeRoundedRectangle, "Rounded Rectangle", "Rectangle"))
-            Dim s As Shape = AddShapeOf(kind, MsoShapeType.msoAutoShape, left, top, width, height)
-            s.AutoType = type
-            Return s
-        End Function
-
-        Public Function AddFormControl(type As XlFormControl, left As Integer, top As Integer, width As Integer, height As Integer) As Shape
-            Dim kinds As String() = {"Button", "Check Box", "Drop Down", "Edit Box", "Group Box", "Label", "List Box", "Option Button", "Scroll Bar", "Spinner"}
-            Dim s As Shape = AddShapeOf(kinds(CInt(type)), MsoShapeType.msoFormControl, left, top, width, height)
-            s.FormControl = type
-            s.AutoType = MsoAutoShapeType.msoShapeMixed
-            s.TextState.Text = s.Name
-            If type = XlFormControl.xlCheckBox OrElse type = XlFormControl.xlOptionButton Then s.ControlValue = -4146
-            Return s
-        End Function
-
         Public Function GetEnumerator() As IEnumerator(Of Shape) Implements IEnumerable(Of Shape).GetEnumerator
             Return _sheet.ShapeList.ToList().GetEnumerator()
         End Function
@@ -1095,30 +1072,6 @@ Namespace NetOffice.ExcelApi
                 Return New OLEObject(Shapes.FindShape(Items, index))
             End Get
         End Property
-
-        ''' <summary>Adds a control of the given ProgID ("Forms.TextBox.1" …), named after its kind.</summary>
-        Public Function Add(Optional classType As Object = Nothing, Optional filename As Object = Nothing, Optional link As Object = Nothing,
-                            Optional displayAsIcon As Object = Nothing, Optional iconFileName As Object = Nothing,
-                            Optional iconIndex As Object = Nothing, Optional iconLabel As Object = Nothing,
-                            Optional left As Object = Nothing, Optional top As Object = Nothing,
-                            Optional width As Object = Nothing, Optional height As Object = Nothing) As OLEObject
-            Dim progId As String = If(classType Is Nothing, "Forms.CommandButton.1", CStr(classType))
-            Dim kind As String = progId.Split("."c).ElementAtOrDefault(1)
-            If String.IsNullOrEmpty(kind) Then kind = "Object"
-            Dim n As Integer = 1
-            Do While _sheet.ShapeList.Any(Function(s) String.Equals(s.Name, kind & n, StringComparison.OrdinalIgnoreCase))
-                n += 1
-            Loop
-            Dim s1 As New Shape(_sheet, kind & n, MsoShapeType.msoOLEControlObject,
-                                CSng(If(left, 0)), CSng(If(top, 0)), CSng(If(width, 72)), CSng(If(height, 24)))
-            s1.ProgId = progId
-            s1.AutoType = MsoAutoShapeType.msoShapeMixed
-            s1.Control = New OLEControl()
-            s1.Control.Caption = kind & n
-            _sheet.ShapeList.Add(s1)
-            _sheet.Workbook.MarkChanged()
-            Return New OLEObject(s1)
-        End Function
 
         Public Function GetEnumerator() As IEnumerator(Of OLEObject) Implements IEnumerable(Of OLEObject).GetEnumerator
             Return Items.Select(Function(s) New OLEObject(s)).ToList().GetEnumerator()
