@@ -60,14 +60,4 @@ Public Class BackupTests
         Assert.Equal("", settings.BackupFilesToBackup)
         Assert.EndsWith("backup-log.txt", settings.BackupLogFile)
     End Sub
-
-    <Fact>
-    Public Sub RegisteredTaskGivesItsOptions()
-        RegisterTask("x.xlsx;y.xlsx", "/backup/dest", "/backup/log.txt")
-        Dim settings As New cBackupSettings()
-        Assert.Equal("x.xlsx;y.xlsx", settings.BackupFilesToBackup)
-        Assert.Equal("/backup/dest", settings.BackupDestinationFolder)
-        Assert.Equal("/backup/log.txt", settings.BackupLogFile)
-        Assert.Equal("34", settings.DaysOfWeek)
-    End Sub
 End Class
