@@ -299,11 +299,6 @@ Partial Friend Class ColumnMetadataImporter
             Return _batchIndex
         End Get
     End Property
-    Public ReadOnly Property KeyField As Integer
-        Get
-            Return _batchIndex
-        End Get
-    End Property
     Public ReadOnly Property DetailTable As Integer
         Get
             Return _batchIndex
