@@ -887,7 +887,8 @@ Namespace NetOffice.ExcelApi
         End Sub
     End Class
 
-    Public Class _OLEObject
+    ''' <summary>An object shown through a shape (an ActiveX control, a picture): its name, place and size are the shape's.</summary>
+    Public MustInherit Class ShapeView
         Inherits COMObject
 
         Friend ReadOnly Shape As Shape
@@ -897,21 +898,6 @@ Namespace NetOffice.ExcelApi
             Me.Shape = shape
         End Sub
 
-        Public Overrides ReadOnly Property UnderlyingObject As Object
-            Get
-                Return Me
-            End Get
-        End Property
-
-        Public Overrides Function Equals(obj As Object) As Boolean
-            Dim other As _OLEObject = TryCast(obj, _OLEObject)
-            Return other IsNot Nothing AndAlso Object.ReferenceEquals(other.Shape, Shape)
-        End Function
-
-        Public Overrides Function GetHashCode() As Integer
-            Return Shape.GetHashCode()
-        End Function
-
         Public Property Name As String
             Get
                 Return Shape.Name
@@ -919,12 +905,6 @@ Namespace NetOffice.ExcelApi
             Set(value As String)
                 Shape.Name = value
             End Set
-        End Property
-
-        Public ReadOnly Property ProgId As String
-            Get
-                Return If(Shape.ProgId, "")
-            End Get
         End Property
 
         Public Property Left As Double
@@ -961,6 +941,36 @@ Namespace NetOffice.ExcelApi
             Set(value As Double)
                 Shape.Height = CSng(value)
             End Set
+        End Property
+
+    End Class
+
+    Public Class _OLEObject
+        Inherits ShapeView
+
+        Friend Sub New(shape As Shape)
+            MyBase.New(shape)
+        End Sub
+
+        Public Overrides ReadOnly Property UnderlyingObject As Object
+            Get
+                Return Me
+            End Get
+        End Property
+
+        Public Overrides Function Equals(obj As Object) As Boolean
+            Dim other As _OLEObject = TryCast(obj, _OLEObject)
+            Return other IsNot Nothing AndAlso Object.ReferenceEquals(other.Shape, Shape)
+        End Function
+
+        Public Overrides Function GetHashCode() As Integer
+            Return Shape.GetHashCode()
+        End Function
+
+        Public ReadOnly Property ProgId As String
+            Get
+                Return If(Shape.ProgId, "")
+            End Get
         End Property
 
         Public Property Visible As Boolean
@@ -1084,59 +1094,11 @@ Namespace NetOffice.ExcelApi
 
     ''' <summary>A picture of a sheet (Pictures.Insert), shown through its shape.</summary>
     Public Class Picture
-        Inherits COMObject
-
-        Friend ReadOnly Shape As Shape
+        Inherits ShapeView
 
         Friend Sub New(shape As Shape)
             MyBase.New(shape)
-            Me.Shape = shape
         End Sub
-
-        Public Property Name As String
-            Get
-                Return Shape.Name
-            End Get
-            Set(value As String)
-                Shape.Name = value
-            End Set
-        End Property
-
-        Public Property Left As Double
-            Get
-                Return Shape.Left
-            End Get
-            Set(value As Double)
-                Shape.Left = CSng(value)
-            End Set
-        End Property
-
-        Public Property Top As Double
-            Get
-                Return Shape.Top
-            End Get
-            Set(value As Double)
-                Shape.Top = CSng(value)
-            End Set
-        End Property
-
-        Public Property Width As Double
-            Get
-                Return Shape.Width
-            End Get
-            Set(value As Double)
-                Shape.Width = CSng(value)
-            End Set
-        End Property
-
-        Public Property Height As Double
-            Get
-                Return Shape.Height
-            End Get
-            Set(value As Double)
-                Shape.Height = CSng(value)
-            End Set
-        End Property
 
         Public ReadOnly Property ShapeRange As Shape
             Get
