@@ -22,6 +22,8 @@ Module AppModule
     Public RibbonUi As NetOffice.OfficeApi.Native.IRibbonUI
     Friend MainForm As System.Windows.Forms.Form
     Friend StatusWindow As DesignerLabelForm
+    ' The log that FormatErrorMessage writes to; the diagnoseLog button opens its file (LogFileName).
+    Friend ErrorLog As LogWriter
     Public BatchSize As Integer = 7
 
     Public Const ImeCommandName = "ExecImeCommand"
@@ -139,6 +141,8 @@ Module AppModule
             ' line above the exception text.
             text = CStr(message & IIf(noDisplay, ",", vbCrLf) & text)
         End If
+
+        If ErrorLog IsNot Nothing Then ErrorLog.LogMessage(text)
 
         ' The caller gets the text only when noDisplay is True; after showing the box it gets "".
         If noDisplay Then

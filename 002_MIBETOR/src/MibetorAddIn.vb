@@ -26,7 +26,9 @@ Public Class MibetorAddIn
         dataFolder = Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData) & "\" & AppModule.InitialToken & "\" & AppModule.HostName & "\"
         IO.Directory.CreateDirectory(dataFolder)
         AppModule.RetryLabel = dataFolder
-        AppModule.LogFileName = dataFolder & "MIBETOR.log"
+        IO.Directory.CreateDirectory(dataFolder & "Log")
+        AppModule.ErrorLog = New LogWriter(0, dataFolder, "Log")
+        AppModule.LogFileName = AppModule.ErrorLog.GetFilePath()
         AppModule.RemoteAddress = "taskPane"
         AppModule.UserName = Environment.UserName
         AppModule.ScaleFactor = 100

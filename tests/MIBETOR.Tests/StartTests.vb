@@ -50,7 +50,7 @@ Public Class StartTests
     End Sub
 
     <Fact>
-    Public Sub ErrorsAreFormattedForTheLogOrShown()
+    Public Sub ErrorsAreLoggedAndFormattedForTheCallerOrShown()
         Dim ex As New Exception("outer", New Exception("inner"))
         Host.Run(Sub()
                      Host.TakeMessages()
@@ -58,6 +58,9 @@ Public Class StartTests
                      Assert.Empty(Host.TakeMessages())
                      Assert.Equal("", AppModule.FormatErrorMessage(0, ex, "saving", False))
                      Assert.Equal({"saving" & vbCrLf & "outer,inner"}, Host.TakeMessages())
+                     ' Both are written to the log that the diagnoseLog button opens.
+                     Assert.Contains("saving,outer,inner", File.ReadAllText(AppModule.LogFileName))
+                     Assert.Contains("saving" & vbCrLf & "outer,inner", File.ReadAllText(AppModule.LogFileName))
                  End Sub)
     End Sub
 
