@@ -1053,21 +1053,25 @@ Namespace NetOffice.ExcelApi
         End Sub
     End Class
 
-    ''' <summary>The ActiveX controls of a sheet.</summary>
-    Public Class OLEObjects
+    ''' <summary>The shapes of one kind on a sheet, each shown through its wrapper.</summary>
+    Public MustInherit Class ShapeViews(Of T)
         Inherits COMObject
-        Implements IEnumerable(Of OLEObject)
+        Implements IEnumerable(Of T)
 
-        Private ReadOnly _sheet As Worksheet
+        Protected ReadOnly _sheet As Worksheet
+        Private ReadOnly _kind As MsoShapeType
+        Private ReadOnly _wrap As Func(Of Shape, T)
 
-        Friend Sub New(parentObject As ICOMObject, sheet As Worksheet)
+        Friend Sub New(parentObject As ICOMObject, sheet As Worksheet, kind As MsoShapeType, wrap As Func(Of Shape, T))
             MyBase.New(parentObject)
             _sheet = sheet
+            _kind = kind
+            _wrap = wrap
         End Sub
 
         Private ReadOnly Property Items As List(Of Shape)
             Get
-                Return _sheet.ShapeList.Where(Function(s) s.ShapeType = MsoShapeType.msoOLEControlObject).ToList()
+                Return _sheet.ShapeList.Where(Function(s) s.ShapeType = _kind).ToList()
             End Get
         End Property
 
@@ -1077,19 +1081,28 @@ Namespace NetOffice.ExcelApi
             End Get
         End Property
 
-        Default Public ReadOnly Property Item(index As Object) As OLEObject
+        Default Public ReadOnly Property Item(index As Object) As T
             Get
-                Return New OLEObject(Shapes.FindShape(Items, index))
+                Return _wrap(Shapes.FindShape(Items, index))
             End Get
         End Property
 
-        Public Function GetEnumerator() As IEnumerator(Of OLEObject) Implements IEnumerable(Of OLEObject).GetEnumerator
-            Return Items.Select(Function(s) New OLEObject(s)).ToList().GetEnumerator()
+        Public Function GetEnumerator() As IEnumerator(Of T) Implements IEnumerable(Of T).GetEnumerator
+            Return Items.Select(_wrap).ToList().GetEnumerator()
         End Function
 
         Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
             Return GetEnumerator()
         End Function
+    End Class
+
+    ''' <summary>The ActiveX controls of a sheet.</summary>
+    Public Class OLEObjects
+        Inherits ShapeViews(Of OLEObject)
+
+        Friend Sub New(parentObject As ICOMObject, sheet As Worksheet)
+            MyBase.New(parentObject, sheet, MsoShapeType.msoOLEControlObject, Function(s) New OLEObject(s))
+        End Sub
     End Class
 
     ''' <summary>A picture of a sheet (Pictures.Insert), shown through its shape.</summary>
@@ -1114,33 +1127,11 @@ Namespace NetOffice.ExcelApi
 
     ''' <summary>The pictures of a sheet.</summary>
     Public Class Pictures
-        Inherits COMObject
-        Implements IEnumerable(Of Picture)
-
-        Private ReadOnly _sheet As Worksheet
+        Inherits ShapeViews(Of Picture)
 
         Friend Sub New(parentObject As ICOMObject, sheet As Worksheet)
-            MyBase.New(parentObject)
-            _sheet = sheet
+            MyBase.New(parentObject, sheet, MsoShapeType.msoPicture, Function(s) New Picture(s))
         End Sub
-
-        Private ReadOnly Property Items As List(Of Shape)
-            Get
-                Return _sheet.ShapeList.Where(Function(s) s.ShapeType = MsoShapeType.msoPicture).ToList()
-            End Get
-        End Property
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return Items.Count
-            End Get
-        End Property
-
-        Default Public ReadOnly Property Item(index As Object) As Picture
-            Get
-                Return New Picture(Shapes.FindShape(Items, index))
-            End Get
-        End Property
 
         ''' <summary>Inserts a picture file at the active cell in its own size.</summary>
         Public Function Insert(filename As String, Optional converter As Object = Nothing) As Picture
@@ -1148,14 +1139,6 @@ Namespace NetOffice.ExcelApi
             Dim s As Shape = _sheet.Shapes.AddPicture(filename, MsoTriState.msoFalse, MsoTriState.msoTrue,
                                                       CSng(_sheet.LeftOf(at.C1)), CSng(_sheet.TopOf(at.R1)), -1, -1)
             Return New Picture(s)
-        End Function
-
-        Public Function GetEnumerator() As IEnumerator(Of Picture) Implements IEnumerable(Of Picture).GetEnumerator
-            Return Items.Select(Function(s) New Picture(s)).ToList().GetEnumerator()
-        End Function
-
-        Private Function GetEnumerator1() As IEnumerator Implements IEnumerable.GetEnumerator
-            Return GetEnumerator()
         End Function
     End Class
 
