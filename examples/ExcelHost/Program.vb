@@ -214,7 +214,9 @@ Friend Class RibbonWindow
         _stay = stay
         Text = "Excel host - MIBETOR"
         ClientSize = New Drawing.Size(640, 240)
-        StartPosition = FormStartPosition.CenterScreen
+        ' At the top of the screen, as Excel's ribbon: a docked task pane goes below it.
+        StartPosition = FormStartPosition.Manual
+        Location = Screen.PrimaryScreen.WorkingArea.Location
         Controls.Add(_panel)
     End Sub
 

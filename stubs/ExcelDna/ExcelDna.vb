@@ -291,14 +291,17 @@ Namespace ExcelDna.Integration.CustomUI
         Private Sub EnsureForm()
             If _form IsNot Nothing Then Return
             Dim screenArea As Drawing.Rectangle = Screen.PrimaryScreen.WorkingArea
-            ' Left docking (the only position the add-in uses): at the left edge of the screen, full height.
-            _height = screenArea.Height
+            ' Left docking (the only position the add-in uses): at the left edge of the screen, from below
+            ' Excel's main window (its ribbon) to the bottom, so that neither covers the other.
+            Dim main As Control = Control.FromHandle(ExcelDnaUtil.WindowHandle)
+            Dim top As Integer = If(main Is Nothing, screenArea.Top, main.Bounds.Bottom)
+            _height = screenArea.Bottom - top
             _form = New Form With {
                 .Text = _title,
                 .ShowInTaskbar = False,
                 .StartPosition = FormStartPosition.Manual,
                 .ClientSize = New Drawing.Size(_width, _height)}
-            _form.Location = screenArea.Location
+            _form.Location = New Drawing.Point(screenArea.Left, top)
             _control.Dock = DockStyle.Fill
             _form.Controls.Add(_control)
             AddHandler _form.FormClosing, AddressOf OnFormClosing
