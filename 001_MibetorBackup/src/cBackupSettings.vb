@@ -157,6 +157,7 @@ Friend Class cBackupSettings
             msDestinationFolder = oBackupOptionsData.DestinationFolder
             msLogFile = oBackupOptionsData.LogFile
         Catch e As Exception
+            Return False
         Finally
             If oStreamRead IsNot Nothing Then oStreamRead.Close()
         End Try
