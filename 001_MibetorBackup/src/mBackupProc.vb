@@ -81,7 +81,7 @@ Module mBackupProc
         Try
             sFilepath = Path.GetDirectoryName(sLogFile)
             If Directory.Exists(sFilepath) = False Then Directory.CreateDirectory(sFilepath)
-            System.IO.File.AppendAllText(sLogFile, DateTime.Now.ToString("yyyy-MM-dd hh:mm:ss") + " - " + sMsg + vbCrLf, System.Text.Encoding.UTF8)
+            System.IO.File.AppendAllText(sLogFile, DateTime.Now.ToString("yyyy-MM-dd HH:mm:ss") + " - " + sMsg + vbCrLf, System.Text.Encoding.UTF8)
         Catch ex As Exception
             oEx = ex
         End Try
