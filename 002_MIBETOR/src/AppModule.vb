@@ -156,7 +156,10 @@ Module AppModule
     Public Async Function LaunchProcessAsync(ByVal FilePath As String) As System.Threading.Tasks.Task
         ' Process.Start runs on a pool thread; its exceptions surface only where the task is
         ' awaited.
-        Await System.Threading.Tasks.Task.Run(Sub() Process.Start(FilePath))
+        Await System.Threading.Tasks.Task.Run(Sub()
+                                                  Using startedProcess As Process = Process.Start(FilePath)
+                                                  End Using
+                                              End Sub)
     End Function
 
     ''' <summary>
