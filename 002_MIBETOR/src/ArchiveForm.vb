@@ -143,6 +143,8 @@ Friend Class ArchiveForm
         Catch ex As Exception
             ' If the file cannot be opened, none of its deletes run.
             Call AppModule.FormatErrorMessage(0, ex, "バックアップに失敗しました", False)
+            oCommand.Dispose()
+            oConection.Dispose()
             Exit Sub
         End Try
 
@@ -185,6 +187,8 @@ Friend Class ArchiveForm
                 sSQLs = sSQLs & IIf(sSQLs = "", "", vbCrLf) & oCommand.CommandText & vbCrLf & "エラー内容：" & ex.Message
             End Try
         Next
+        oCommand.Dispose()
+        oConection.Dispose()
 
         If sSQLs <> "" Then
             Call AppModule.ShowMessage("削除処理でエラーが発生しました。" & IIf(bPrevDate, "（バックアップ先）", "（現在のデータベース）") & " 削除基準日：" & sDeleteTargetDay & vbCrLf & vbCrLf & sSQLs, MsgBoxStyle.Exclamation, AppModule.DefaultCaption)
