@@ -98,7 +98,7 @@ Partial Friend Class BackupForm
 
         Me._cmdBackup.Select()
         Try
-            _tableType = ExcelExportHelper.ReportConfigs(WorkbookPathHelper.GetWorkbookFileName(ExcelExportHelper.ExcelApplication.ActiveWorkbook)).Options
+            _tableType = ExcelExportHelper.ReportConfigs(_workbookKey).Options
         Catch ex As Exception
             AppModule.ShowMessage("The lookup table settings could not be read: " & ex.Message, vbInformation + vbOKOnly, AppModule.DefaultCaption)
             Me.Close()
