@@ -183,16 +183,6 @@ Friend Class BackupScheduler
         End Try
       End If
 
-      ' If the old job cannot be deleted, this error is raised before any new job is built.
-      If tskOld IsNot Nothing Then
-        'Remove from disk
-        Try
-          sch.RootFolder.DeleteTask(tskOld.Name, True)
-        Catch ex As Exception
-          Throw New ApplicationException("Failed to delete old version of the 'Weekly FE Backup' task.(" & tskOld.Name, ex)
-        End Try
-      End If
-
       Dim trgStart As Microsoft.Win32.TaskScheduler.WeeklyTrigger = Nothing
       Try
         'Create a new task.
@@ -263,6 +253,17 @@ Friend Class BackupScheduler
       Catch ex As Exception
         Throw New ApplicationException("Failed to create the 'Weekly FE Backup' task.", ex)
       End Try
+
+      ' The old job is deleted only after the new job is registered. A job under the first name is
+      ' replaced by the registration itself.
+      If tskOld IsNot Nothing AndAlso tskOld.Name <> m_sTaskNameN Then
+        'Remove from disk
+        Try
+          sch.RootFolder.DeleteTask(tskOld.Name, True)
+        Catch ex As Exception
+          Throw New ApplicationException("Failed to delete old version of the 'Weekly FE Backup' task.(" & tskOld.Name, ex)
+        End Try
+      End If
     End Using
 
   End Sub
@@ -299,7 +300,7 @@ Friend Class BackupScheduler
     ' ConfigPath is set even when the file does not exist.
     m_sConfigPath = sPath & "BackupOptions.xml"
 
-    ' A missing file is the only case that returns False.
+    ' A missing file returns False here.
     If Not System.IO.File.Exists(m_sConfigPath) Then
       Return bReturn
     End If
@@ -324,8 +325,12 @@ Friend Class BackupScheduler
         Return bReturn
       End If
     Catch ex As Exception
+      bReturn = False
+      Return bReturn
     Finally
-      oStream.Close()
+      If oStream IsNot Nothing Then
+        oStream.Close()
+      End If
     End Try
 
     bReturn = True
