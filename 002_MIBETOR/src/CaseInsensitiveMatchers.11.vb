@@ -654,6 +654,7 @@ Partial Friend Class CaseInsensitiveMatchers    '  ********   Partial class file
                 End If
 
             Catch ex As Exception
+                Throw
             End Try
         End Sub
 
