@@ -158,6 +158,7 @@ Partial Friend Class CaseInsensitiveMatchers
                         ' read above. Deleting it first also frees its name for the shape.
                         oleObject.Delete()
                         shape.Name = objectName
+                        saveNeeded = True
                     Catch ex As Exception
                         ' A failure after AddLabel leaves the new shape next to the undeleted
                         ' control. The error names the object and ends the run for all remaining
