@@ -169,7 +169,7 @@ Partial Friend Class CaseInsensitiveMatchers
                 For shapeIndex = sheet.Shapes.Count To 1 Step -1
                     shape = sheet.Shapes(shapeIndex)
                     shapeName = shape.Name
-                    If StrComp(Left(shapeName, 6), "Order", CompareMethod.Text) = 0 OrElse StrComp(Left(shapeName, 6), "", CompareMethod.Text) = 0 Then
+                    If StrComp(Left(shapeName, 5), "Order", CompareMethod.Text) = 0 OrElse StrComp(Left(shapeName, 6), "", CompareMethod.Text) = 0 Then
                         Try
                             ' Shapes that have no link throw here, and the error is ignored.
                             shape.Hyperlink.Delete()
