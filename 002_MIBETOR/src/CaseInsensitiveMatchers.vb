@@ -41,7 +41,7 @@ Partial Friend Class CaseInsensitiveMatchers
                             ' returns the standard value.
                             If vQ = 0 Then Return vAksTemp
 
-                            vKMLengkap = CStr(IIf(vP > 1, Left(vKMLengkap, vP - 1), "") & Mid(vKMLengkap, vQ + 1))
+                            vKMLengkap = CStr(IIf(vP > 1, Left(vKMLengkap, vP - 1), "") & Mid(vKMLengkap, vQ + Len(vK(vJumJ))))
                             ' Rescan from the start, since the text just shrank and positions have
                             ' moved.
                             vP = InStr(vKMLengkap, vJ(vJumJ))
