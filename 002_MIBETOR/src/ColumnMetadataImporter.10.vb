@@ -68,6 +68,10 @@ Partial Friend Class ColumnMetadataImporter
                 schemaTable = Nothing
             End Try
 
+            If action = AppConstants.EditAction.Modify AndAlso schemaTable IsNot Nothing AndAlso schemaTable.Rows.Count <> 1 Then
+                schemaTable = Nothing
+            End If
+
             ' A failed lookup closes the connection only if this method opened it.
             If schemaTable Is Nothing Then
                 If Not wasOpen Then
