@@ -262,7 +262,7 @@ Partial Friend Class ColumnMetadataImporter
                 ' Restaurer les connexions affectées aux objets cibles.
                 '
                 For Each kv1 As KeyValuePair(Of String, AdapterSession) In _adapters
-                    If kv1.Value IsNot Nothing Then
+                    If kv1.Value IsNot Nothing AndAlso list_cc.ContainsKey(kv1.Value) Then
                         ' Puts back the session's own connection and clears the shared
                         ' transaction.
                         kv1.Value.Connection = CType(list_cc(kv1.Value), OleDb.OleDbConnection)
