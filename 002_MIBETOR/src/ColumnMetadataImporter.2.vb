@@ -239,6 +239,9 @@ Partial Friend Class ColumnMetadataImporter
             Catch ex As Exception
                 errors = errors & IIf(errors = "", "", vbCrLf)
                 errors &= AppModule.FormatErrorMessage(_pageSize, ex, "COLUMN_INFO_ERROR", True)
+            Finally
+                If reader IsNot Nothing Then reader.Close()
+                If command IsNot Nothing Then command.Dispose()
             End Try
         Finally
             ' Closes only a connection this method opened itself.
