@@ -89,7 +89,7 @@ Partial Friend Class ColumnMetadataImporter
             result = row
          End If
       Catch ex As Exception
-         result = Nothing
+         Throw New ApplicationException("erreur sql", ex)
       Finally
          ResumeRowEvents()
       End Try
