@@ -48,6 +48,10 @@ Partial Friend Class ColumnMetadataImporter
                             Else
                                 ok = UpdateRecord(locationId, 0, quantity)
                             End If
+                            If Not ok Then
+                                row.RowError = "Unable to update stock for the location."
+                                Return
+                            End If
 
                             For Each view As DataRowView In QueryView(_IS, "SELECT_ITEM_DETAILS " & ExcelExportHelper.FormatCellValue(itemId, 0, _mode = AppConstants.StorageMode._MF, False), "ITEM_DETAILS", True, True)
                                 ' Each detail row is deleted only after its value resets. On the
@@ -128,7 +132,7 @@ Partial Friend Class ColumnMetadataImporter
                         ' count as the same location.
                         If StrComp(oldLocationId, newLocationId, CompareMethod.Text) <> 0 Then
                             scalarTotal = QueryScalarDecimal(itemId)
-                            If Not UpdateRecord(newLocationId, newQuantity, -1 * scalarTotal) And UpdateRecord(oldLocationId, -1 * oldQuantity, scalarTotal) Then
+                            If Not (UpdateRecord(newLocationId, newQuantity, -1 * scalarTotal) And UpdateRecord(oldLocationId, -1 * oldQuantity, scalarTotal)) Then
                                 row.RowError = "Unable to move stock to " & newLocationId & " from " & oldLocationId
                                 Return
                             End If
