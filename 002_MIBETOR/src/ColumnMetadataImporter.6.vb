@@ -110,7 +110,7 @@ Partial Class ColumnMetadataImporter
 		If row Is Nothing Then Return True
 		If (row.RowState And DataRowState.Detached) = DataRowState.Detached Then row.Table.Rows.Add(row)
 		row.BeginEdit()
-		If IsDBNull(row("")) Then row(row("")) = 0
+		If IsDBNull(row("")) Then row("") = 0
 		If IsDBNull(row("")) Then row("") = 0
 		' Amounts are Object and are added late-bound under Option Strict Off.
 		row("") = row("") + amount
@@ -203,7 +203,9 @@ Partial Class ColumnMetadataImporter
 			End Try
 		End If
 		Try
-			result = New OleDbCommand(sql, _connection).ExecuteScalar()
+			Using command As New OleDbCommand(sql, _connection)
+				result = command.ExecuteScalar()
+			End Using
 			' SUM over no rows yields DBNull, reported as 0.
 			If IsDBNull(result) Then
 				Return 0
