@@ -366,12 +366,13 @@ Partial Class ColumnMetadataImporter
 
 
     ''' <summary>
-    ''' Drops T_Comments, data included, when it reports no primary key. Until the "主キー追加" migration
-    ''' is recorded, it adds C_ax as the key and a Time column.
+    ''' Drops T_Comments, data included, when it reports no primary key. Otherwise, until the "主キー追加"
+    ''' migration is recorded, it adds C_ax as the key and a Time column.
     ''' </summary>
     Private Sub EnsurePrimaryKey()
         Dim alterText As String
         Dim command As OleDbCommand = New OleDbCommand()
+        Dim dropped As Boolean = False
         command.Connection = _connection
 
         Try
@@ -379,16 +380,18 @@ Partial Class ColumnMetadataImporter
             ' The restrictions are catalog, schema and table.
             If _connection.GetOleDbSchemaTable(OleDbSchemaGuid.Primary_Keys, New Object() {Nothing, Nothing, "T_Comments"}).Rows.Count < 1 Then
 
-                command = New OleDbCommand("DROP TABLE T_Comments", _connection)
+                command.CommandText = "DROP TABLE T_Comments"
                 command.ExecuteNonQuery()
+                dropped = True
 
             End If
         Catch ex As Exception
+            command.Dispose()
             Throw New Exception("主キーを確認できません(" & ex.Message & ")")
         End Try
 
 
-        If IsMigrationApplied("主キー追加") = False Then
+        If dropped = False AndAlso IsMigrationApplied("主キー追加") = False Then
             Try
 
                 If _mode = AppConstants.StorageMode.Access Then
@@ -402,14 +405,21 @@ Partial Class ColumnMetadataImporter
                 command.ExecuteNonQuery()
 
                 ' In Access, Long is a 32-bit integer.
-                command.CommandText = "ALTER TABLE T_Comments ADD [Time] Long NOT NULL"
+                If _mode = AppConstants.StorageMode.Access Then
+                    command.CommandText = "ALTER TABLE T_Comments ADD [Time] Long NOT NULL"
+                Else
+                    command.CommandText = "ALTER TABLE T_Comments ADD [Time] Int NOT NULL"
+                End If
                 command.ExecuteNonQuery()
 
             Catch ex As Exception
+                command.Dispose()
                 Throw New Exception("主キーを追加できません(" & ex.Message & ")")
             End Try
 
         End If
+
+        command.Dispose()
 
     End Sub
 
@@ -449,7 +459,7 @@ Partial Class ColumnMetadataImporter
                     'PK_CONSTRAINT 制約 （主キー）
                     createText = "CREATE TABLE T_Comments (C_ax Int not null AUTOINCREMENT CONSTRAINT PK_T_Comments PRIMARY KEY, [Time] Long not null)"
                 Else
-                    createText = "CREATE TABLE T_Comments (C_ax Int not null AUTOINCREMENT PRIMARY KEY, [Time] Long not null)"
+                    createText = "CREATE TABLE T_Comments (C_ax Int not null IDENTITY PRIMARY KEY, [Time] Int not null)"
                 End If
 
                 command.CommandText = createText
