@@ -25,6 +25,7 @@ Partial Friend Class ColumnMetadataImporter
                 command.CommandText = "alter table [Attempts] add [previous_hash] varchar (100) null"
                 command.ExecuteNonQuery()
             Catch ex As Exception
+                If command IsNot Nothing Then command.Dispose()
                 Throw New Exception(AppModule.DefaultCaption & "Error table EditDB [Attempts] previous_hash" & ex.Message)
             End Try
         End If
@@ -55,6 +56,7 @@ Partial Friend Class ColumnMetadataImporter
                 command.CommandText = sql
                 command.ExecuteNonQuery()
             Catch ex As Exception
+                If command IsNot Nothing Then command.Dispose()
                 Throw New Exception(AppModule.DefaultCaption & "Error table EditDB [Ist_log] status_Sign" & ex.Message)
             End Try
         End If
@@ -137,6 +139,11 @@ Partial Friend Class ColumnMetadataImporter
                 ExportTable(command, "FontRegPult2", "DropColФонryРегистрNew", Nothing)
             Catch ex As Exception
                 Throw New ApplicationException("Error table EditDB Setting alter table DropColumn Model_CamOther", ex)
+            Finally
+                If command IsNot Nothing Then
+                    command.Dispose()
+                    command = Nothing
+                End If
             End Try
         End If
     End Sub
