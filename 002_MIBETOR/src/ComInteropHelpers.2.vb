@@ -10,7 +10,7 @@ Partial Friend Class ComInteropHelpers
     ''' </summary>
     Sub ImportPicture()
 
-        Dim op As New OpenFileDialog
+        Using op As New OpenFileDialog
         Dim filter As String = "All pictures|*.gif;*.png;*.jpg;*.img;*.bmp" ' Filter files by extension
         Dim fileName As String
         Dim pictName As String
@@ -73,7 +73,9 @@ Partial Friend Class ComInteropHelpers
                 ' Shapes of type -2 are handled as OLE objects whose Picture is swapped in place,
                 ' so position and size stay.
                 If CInt(shp.AutoShapeType) = -2 Then
-                    CType(shp.OLEFormat.Object, OLEObject).UnderlyingObject.Object.Picture = PictureDispConverter.ToPictureDisp(Image.FromFile(fileName))
+                    Using img As Image = Image.FromFile(fileName)
+                        CType(shp.OLEFormat.Object, OLEObject).UnderlyingObject.Object.Picture = PictureDispConverter.ToPictureDisp(img)
+                    End Using
                 ElseIf shp.AutoShapeType <> MsoAutoShapeType.msoShapeRectangle Then
                     AppModule.ShowMessage(CStr(CInt(shp.AutoShapeType)) & " не является картинкой 2 " & AppModule.DefaultCaption, vbOKOnly + vbExclamation + vbSystemModal, AppModule.DefaultCaption)
                     Exit Sub
@@ -103,6 +105,7 @@ Partial Friend Class ComInteropHelpers
 
         ' Reached only on success; every failure path exits earlier.
         AppModule.ShowMessage(ErrorTitle, MsgBoxStyle.Information, AppModule.DefaultCaption)
+        End Using
     End Sub
 
 End Class
