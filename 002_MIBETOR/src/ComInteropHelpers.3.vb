@@ -259,11 +259,13 @@ Partial Friend Class ComInteropHelpers
             End If
 
             ' The edit is applied only if the form allows this stage for the row.
-            If New InvoiceEditForm(SessionId, _cacheKey, row).CanApplyStage(AppConstants._DT._x1) Then
+            Using checkForm As New InvoiceEditForm(SessionId, _cacheKey, row)
+                If checkForm.CanApplyStage(AppConstants._DT._x1) Then
 
-                _jx(row, Nothing)
+                    _jx(row, Nothing)
 
-            End If
+                End If
+            End Using
 
         End If
 
@@ -303,8 +305,9 @@ Partial Friend Class ComInteropHelpers
 
                 ' The form is modal, and errors from the lookup or the form are reported, not
                 ' rethrown.
-                Dim form As New InvoiceEditForm(SessionId, _cacheKey, row)
-                form.ShowDialog()
+                Using form As New InvoiceEditForm(SessionId, _cacheKey, row)
+                    form.ShowDialog()
+                End Using
 
             Catch ex As Exception
 
