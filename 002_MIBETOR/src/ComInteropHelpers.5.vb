@@ -30,6 +30,7 @@ Partial Friend Class ComInteropHelpers
         ' reference only, so it stays owned by the importer.
         importer = Nothing
         table = New TypedDataTable()
+        Try
         adapter = New OleDbDataAdapter("I$[R\k@_MV\y]!kL$cM]" & ExcelExportHelper.FormatCellValue(key, 0, isStorage, False) & "RJJmAKJnNFPWTIJAX[dVMsFXP" & ExcelExportHelper.FormatCellValue(lookupValue, 0, isStorage, False), connection)
         adapter.Fill(table)
 
@@ -45,6 +46,7 @@ Partial Friend Class ComInteropHelpers
             row = Nothing
         End If
 
+        Finally
         If adapter IsNot Nothing Then
             adapter.Dispose()
             adapter = Nothing
@@ -53,6 +55,7 @@ Partial Friend Class ComInteropHelpers
             table.Dispose()
             table = Nothing
         End If
+        End Try
         connection = Nothing
     End Sub
 
@@ -62,7 +65,7 @@ Partial Friend Class ComInteropHelpers
         Try
             ' Screen updating, events and automatic calculation are switched off during the
             ' writes. The Finally block calls _GL on every exit, including the early Returns and
-            ' swallowed exceptions.
+            ' exceptions.
             Call ExcelExportHelper.ResourceStrings.PushState({
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False),
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False),
@@ -189,6 +192,7 @@ Partial Friend Class ComInteropHelpers
 
             ExcelExportHelper.ExcelApplication.ActiveWindow.ScrollRow = 1
         Catch ex As Exception
+            Throw
         Finally
             Call ExcelExportHelper.ResourceStrings.PopState()
         End Try
