@@ -306,6 +306,7 @@ Partial Friend Class ComInteropHelpers
                 End If
 
             Catch on_Exception As Exception
+                Throw
             Finally
                 If if_Monitorado Then WatchedSheet = _worksheet
             End Try
