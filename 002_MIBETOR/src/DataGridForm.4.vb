@@ -71,10 +71,6 @@ Partial Friend Class DataGridForm
                 key = ""
             End If
 
-            If key <> "" Then
-                GridSummaryView.Rows.Add("", key)
-            End If
-
             table = CType(_dataView.Table, TypedDataTable)
             total = CInt(table.Compute("", CStr(IIf(key = "", "", "" & key & ""))))
             firstCount = CInt(table.Compute("", CStr(IIf(key = "", "" & 0, "" & 0 & "" & key & ""))))
@@ -84,6 +80,9 @@ Partial Friend Class DataGridForm
 
             rows = GridSummaryView.Rows
             rows.Clear()
+            If key <> "" Then
+                rows.Add("", key)
+            End If
             rows.Add("", CStr(total))
             rows.Add("", CStr(firstCount))
             rows.Add("", CStr(secondCount))
@@ -251,6 +250,7 @@ Partial Friend Class DataGridForm
                 End If
             End If
         Catch ex As Exception
+            ShowMessage(ex.Message, MsgBoxStyle.Exclamation, DefaultCaption)
         End Try
     End Sub
 
