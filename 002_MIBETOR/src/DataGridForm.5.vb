@@ -105,6 +105,8 @@ Partial Class DataGridForm
 
                 End With
 
+                frm.Dispose()
+
             End If
 
         Catch ex As Exception
