@@ -73,12 +73,16 @@ Partial Class DataGridForm
 
             ' The names and headers are joined with ", " and split apart again, so a column name
             ' or header containing ", " would shift every later entry. If no row is flagged, the
-            ' header list splits to a single empty entry, and CShort cannot convert it.
+            ' header list splits to a single empty entry, and the codes array is left empty.
             _fieldNames2 = Split(resultNames, ", ", -1, CompareMethod.Text)
             aHeaders = Split(headernames, ", ", -1, CompareMethod.Text)
             ' The codes array matches the header array index for index. For example, three headers
             ' give UBound 2 and indices 0 to 2.
-            ReDim _fieldCodes(UBound(aHeaders))
+            If headernames = "" Then
+                ReDim _fieldCodes(-1)
+            Else
+                ReDim _fieldCodes(UBound(aHeaders))
+            End If
             For iLoop = 0 To UBound(_fieldCodes)
                 _fieldCodes(iLoop) = CShort(aHeaders(iLoop))
             Next
@@ -173,6 +177,7 @@ Partial Class DataGridForm
                 End If
             Next
         Catch ex As Exception
+            AppModule.FormatErrorMessage(_formId, ex, "", False)
         End Try
     End Sub
 
