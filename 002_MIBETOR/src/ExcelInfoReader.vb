@@ -19,7 +19,7 @@ Partial Module ExcelInfoReader
         ' Bitness comes from pointer size, so it is that of the running process, not of Windows.
         bitness = CInt(IIf(IntPtr.Size = 4, 32, 64))
 
-        excelPath = app.Path & "\dssx.xlsm"
+        If app IsNot Nothing Then excelPath = app.Path & "\dssx.xlsm"
 
         If app IsNot Nothing Then
             app.DisposeChildInstances()
