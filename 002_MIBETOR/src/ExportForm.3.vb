@@ -504,7 +504,7 @@ Partial Friend Class ExportForm
                 If rows.Length > 1 And logPath <> "" Then message &= ""
 
                 ' The summary appears only when files were written to the folder.
-                If saveExcel Or savePdf Then
+                If folder <> "" And (saveExcel Or savePdf) Then
                     AppModule.ShowMessage(message, MsgBoxStyle.Information, AppModule.DefaultCaption)
                 End If
 
