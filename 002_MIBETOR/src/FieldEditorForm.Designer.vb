@@ -306,7 +306,7 @@ Partial Class FieldEditorForm
         '
         'HelpButton
         '
-        Me.HelpButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.HelpButton.DialogResult = System.Windows.Forms.DialogResult.None
         Me.HelpButton.Location = New System.Drawing.Point(69, 11)
         Me.HelpButton.Name = "cmdHelp"
         Me.HelpButton.Size = New System.Drawing.Size(61, 23)
