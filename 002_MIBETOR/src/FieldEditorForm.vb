@@ -283,6 +283,11 @@ Friend Class FieldEditorForm
                     Me.DefaultValueBox.Focus()
                     Exit Sub
                 End If
+                If CDbl(lValue) < Integer.MinValue Or CDbl(lValue) > Integer.MaxValue Then
+                    AppModule.ShowMessage("The default value is outside the range of an integer column.", MsgBoxStyle.Exclamation, AppModule.DefaultCaption)
+                    Me.DefaultValueBox.Focus()
+                    Exit Sub
+                End If
                 ' A fractional default is replaced by 0 rather than rounded. For example, "2.5"
                 ' gives CDec 2.5 and CInt 2, which differ, so the saved default is 0.
                 If CDec(lValue) <> CInt(lValue) Then
