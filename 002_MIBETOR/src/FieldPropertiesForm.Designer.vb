@@ -99,7 +99,7 @@ Partial Class FieldPropertiesForm
         Me.SizeLabel.Name = "lblSize"
         Me.SizeLabel.Size = New System.Drawing.Size(36, 12)
         Me.SizeLabel.TabIndex = 0
-        Me.SizeLabel.Text = "Scale:"
+        Me.SizeLabel.Text = "Size:"
         '
         'FieldTypeCaptionLabel
         '
@@ -190,7 +190,7 @@ Partial Class FieldPropertiesForm
         '
         'HelpButton
         '
-        Me.HelpButton.DialogResult = System.Windows.Forms.DialogResult.Cancel
+        Me.HelpButton.DialogResult = System.Windows.Forms.DialogResult.None
         Me.HelpButton.Location = New System.Drawing.Point(757, 3)
         Me.HelpButton.Name = "cmdHelp"
         Me.HelpButton.Size = New System.Drawing.Size(75, 23)
