@@ -227,8 +227,14 @@ Partial Friend Class FieldPropertiesForm
             ' Date sets no size or scale, so only a change of alignment saves it.
             strType = "Date"
 
+        ElseIf LCase(FieldTypeBox.Text) = "boolean" Then
+            ' Boolean keeps its stored size and scale, so only a change of alignment saves it.
+            strType = "Boolean"
+            iBinaryLen = mintOriginalSize
+            iNumericScale = mintOriginalScale
+
         Else
-            ' Every type other than String and Date, Boolean included, takes this branch and needs
+            ' Every type other than String, Date and Boolean takes this branch and needs
             ' a valid size and scale.
             strType = Trim(FieldTypeBox.Text)
 
