@@ -100,7 +100,7 @@ Public Module Functions
         Dim strFolder As String
         Dim mycmdSheetName As String
         Dim lngCharNo As Integer
-        Dim xApp As NetOffice.ExcelApi.Application
+        Dim xApp As NetOffice.ExcelApi.Application = Nothing
         Dim myShapeCount As Integer
         Dim myIndex As Integer
 
@@ -132,6 +132,11 @@ Public Module Functions
                 Else
                     sError = xistr & ""
                 End If
+            End If
+
+            If TargetRange.GetType() IsNot GetType(ExcelReference) Then
+                DisplayImage = sError
+                Exit Function
             End If
 
             xTarget = CType(TargetRange, ExcelReference)
@@ -234,6 +239,10 @@ Public Module Functions
         Catch ex As Exception
             ' Other failures return a formatted message as the cell text.
             DisplayImage = AppModule.FormatErrorMessage(0, ex, xistr, True)
+        Finally
+            If xApp IsNot Nothing Then
+                xApp.Dispose()
+            End If
         End Try
 
     End Function
