@@ -21,7 +21,7 @@ Partial Class InvoiceEditForm
                 ' For an existing record whose CustomerId differs from its Original version, the
                 ' method reloads and returns True early. This skips validation and the copy into
                 ' the record below.
-                If BoundRecord("CustomerId") <> BoundRecord("CustomerId", DataRowVersion.Original) Then
+                If BoundRecord.HasVersion(DataRowVersion.Original) AndAlso BoundRecord("CustomerId") <> BoundRecord("CustomerId", DataRowVersion.Original) Then
 
                     Try
 
@@ -165,7 +165,7 @@ Partial Class InvoiceEditForm
 
             ' EndEdit does not accept changes, so the Original version still holds the last
             ' accepted CustomerId. The comparison therefore sees an edit made in this pass.
-            If BoundRecord("CustomerId", DataRowVersion.Original) <> BoundRecord("CustomerId") Then
+            If Not BoundRecord.HasVersion(DataRowVersion.Original) OrElse BoundRecord("CustomerId", DataRowVersion.Original) <> BoundRecord("CustomerId") Then
                 est = True
             End If
 
