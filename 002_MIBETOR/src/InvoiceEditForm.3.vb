@@ -139,7 +139,9 @@ Partial Friend Class InvoiceEditForm
             End If
 
             Try
-                Call New PaymentForm(EntryKind, TableName, record).ShowDialog()
+                Using editForm As New PaymentForm(EntryKind, TableName, record)
+                    editForm.ShowDialog()
+                End Using
                 Return
             Catch ex As Exception
                 AppModule.FormatErrorMessage(EntryKind, ex, "", False)
