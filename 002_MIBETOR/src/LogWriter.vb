@@ -31,14 +31,14 @@ Friend Class LogWriter
     Public Sub SetHeader(ByVal PercorsoFile As String)
         _header = PercorsoFile
         If _filePath <> "" Then
-            ' No line break is added, so entries run together.
-            Call My.Computer.FileSystem.WriteAllText(_filePath, "CREATED " + PercorsoFile, True)
+            ' Each entry starts on its own line.
+            Call My.Computer.FileSystem.WriteAllText(_filePath, vbCrLf + "CREATED " + PercorsoFile, True)
         End If
     End Sub
     Public Sub LogMessage(ByVal CodiceArticolo As String)
         AppModule.InvokeOnMainForm(_header + " - " + CodiceArticolo)
         If _filePath <> "" Then
-            Call My.Computer.FileSystem.WriteAllText(_filePath, "DELETED " + CodiceArticolo, True)
+            Call My.Computer.FileSystem.WriteAllText(_filePath, vbCrLf + "DELETED " + CodiceArticolo, True)
         End If
     End Sub
     Public Function GetFilePath() As String
