@@ -103,8 +103,10 @@ Friend Class MailSender
         End SyncLock
         Dim max As Integer
         Dim jb As Integer
+        Dim msg As MailMessage = Nothing
+        Dim tempFiles As New List(Of String)
         Try
-            Dim msg As MailMessage = New MailMessage()
+            msg = New MailMessage()
             ' In VB a Nothing sender name also equals "", so it gets the plain address.
             If _senderName = "" Then
                 msg.From = New MailAddress(_fromAddress)
@@ -142,15 +144,26 @@ Friend Class MailSender
             If attachments IsNot Nothing Then
                 For Each attachmentPath As String In attachments
                     Dim tempFile As String = My.Computer.FileSystem.GetTempFileName() & ""
+                    tempFiles.Add(tempFile)
                     ' The file name is appended to a fresh temp name, e.g. "tmp5.tmp" plus "a.pdf"
                     ' gives "tmp5.tmpa.pdf".
                     tempFile = tempFile & Path.GetFileName(attachmentPath)
+                    tempFiles.Add(tempFile)
                     My.Computer.FileSystem.CopyFile(attachmentPath, tempFile)
                     msg.Attachments.Add(New Attachment(tempFile))
                 Next
             End If
             client.Send(msg)
         Finally
+            If msg IsNot Nothing Then
+                msg.Dispose()
+            End If
+            For Each f As String In tempFiles
+                Try
+                    File.Delete(f)
+                Catch ex As Exception
+                End Try
+            Next
             SyncLock _clients
                 _clients.Push(client)
             End SyncLock
