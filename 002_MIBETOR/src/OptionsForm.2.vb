@@ -138,6 +138,8 @@ Partial Friend Class OptionsForm
                 connection.Close()
             Catch ex As Exception
                 AppModule.FormatErrorMessage(_formId, ex, "", False)
+            Finally
+                If connection IsNot Nothing Then connection.Close()
             End Try
         End If
 
