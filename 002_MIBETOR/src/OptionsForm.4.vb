@@ -58,15 +58,15 @@ Partial Friend Class OptionsForm
             Return result
         End Try
 
-        Do While reader.Read()
-            position = requiredColumns.IndexOf(CStr(reader("COLUMN_NAME")))
+        For index = 0 To reader.FieldCount - 1
+            position = requiredColumns.IndexOf(UCase(reader.GetName(index)))
 
             ' Names that are not required are ignored. Each match removes one entry, so a
             ' duplicated required name needs one match per copy.
-            If position = -1 Then Continue Do
+            If position = -1 Then Continue For
 
             requiredColumns.RemoveAt(position)
-        Loop
+        Next index
 
         reader.Close()
 
