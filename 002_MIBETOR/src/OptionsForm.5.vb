@@ -314,14 +314,27 @@ Partial Class OptionsForm
         Dim result As String = ""
         Dim lastIndex As Integer = PrinterSettings.InstalledPrinters.Count - 1
         For index = 0 To lastIndex
-            ' The installed name is the Like pattern, so characters such as *, ?, # and [ in a
-            ' printer name act as wildcards. Option Compare Text makes the match case-insensitive.
-            If activePrinter Like PrinterSettings.InstalledPrinters(index) & "" Then
+            ' The installed name is the Like pattern, with its *, ?, # and [ characters enclosed in
+            ' brackets so they match literally. Option Compare Text makes the match case-insensitive.
+            If activePrinter Like EscapeLikePattern(PrinterSettings.InstalledPrinters(index)) & "" Then
                 result = PrinterSettings.InstalledPrinters(index)
                 Exit For
             End If
         Next
         Return result
+    End Function
+
+    Private Function EscapeLikePattern(ByVal text As String) As String
+        Dim builder As New System.Text.StringBuilder()
+        For Each ch As Char In text
+            Select Case ch
+                Case "["c, "?"c, "*"c, "#"c
+                    builder.Append("["c).Append(ch).Append("]"c)
+                Case Else
+                    builder.Append(ch)
+            End Select
+        Next
+        Return builder.ToString()
     End Function
 
     ''' <summary>
