@@ -115,7 +115,7 @@ Partial Friend Class OptionsForm
     End Sub
 
     Private Sub ConfirmAndApply(ByVal sender As Object, ByVal e As System.EventArgs) Handles RecalculateDataButton.Click
-        If AppModule.ShowMessage("", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, AppModule.DefaultCaption) <> MsgBoxResult.No Then
+        If AppModule.ShowMessage("", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, AppModule.DefaultCaption) = MsgBoxResult.Yes Then
             Try
                 ExcelExportHelper.ReportConfigs(_connectionKey).GetSlot(0)._Hf(Nothing, True, False)
             Catch ex As Exception
