@@ -286,6 +286,7 @@ Friend Class RibbonCallbacks
     Public Sub OnButtonClicked(control As IRibbonControl)
         Dim controlId As String = control.Id
         Dim fileName As String
+        Dim pushed As Boolean = False
         If AppModule.RibbonUi Is Nothing Then
             Return
         End If
@@ -299,6 +300,7 @@ Friend Class RibbonCallbacks
             ExcelExportHelper.ResourceStrings.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False)
             })
+            pushed = True
             ' The file name is resolved before branching, because helpUsers needs it as well as
             ' the manage actions.
             fileName = WorkbookPathHelper.GetWorkbookFileName(ExcelExportHelper.OpenActiveWorkbook())
@@ -342,7 +344,9 @@ Friend Class RibbonCallbacks
         Catch ex As Exception
             AppModule.FormatErrorMessage(0, ex, "", False)
         Finally
-            ExcelExportHelper.ResourceStrings.PopState()
+            If pushed Then
+                ExcelExportHelper.ResourceStrings.PopState()
+            End If
         End Try
     End Sub
 
