@@ -158,7 +158,7 @@ Partial Class SendEmailForm
                 ' A linked name without a backslash is resolved against the workbook's folder: for
                 ' C:\Data\Book.xlsx and "Link.dat" this adds C:\Data\Link.dat.
                 If InStr(strLinkedFile, "\", CompareMethod.Text) = 0 Then
-                    Me.AttachedFilesList.Items.Add(Path.Combine(Path.GetDirectoryName(strFileName), strLinkedFile))
+                    If Not Me.AttachedFilesList.Items.Contains(Path.Combine(Path.GetDirectoryName(strFileName), strLinkedFile)) Then Me.AttachedFilesList.Items.Add(Path.Combine(Path.GetDirectoryName(strFileName), strLinkedFile))
                 ElseIf Not Me.AttachedFilesList.Items.Contains(strLinkedFile) Then
                     Me.AttachedFilesList.Items.Add(strLinkedFile)
                 End If
@@ -181,6 +181,8 @@ Partial Class SendEmailForm
             Next
         Catch ex As Exception
             AppModule.FormatErrorMessage(0, ex, "", False)
+        Finally
+            dlgOpenFile.Dispose()
         End Try
     End Sub
 
