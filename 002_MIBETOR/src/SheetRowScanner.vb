@@ -138,10 +138,12 @@ Partial Friend Class SheetRowScanner
                 Catch ex As Exception
                     Exit Do
                 End Try
-                ' Once every row can be addressed, hidden rows no longer stop the scan. It then
-                ' ends only when building the address throws, which happens past the sheet's last
-                ' row.
-                If rowRange.EntireRow.Hidden AndAlso Not _allRowsAddressable Then Exit Do
+                ' The first hidden row stops the scan; otherwise it ends when building the address
+                ' throws.
+                Dim rowHidden As Object = rowRange.EntireRow.Hidden
+                rowRange.DisposeChildInstances()
+                rowRange.Dispose()
+                If rowHidden Then Exit Do
                 _rowCount += 1
             Loop
             ' The loop leaves _rowCount one past the last accepted row. If rows 1–5 are visible
@@ -211,7 +213,7 @@ Partial Friend Class SheetRowScanner
                         Case 0
                             If Trim(CStr(cellValue)) <> "" Then Return row
                         Case 1 To 3
-                            If cellValue <> 0 Then Return row
+                            If IsNumeric(cellValue) AndAlso cellValue <> 0 Then Return row
                     End Select
                 End If
             Next
