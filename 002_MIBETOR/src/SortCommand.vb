@@ -284,7 +284,9 @@ Partial Friend Class SortCommand
     End Sub
 
     Private Sub AdvancedButton_Click(sender As Object, e As System.EventArgs) Handles AdvancedButton.Click
-        Call New BackupForm(_nGAddinIID, _tabName, _Nid).ShowDialog()
+        Using oBackup As New BackupForm(_nGAddinIID, _tabName, _Nid)
+            oBackup.ShowDialog()
+        End Using
     End Sub
 
 End Class
