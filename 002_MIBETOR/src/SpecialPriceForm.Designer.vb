@@ -347,7 +347,7 @@ Partial Friend Class SpecialPriceForm
         '
         Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.ClientSize = New System.Drawing.Size(835, 271)
-        Me.Controls.Add(Me.MinQuantityLabelProperty)
+        Me.ButtonPanel.Controls.Add(Me.MinQuantityLabelProperty)
         Me.Controls.Add(Me.ItemsGrid)
         Me.Controls.Add(Me.ButtonPanel)
         Me.Controls.Add(Me.FilterPanel)
