@@ -49,7 +49,7 @@ Partial Class SplashForm
         '
         'SplashForm
         '
-        Me.AutoScaleDimensions = New System.Drawing.SizeF(1796.0!, 1440.0!)
+        Me.AutoScaleDimensions = New System.Drawing.SizeF(6.0!, 13.0!)
         Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.Font
         Me.BackColor = System.Drawing.Color.DarkRed
         Me.ClientSize = New System.Drawing.Size(147, 147)
