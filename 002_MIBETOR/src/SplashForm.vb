@@ -2,7 +2,7 @@ Friend Class SplashForm
 
     Public Sub New()
         InitializeComponent()
-        Me.SetStyle(ControlStyles.Opaque, True)
+        Me.SetStyle(ControlStyles.Opaque, False)
         ' Red matches TransparencyKey, so only the logo shows.
         Me.BackColor = Color.Red
         Me.TransparencyKey = Color.Red
