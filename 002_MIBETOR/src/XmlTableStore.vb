@@ -385,7 +385,7 @@ Friend Class XmlTableStore
 
         fileName = baseName & ""
         If My.Computer.FileSystem.FileExists(AppModule.RetryLabel & fileName) Then
-            baseName = baseName & ""
+            baseName = baseName.Replace("{", "{{").Replace("}", "}}") & ""
             fileName = String.Format(baseName, counter)
             While My.Computer.FileSystem.FileExists(AppModule.RetryLabel & fileName)
                 counter = counter + 1
@@ -480,7 +480,7 @@ Friend Class XmlTableStore
         Try
             ' When Select finds no row, indexing element 0 throws, so a missing record shows a
             ' message and returns Nothing.
-            record = CType(CType(_data.Tables(""), TypedDataTable).Select("Name" & name & "='"), TypedDataRow())(0)
+            record = CType(CType(_data.Tables(""), TypedDataTable).Select("Name='" & name & "'"), TypedDataRow())(0)
         Catch ex As Exception
             AppModule.ShowMessage("Default quals could not be checked for " & name, MsgBoxStyle.OkOnly + MsgBoxStyle.Critical, AppModule.DefaultCaption)
             record = Nothing
@@ -500,7 +500,7 @@ Friend Class XmlTableStore
             If value <> "" Then
                 rows = CType(table.Select("" & name & "" & value & ""), TypedDataRow())
             Else
-                rows = CType(table.Select("" & name & "='"), TypedDataRow())
+                rows = CType(table.Select("" & name & "=''"), TypedDataRow())
             End If
             ' No match throws here, and the exception goes on to the caller.
             result = rows(0)
