@@ -8,7 +8,8 @@ Module AsyncLauncher
         Try
             ' Callers wait on the task from the UI thread, so the program is started here and the
             ' task is complete before they wait. Failures are reported, not rethrown.
-            Await Task.FromResult(Process.Start(path))
+            Process.Start(path)?.Dispose()
+            Await Task.CompletedTask
         Catch ex As Exception
             AppModule.FormatErrorMessage(0, ex, "", False)
         End Try

@@ -319,7 +319,7 @@ Friend Class RibbonCallbacks
                         Try
                             ' Process.Start opens the log with its associated program. A failure
                             ' is shown to the user rather than logged.
-                            Process.Start(AppModule.LogFileName)
+                            Process.Start(AppModule.LogFileName)?.Dispose()
                         Catch ex As Exception
                             AppModule.ShowMessage("The File was not possible to open. Error: " & ex.Message, MsgBoxStyle.Information, AppModule.DefaultCaption)
                         End Try
