@@ -237,7 +237,9 @@ Partial Class ColumnMetadataImporter
 					Throw
 				End Try
 			End If
-			result = New OleDbCommand(sql, _connection).ExecuteScalar()
+			Using command As New OleDbCommand(sql, _connection)
+				result = command.ExecuteScalar()
+			End Using
 			If IsDBNull(result) Then
 				Return 0
 			Else

@@ -106,7 +106,9 @@ Partial Friend Class ColumnMetadataImporter
         If (_connection.State And ConnectionState.Open) = ConnectionState.Open Then isOpen = True
         If Not isOpen Then _connection.Open()
         Try
-            result = New OleDbCommand(sql, _connection).ExecuteScalar()
+            Using command As New OleDbCommand(sql, _connection)
+                result = command.ExecuteScalar()
+            End Using
             Return result
         Catch ex As Exception
             Throw
