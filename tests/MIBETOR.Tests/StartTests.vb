@@ -16,6 +16,10 @@ Public Class StartTests
                      Assert.NotNull(AppModule.ActiveConfig)
                      Assert.Equal(16, AppModule.TimeoutSeconds)
                      Assert.True(ExcelExportHelper.ReportConfigs.ContainsWorkbook(WorkbookPathHelper.GetWorkbookFileName(Host.Book)))
+                     ' The splash that the start shows is not scaled below its logo's 147 x 147.
+                     Using splash As New SplashForm()
+                         Assert.True(splash.LogoBox.Width >= 147 AndAlso splash.LogoBox.Height >= 147)
+                     End Using
                  End Sub)
     End Sub
 
@@ -42,6 +46,10 @@ Public Class StartTests
             SaveSetting("MIBETOR", "MIBETOR", "Version", Path.Combine(AddInHost.Folder, "nowhere") & "\")
             Call New BackupScheduler().ApplySchedule()
             Assert.True(File.Exists(AddInHost.BackupOptionsFile))
+            ' The weekly task that the start registered is kept when the new one cannot be made.
+            Using ts As New TaskService()
+                Assert.NotNull(ts.FindTask("MIBETOR-WEEKLY BACKUP"))
+            End Using
         Finally
             SaveSetting("MIBETOR", "MIBETOR", "Version", programFolder)
         End Try
@@ -60,6 +68,7 @@ Public Class StartTests
                      Assert.Equal({"saving" & vbCrLf & "outer,inner"}, Host.TakeMessages())
                      ' Both are written to the log that the diagnoseLog button opens.
                      Assert.Contains("saving,outer,inner", File.ReadAllText(AppModule.LogFileName))
+                     Assert.Contains("DELETED saving,outer,inner", File.ReadAllLines(AppModule.LogFileName))
                      Assert.Contains("saving" & vbCrLf & "outer,inner", File.ReadAllText(AppModule.LogFileName))
                  End Sub)
     End Sub
