@@ -3,7 +3,7 @@ Imports MIBETOR
 Imports Xunit
 
 ''' <summary>
-''' Job A8: the workbook's data layer opens the database it is switched to (ConfigureStorage, as the
+''' The workbook's data layer opens the database it is switched to (ConfigureStorage, as the
 ''' Options dialog and the start call it). The open stops where each table's adapter SELECT is a
 ''' blanked literal (ColumnMetadataImporter.13.vb ConfigureAdapter), so these tests cover what comes
 ''' before it: the connection to the file and the schema step.

@@ -6,8 +6,8 @@ Imports MIBETOR
 Imports Xunit
 
 ''' <summary>
-''' Jobs A11 (support e-mail, period dialog, reports window), A12 (options, document numbers,
-''' compact, archive) and A13 (licence). Unreachable here: the report runs (slot sheet names and
+''' The support e-mail, period dialog, reports window, options, document numbers, compact,
+''' archive and licence dialogs. Unreachable here: the report runs (slot sheet names and
 ''' report columns are hidden, so every report tab is dropped), the options pages that need the
 ''' data layer (it never opens: its adapter SELECT is hidden) and the archive button (it needs it).
 ''' </summary>

@@ -2,7 +2,7 @@ Imports MIBETOR
 Imports Xunit
 
 ''' <summary>
-''' Job A10, the part that runs without an open database: paying an invoice from the customer's
+''' Invoices and payments, the part that runs without an open database: paying an invoice from the customer's
 ''' credit asks for the amount in PaymentDialog (InvoiceEditForm.CreatePayment). The record forms
 ''' (customers, products, suppliers, payments, invoices, lines) need the workbook's data layer,
 ''' which never opens (its adapter SELECT is hidden), so no test reaches them.

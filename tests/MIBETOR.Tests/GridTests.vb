@@ -3,7 +3,7 @@ Imports MIBETOR
 Imports Xunit
 
 ''' <summary>
-''' Job A9, the parts that run without an open database (none opens: the data layer's adapter
+''' The lists, the parts that run without an open database (none opens: the data layer's adapter
 ''' SELECT is hidden): the list's status colours and its column chooser.
 ''' </summary>
 Public Class GridTests

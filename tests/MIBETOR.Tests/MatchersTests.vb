@@ -5,7 +5,7 @@ Imports NetOffice.ExcelApi
 Imports Xunit
 
 ''' <summary>
-''' Jobs A1, A3, A5, A6, A7 through the per-workbook controller (CaseInsensitiveMatchers): an invoice
+''' The per-workbook controller (CaseInsensitiveMatchers): an invoice
 ''' workbook opened in Excel is registered with its document slots, task pane, settings, edit mode
 ''' and sheet-button commands. The slot sheet names are blank in the code, so the workbook's
 ''' document sheet is the sheet named "".

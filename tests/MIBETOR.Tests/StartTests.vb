@@ -5,7 +5,7 @@ Imports Microsoft.Win32.TaskScheduler
 Imports MIBETOR
 Imports Xunit
 
-''' <summary>Jobs A1-A4: the start, the weekly backup registration, the ribbon, DisplayImage.</summary>
+''' <summary>The start, the weekly backup registration, the ribbon, DisplayImage.</summary>
 Public Class StartTests
     Private ReadOnly Host As AddInHost = AddInHost.Instance
 

@@ -3,7 +3,7 @@ Imports System.IO.Compression
 Imports Microsoft.Win32.TaskScheduler
 Imports Xunit
 
-''' <summary>Job B1: the backup run reads the weekly task that the add-in registers.</summary>
+''' <summary>The backup run reads the weekly task that the add-in registers.</summary>
 Public Class BackupTests
     Implements IDisposable
 
