@@ -14,9 +14,9 @@ Module AppConstants
         ScreenUpdating = 0
         Interactive = 1
         EnableEvents = 2
-        StatusBarVisible = 3
+        DisplayAlerts = 3
         Calculation = 4
-        DisplayAlerts = 5
+        CopyObjectsWithCells = 5
         Cursor = 6
     End Enum
 

@@ -59,8 +59,8 @@ Partial Class CaseInsensitiveMatchers
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False),
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False),
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.Calculation, XlCalculation.xlCalculationManual),
-                New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.DisplayAlerts, True),
-                New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.StatusBarVisible, False)})
+                New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.CopyObjectsWithCells, True),
+                New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.DisplayAlerts, False)})
             ExcelExportHelper.CloseOpenWindows(_activeIndex, _batchName, True)
 
             AppModule.InvokeOnMainForm("")

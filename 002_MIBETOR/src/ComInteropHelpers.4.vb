@@ -147,7 +147,7 @@ Partial Friend Class ComInteropHelpers
             '*** DEJO DE ESCUCHAR ***
             ExcelExportHelper.ResourceStrings.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False),
-                New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.StatusBarVisible, False),
+                New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.DisplayAlerts, False),
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False)})
 
             ' These are the defaults: a new book with cleared data and no kept layout. Only an

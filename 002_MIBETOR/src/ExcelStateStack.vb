@@ -58,24 +58,24 @@ Friend Class ExcelStateStack
                             app.EnableEvents = CBool(value)
                         End If
                         previous(i) = New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, currentEnableEvents)
-                    Case AppConstants.ApplicationOption.StatusBarVisible
+                    Case AppConstants.ApplicationOption.DisplayAlerts
                         Dim currentDisplayAlerts As Boolean = app.DisplayAlerts
                         If currentDisplayAlerts <> value Then
                             app.DisplayAlerts = CBool(value)
                         End If
-                        previous(i) = New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.StatusBarVisible, currentDisplayAlerts)
+                        previous(i) = New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.DisplayAlerts, currentDisplayAlerts)
                     Case AppConstants.ApplicationOption.Calculation
                         Dim currentCalculation As XlCalculation = app.Calculation
                         If currentCalculation <> value Then
                             app.Calculation = CType(value, XlCalculation)
                         End If
                         previous(i) = New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.Calculation, currentCalculation)
-                    Case AppConstants.ApplicationOption.DisplayAlerts
+                    Case AppConstants.ApplicationOption.CopyObjectsWithCells
                         Dim currentCopyObjectsWithCells As Boolean = app.CopyObjectsWithCells
                         If currentCopyObjectsWithCells <> value Then
                             app.CopyObjectsWithCells = CBool(value)
                         End If
-                        previous(i) = New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.DisplayAlerts, currentCopyObjectsWithCells)
+                        previous(i) = New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.CopyObjectsWithCells, currentCopyObjectsWithCells)
                     Case AppConstants.ApplicationOption.Cursor
                         Dim currentCursor As XlMousePointer = app.Cursor
                         If currentCursor <> value Then
@@ -120,7 +120,7 @@ Friend Class ExcelStateStack
                                 If app.EnableEvents <> value Then
                                     app.EnableEvents = CBool(value)
                                 End If
-                            Case AppConstants.ApplicationOption.StatusBarVisible
+                            Case AppConstants.ApplicationOption.DisplayAlerts
                                 If app.DisplayAlerts <> value Then
                                     app.DisplayAlerts = CBool(value)
                                 End If
@@ -128,7 +128,7 @@ Friend Class ExcelStateStack
                                 If app.Calculation <> value Then
                                     app.Calculation = CType(value, XlCalculation)
                                 End If
-                            Case AppConstants.ApplicationOption.DisplayAlerts
+                            Case AppConstants.ApplicationOption.CopyObjectsWithCells
                                 If app.CopyObjectsWithCells <> value Then
                                     app.CopyObjectsWithCells = CBool(value)
                                 End If

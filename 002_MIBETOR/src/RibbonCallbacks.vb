@@ -19,7 +19,7 @@ Friend Class RibbonCallbacks
                 ExcelExportHelper.ResourceStrings.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
                     New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False),
                     New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False),
-                    New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.StatusBarVisible, False)
+                    New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.DisplayAlerts, False)
                 })
                 Dim phase As InitPhase = New InitPhase()
                 phase.PrepareEnvironment()
@@ -47,7 +47,7 @@ Friend Class RibbonCallbacks
             Catch ex As Exception
                 AppModule.FormatErrorMessage(0, ex, "", False)
             Finally
-                ' This restores the events, screen updating and status bar options pushed above,
+                ' This restores the events, screen updating and alert options pushed above,
                 ' even when a load phase throws.
                 ExcelExportHelper.ResourceStrings.PopState()
             End Try

@@ -131,7 +131,7 @@ Public Class MatchersTests
     Public Sub StateStackRestoresEveryOptionItChanged()
         Host.Run(Sub()
                      Dim stack As New ExcelStateStack(0)
-                     stack.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.DisplayAlerts, False),
+                     stack.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.CopyObjectsWithCells, False),
                                      New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False))
                      Assert.False(Host.Excel.CopyObjectsWithCells)
                      stack.PopState()
