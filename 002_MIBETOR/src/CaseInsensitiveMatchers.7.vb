@@ -64,7 +64,7 @@ Partial Friend Class CaseInsensitiveMatchers
         Try
             ' From here on, screen updating and events are off and calculation is manual. The
             ' Finally block restores them on every exit, including errors.
-            ExcelExportHelper.ResourceStrings.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False), New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False), New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.Calculation, XlCalculation.xlCalculationManual), New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.CopyObjectsWithCells, True), New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.DisplayAlerts, False)})
+            ExcelExportHelper.ApplicationStates.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False), New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False), New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.Calculation, XlCalculation.xlCalculationManual), New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.CopyObjectsWithCells, True), New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.DisplayAlerts, False)})
             ExcelExportHelper.CloseOpenWindows(_activeIndex, _batchName, True)
             AppModule.InvokeOnMainForm("Mise en place des filtres  ...")
             RefreshData()
@@ -181,7 +181,7 @@ Partial Friend Class CaseInsensitiveMatchers
         Finally
             AppModule.InvokeOnMainForm("")
             If AppModule.RibbonUi IsNot Nothing Then AppModule.RibbonUi.Invalidate()
-            ExcelExportHelper.ResourceStrings.PopState()
+            ExcelExportHelper.ApplicationStates.PopState()
         End Try
 
         ' Also reached after a caught error, so this message follows any error message.

@@ -55,7 +55,7 @@ Partial Class CaseInsensitiveMatchers
             ' The Finally block restores application settings and refreshes the ribbon on every
             ' path from here, including errors.
             newSheet.Name = ""
-            ExcelExportHelper.ResourceStrings.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
+            ExcelExportHelper.ApplicationStates.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False),
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False),
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.Calculation, XlCalculation.xlCalculationManual),
@@ -153,7 +153,7 @@ Partial Class CaseInsensitiveMatchers
             If AppModule.RibbonUi IsNot Nothing Then
                 AppModule.RibbonUi.InvalidateControl(AppModule.RemoteAddress)
             End If
-            ExcelExportHelper.ResourceStrings.PopState()
+            ExcelExportHelper.ApplicationStates.PopState()
         End Try
 
         ' This message also appears after errors that the Catch blocks above have reported.

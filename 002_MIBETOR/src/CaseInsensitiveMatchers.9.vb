@@ -94,7 +94,7 @@ Partial Friend Class CaseInsensitiveMatchers
 		Try
 			' Finally restores these settings on every exit from this Try, including each Exit
 			' Sub.
-			ExcelExportHelper.ResourceStrings.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
+			ExcelExportHelper.ApplicationStates.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
 				New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False),
 				New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False),
 				New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.Calculation, XlCalculation.xlCalculationManual),
@@ -192,7 +192,7 @@ Partial Friend Class CaseInsensitiveMatchers
 			If openedBook IsNot Nothing Then
 				openedBook.Close(False)
 			End If
-			ExcelExportHelper.ResourceStrings.PopState()
+			ExcelExportHelper.ApplicationStates.PopState()
 		End Try
 	End Sub
 

@@ -112,7 +112,7 @@ Partial Friend Class ComInteropHelpers
 
         If ResolvedSheet Is Nothing Then Return False
 
-        ExcelExportHelper.ResourceStrings.PushState({
+        ExcelExportHelper.ApplicationStates.PushState({
             New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False),
             New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False)})
         Try
@@ -139,7 +139,7 @@ Partial Friend Class ComInteropHelpers
                 End If
             End If
         Finally
-            ExcelExportHelper.ResourceStrings.PopState()
+            ExcelExportHelper.ApplicationStates.PopState()
         End Try
 
         Return True

@@ -145,7 +145,7 @@ Partial Friend Class ComInteropHelpers
             AppModule.InvokeOnMainForm([Module].v(Of String)(1172077695) & ErrorTitle)
 
             '*** DEJO DE ESCUCHAR ***
-            ExcelExportHelper.ResourceStrings.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
+            ExcelExportHelper.ApplicationStates.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False),
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.DisplayAlerts, False),
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False)})
@@ -206,7 +206,7 @@ Partial Friend Class ComInteropHelpers
         ' This runs after both success and caught errors, because no exit follows the point where
         ' the options were switched off.
         ExcelExportHelper.ExcelApplication.CutCopyMode = 0
-        ExcelExportHelper.ResourceStrings.PopState()
+        ExcelExportHelper.ApplicationStates.PopState()
         AppModule.InvokeOnMainForm("")
 
     End Sub

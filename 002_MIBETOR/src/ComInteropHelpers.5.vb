@@ -64,9 +64,9 @@ Partial Friend Class ComInteropHelpers
 
         Try
             ' Screen updating, events and automatic calculation are switched off during the
-            ' writes. The Finally block calls _GL on every exit, including the early Returns and
+            ' writes. The Finally block calls PopState on every exit, including the early Returns and
             ' exceptions.
-            Call ExcelExportHelper.ResourceStrings.PushState({
+            Call ExcelExportHelper.ApplicationStates.PushState({
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False),
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False),
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.Calculation, XlCalculation.xlCalculationManual)})
@@ -194,7 +194,7 @@ Partial Friend Class ComInteropHelpers
         Catch ex As Exception
             Throw
         Finally
-            Call ExcelExportHelper.ResourceStrings.PopState()
+            Call ExcelExportHelper.ApplicationStates.PopState()
         End Try
     End Sub
 

@@ -6,7 +6,7 @@ Partial Class DataGridForm
         Try
             ' The Finally block runs PopState on every exit, including the early Return and any
             ' exception.
-            ExcelExportHelper.ResourceStrings.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() { _
+            ExcelExportHelper.ApplicationStates.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() { _
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False)})
             ' VB starts frm as Nothing, so a state with no case, or the empty _3cA case, opens no
             ' dialog.
@@ -117,7 +117,7 @@ Partial Class DataGridForm
 
         Finally
 
-            ExcelExportHelper.ResourceStrings.PopState()
+            ExcelExportHelper.ApplicationStates.PopState()
 
         End Try
 

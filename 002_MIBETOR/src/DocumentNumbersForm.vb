@@ -113,7 +113,7 @@ Partial Friend Class DocumentNumbersForm
 
             ' Screen updating is turned off only after a change is found. The changed flag pairs
             ' this with the restore in Finally, even when an apply step throws.
-            ExcelExportHelper.ResourceStrings.PushState({New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False)})
+            ExcelExportHelper.ApplicationStates.PushState({New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False)})
             config(False) = True
 
             Dim invoiceResult As ProcessResult = ApplyNumber(config, AppConstants.ExportKind.Invoice, AppConstants.SettingKey2.InvoiceNumber, InvoiceBox)
@@ -130,7 +130,7 @@ Partial Friend Class DocumentNumbersForm
             AppModule.FormatErrorMessage(0, ex, "", False)
         Finally
             If changed Then
-                ExcelExportHelper.ResourceStrings.PopState()
+                ExcelExportHelper.ApplicationStates.PopState()
             End If
         End Try
 

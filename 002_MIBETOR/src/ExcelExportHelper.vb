@@ -25,7 +25,7 @@ Module ExcelExportHelper
     ''' <summary>
     ''' The stack of Excel application states (PushState / PopState).
     ''' </summary>
-    Friend ResourceStrings As ExcelStateStack
+    Friend ApplicationStates As ExcelStateStack
 
     ''' <summary>
     ''' True while the add-in is loaded; InitializeWorkbookState runs only then.
@@ -344,7 +344,7 @@ Module ExcelExportHelper
         Dim first As Boolean = True
 
         Try
-            ResourceStrings.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False))
+            ApplicationStates.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False))
             book = ExcelApplication.Workbooks.Add()
             For Each tableName As String In MessageTexts
                 view = importer.QueryView(tableName, "", "", True, False)
@@ -368,7 +368,7 @@ Module ExcelExportHelper
         Catch ex As Exception
             AppModule.FormatErrorMessage(id, ex, "", False)
         Finally
-            ResourceStrings.PopState()
+            ApplicationStates.PopState()
         End Try
     End Sub
 

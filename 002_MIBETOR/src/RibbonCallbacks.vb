@@ -14,9 +14,9 @@ Friend Class RibbonCallbacks
         ' State is set up only while exporting. The application options are pushed onto a fresh
         ' stack for the duration of the load.
         If ExcelExportHelper.IsExporting Then
-            ExcelExportHelper.ResourceStrings = New ExcelStateStack(0)
+            ExcelExportHelper.ApplicationStates = New ExcelStateStack(0)
             Try
-                ExcelExportHelper.ResourceStrings.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
+                ExcelExportHelper.ApplicationStates.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
                     New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False),
                     New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False),
                     New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.DisplayAlerts, False)
@@ -49,7 +49,7 @@ Friend Class RibbonCallbacks
             Finally
                 ' This restores the events, screen updating and alert options pushed above,
                 ' even when a load phase throws.
-                ExcelExportHelper.ResourceStrings.PopState()
+                ExcelExportHelper.ApplicationStates.PopState()
             End Try
             ' This runs after the Try block whether initialization succeeded or was reported as an
             ' error.
@@ -297,7 +297,7 @@ Friend Class RibbonCallbacks
             End If
 
             ' Events stay off while the action runs, and the Finally block pops this state.
-            ExcelExportHelper.ResourceStrings.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
+            ExcelExportHelper.ApplicationStates.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() {
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False)
             })
             pushed = True
@@ -345,7 +345,7 @@ Friend Class RibbonCallbacks
             AppModule.FormatErrorMessage(0, ex, "", False)
         Finally
             If pushed Then
-                ExcelExportHelper.ResourceStrings.PopState()
+                ExcelExportHelper.ApplicationStates.PopState()
             End If
         End Try
     End Sub
