@@ -55,7 +55,7 @@ Module AppConstants
     End Structure
 
     ''' <summary>
-    ''' Global settings (AppModule.ActiveConfig). The numbers 0 to 38 that OptionsForm.6 writes by
+    ''' Global settings (AppModule.ActiveConfig). The numbers 0 to 38 that OptionsForm.EmailSettings writes by
     ''' number are fixed here. Keys from FirstRuntimeOnly upward are kept in memory only.
     ''' </summary>
     Public Enum SettingKey
@@ -126,13 +126,13 @@ Module AppConstants
         FileContent = 64
         FirstRuntimeOnly = FilePath
 
-        ' OptionsForm.4 saves the print options under these names.
+        ' OptionsForm.SchemaSetup saves the print options under these names.
         UIS_PRINT_AUTO_PRINT = AutoPrint
         UIS_PRINT_AUTO_PRINT_NEW_INVOICES = AutoPrintNewInvoices
         UIS_PRINT_COPIES = PrintCopies
         UIS_PRINT_PRINTER = PrinterName
         UIS_PRINT_SHOW_DIALOG = PrintShowDialog
-        ' DataGridForm.7 reads the status colours under these names (same order as
+        ' DataGridForm.DataBinding reads the status colours under these names (same order as
         ' StatusColorSettingsForm: the row status 0, 1, 2).
         C1 = CustomerActiveColor
         ContputerName = CustomerInactiveColor

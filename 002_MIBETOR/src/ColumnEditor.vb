@@ -2,7 +2,7 @@ Option Compare Text
 
 ''' <summary>
 ''' The record dialog that DataGridForm.ProcessCommand opens for the tables without a form of their
-''' own (DataGridForm.5.vb): the record's columns in a field grid filled by GridPopulator, saved back
+''' own (DataGridForm.EditDialogs.vb): the record's columns in a field grid filled by GridPopulator, saved back
 ''' to the record and through the data layer.
 ''' </summary>
 Friend Class ColumnEditor

@@ -5,7 +5,7 @@ Imports Xunit
 ''' <summary>
 ''' The workbook's data layer opens the database it is switched to (ConfigureStorage, as the
 ''' Options dialog and the start call it). The open stops where each table's adapter SELECT is a
-''' blanked literal (ColumnMetadataImporter.13.vb ConfigureAdapter), so these tests cover what comes
+''' blanked literal (ColumnMetadataImporter.AdapterSession.vb ConfigureAdapter), so these tests cover what comes
 ''' before it: the connection to the file and the schema step.
 ''' </summary>
 Public Class DataTests

@@ -6,13 +6,13 @@
 -- applied to an empty database:   sqlite3 BinaryResource03.bin < schema.sql
 --
 -- Table and column names are the ones in the code, placeholders included (C_b … Counter are the
--- names ColumnMetadataImporter.8.vb looks up). Every table the data layer loads has a primary key.
+-- names ColumnMetadataImporter.OpenAndSave.vb looks up). Every table the data layer loads has a primary key.
 
 PRAGMA page_size = 1024;
 
 -- The settings row (OpenConnection requires exactly one row). The document-number columns hold
 -- the next number of each numbered record kind, the list columns the default entry of each list
--- (ColumnMetadataImporter.8.vb: the _detailValues/_columnValues and _columnNames collections).
+-- (ColumnMetadataImporter.OpenAndSave.vb: the _detailValues/_columnValues and _columnNames collections).
 CREATE TABLE C_b (
     ID INTEGER PRIMARY KEY AUTOINCREMENT,
     C_c LONG, C_a LONG, C_f LONG, C_h LONG, C_k LONG, C_n LONG,
@@ -21,8 +21,8 @@ CREATE TABLE C_b (
 INSERT INTO C_b (C_c, C_a, C_f, C_h, C_k, C_n, C_e, C_ax, C_z, C_w, C_v)
     VALUES (1, 1, 1, 1, 1, 1, '', '', '', '', '');
 
--- The other tables the data layer indexes (ColumnMetadataImporter.8.vb), each with the table-index
--- names the forms use for it (ColumnMetadataImporter.16.vb) and the columns the code names for it.
+-- The other tables the data layer indexes (ColumnMetadataImporter.OpenAndSave.vb), each with the table-index
+-- names the forms use for it (ColumnMetadataImporter.SchemaLookups.vb) and the columns the code names for it.
 -- Where the code names no key column (its name is a blanked literal) the key is ID: text for the
 -- numbered record kinds and the lists opened with LookupRecord(table, ""), an AutoNumber for the
 -- tables opened with LookupRecord(table, -1).
@@ -55,7 +55,7 @@ CREATE TABLE C_f (
     CustomerEmail VARCHAR(100), CustomerPhone VARCHAR(50), ShipName VARCHAR(100), ShipAddress VARCHAR(255),
     ShipCityState VARCHAR(100), ShipZip VARCHAR(20), ShipCountry VARCHAR(50), ShipContact VARCHAR(100), Notes MEMO
 );
--- C_ff (_qA); the value columns the stock handlers read from it (ColumnMetadataImporter.5.vb).
+-- C_ff (_qA); the value columns the stock handlers read from it (ColumnMetadataImporter.StockUpdates.vb).
 CREATE TABLE C_ff (ID INTEGER PRIMARY KEY AUTOINCREMENT, VALUE_KEY VARCHAR(50), VALUE CURRENCY);
 -- C_g: invoice lines (_IS, EntryKind; InvoiceItemForm), with the columns the stock handlers use.
 CREATE TABLE C_g (
@@ -101,14 +101,14 @@ CREATE TABLE C_n (ID VARCHAR(20) PRIMARY KEY);
 -- Counter (_N3).
 CREATE TABLE Counter (ID INTEGER PRIMARY KEY AUTOINCREMENT);
 
--- The item record the stock handlers look up (ColumnMetadataImporter.5.vb).
+-- The item record the stock handlers look up (ColumnMetadataImporter.StockUpdates.vb).
 CREATE TABLE ITEMS (ITEM_ID VARCHAR(50) PRIMARY KEY, LOCATION_ID VARCHAR(50));
 
--- The comments table OpenConnection checks and would create (ColumnMetadataImporter.8.vb).
+-- The comments table OpenConnection checks and would create (ColumnMetadataImporter.OpenAndSave.vb).
 CREATE TABLE T_Comments (C_ax INTEGER PRIMARY KEY AUTOINCREMENT, [Time] LONG NOT NULL);
 
 -- The columns whose presence tells OpenConnection's upgrade steps that they have run
--- (ColumnMetadataImporter.Designer.vb); with them in place the steps change nothing.
+-- (ColumnMetadataImporter.SchemaUpgrades.vb); with them in place the steps change nothing.
 CREATE TABLE UserName (Safe VARCHAR(100));
 CREATE TABLE status_sign (update_date DATETIME);
 CREATE TABLE DayStart (UserID LONG, Concurr_pass_status VARCHAR(100));

@@ -220,7 +220,7 @@ Partial Friend Class ColumnMetadataImporter
 
 #Region "Table indexes"
     ' The table indexes the forms use, under the names each file gives them. Each returns one of the
-    ' indexes OpenConnection takes (ColumnMetadataImporter.8.vb), chosen by what the code does with
+    ' indexes OpenConnection takes (ColumnMetadataImporter.OpenAndSave.vb), chosen by what the code does with
     ' it: the six numbered record kinds are the tables of the document-number columns (customers,
     ' products, invoices, quotes, purchase orders, suppliers), the five lists with a default entry
     ' are the tables of the default columns (payment terms and customer categories are the defaults
