@@ -124,7 +124,6 @@ Partial Friend Class SheetRowScanner
         ' scanning and column verification are skipped.
         _hasMatches = fixedRowCount > 0
         If _hasMatches Then
-            _hasMatches = True
             _rowCount = fixedRowCount
             _isReady = True
         Else
