@@ -70,11 +70,11 @@ Partial Friend Class BackupForm
                 _tableColumns.Add("Column list 8")
 
                 _tableCaptions.Add("Lookup Table 9")
-                _tableIds.Add(xlType._N3)
+                _tableIds.Add(xlType.CounterColumn)
                 _tableColumns.Add("Column list 5")
 
                 _tableCaptions.Add("Lookup Table 10")
-                _tableIds.Add(xlType._KQ)
+                _tableIds.Add(xlType.SupplierColumn)
                 ' An empty column list means IsKnownColumn returns False for every field, so this
                 ' table's grid shows all its columns.
                 _tableColumns.Add("")
@@ -194,7 +194,7 @@ Partial Friend Class BackupForm
             columnNames(0) = columnName
         Else
             If _oDatagrid.Rows.Count > 0 Then _oDatagrid.Rows.Clear()
-            columnNames = _tableType._I6(_tableId)
+            columnNames = _tableType.GetCustomColumns(_tableId)
         End If
 
         For oS1 = 0 To UBound(columnNames)
@@ -207,7 +207,7 @@ Partial Friend Class BackupForm
             End If
 
             columnIndex = _tableType.GetFieldIndex(tableName, fieldName)
-            description = _tableType._e6(tableName, columnIndex)
+            description = _tableType.GetSqlType(tableName, columnIndex)
             alignmentText = ""
             alignment = CType(_tableType.GetColumnAlignment(tableName, columnIndex), DataGridViewContentAlignment)
             ' Alignments other than these three middle values show as blank text.
@@ -229,7 +229,7 @@ Partial Friend Class BackupForm
                     ' Rows match by name without regard to case; if none matches, the grid is left
                     ' unchanged.
                     If StrComp(fieldName, CStr(gridRow.Cells("Column1").Value), CompareMethod.Text) = 0 Then
-                        gridRow.Cells("Column2").Value = _tableType._e6(tableName, columnIndex)
+                        gridRow.Cells("Column2").Value = _tableType.GetSqlType(tableName, columnIndex)
                         gridRow.Cells("Column3").Value = alignmentText
                         Exit For
                     End If

@@ -30,7 +30,7 @@ Partial Friend Class ColumnMetadataImporter
         Try
             text = ""
             tableName = GetTableNameAt(index)
-            columnName = _NQ(tableName)
+            columnName = GetKeyColumnName(tableName)
             digits = RowCount
             ' count and text come back from TryGetRecord and are the starting sequence number and
             ' the code prefix.

@@ -44,7 +44,7 @@ Partial Friend Class ColumnMetadataImporter
             tableName = GetTableNameAt(tableIndex)
         Else
             tableName = CStr(table)
-            tableIndex = _li(tableName)
+            tableIndex = GetTableIndex(tableName)
         End If
         ' Option Compare Text makes these StrComp, InStr and string comparisons case-insensitive.
         If StrComp(tableName, "SKIP_TABLE_1") = 0 Then Exit Sub

@@ -69,7 +69,7 @@ Partial Friend Class ColumnMetadataImporter
       Try
          Dim sql As String
          sql = "SELECT * FROM " & tableName
-         If _7aA(tableName, keyColumn) = 0 Then
+         If GetColumnKind(tableName, keyColumn) = 0 Then
             If key <> "" Then
                sql = sql & "" & keyColumn & "" & key & ""
             End If
@@ -106,7 +106,7 @@ Partial Friend Class ColumnMetadataImporter
 
       Try
          row = Nothing
-         kind = CType(_7aA(tableRef, _NQ(tableRef)), AppConstants.ColumnKind)
+         kind = CType(GetColumnKind(tableRef, GetKeyColumnName(tableRef)), AppConstants.ColumnKind)
          If kind = 0 Then
             If key = "" Then
                row = CType(table.NewRow(), TypedDataRow)
@@ -128,7 +128,7 @@ Partial Friend Class ColumnMetadataImporter
       Try
          row = CType(table.Rows.Find(key), TypedDataRow)
          If row Is Nothing Then
-            Dim keyColumn As String = _NQ(tableRef)
+            Dim keyColumn As String = GetKeyColumnName(tableRef)
             result = FindRecord(tableRef, keyColumn, key)
          Else
             result = row

@@ -16,7 +16,7 @@ Partial Friend Class ColumnMetadataImporter
     ''' <summary>
     ''' The position of the named table in the data set, or -1 when the data set has no such table.
     ''' </summary>
-    Public Function _li(ByVal tableName As String) As Integer
+    Public Function GetTableIndex(ByVal tableName As String) As Integer
         Return _dataSet.Tables.IndexOf(tableName)
     End Function
 
@@ -48,7 +48,7 @@ Partial Friend Class ColumnMetadataImporter
     ''' <summary>
     ''' The name of the table's key column (the first column of its primary key).
     ''' </summary>
-    Public Function _NQ(ByVal tableRef As Object) As String
+    Public Function GetKeyColumnName(ByVal tableRef As Object) As String
         Return ResolveTable(tableRef).PrimaryKey(0).ColumnName
     End Function
 
@@ -56,7 +56,7 @@ Partial Friend Class ColumnMetadataImporter
     ''' The value kind ImportColumnMetadata stored for the column: 0 text, 1 date, 2 number; -1 when
     ''' the data set has no such table or the table no such column.
     ''' </summary>
-    Public Function _7aA(ByVal tableRef As Object, ByVal columnRef As Object) As Integer
+    Public Function GetColumnKind(ByVal tableRef As Object, ByVal columnRef As Object) As Integer
         Dim column As DataColumn = FindColumn(tableRef, columnRef)
         If column Is Nothing Then Return -1
         Return CInt(column.ExtendedProperties(_dateColumn))
@@ -65,14 +65,14 @@ Partial Friend Class ColumnMetadataImporter
     ''' <summary>
     ''' The number of columns of the table.
     ''' </summary>
-    Public Function _in(ByVal tableRef As Object) As Integer
+    Public Function GetFieldCount(ByVal tableRef As Object) As Integer
         Return ResolveTable(tableRef).Columns.Count
     End Function
 
     ''' <summary>
     ''' The name of the table's column at the given position.
     ''' </summary>
-    Public Function _1DA(ByVal tableRef As Object, ByVal position As Integer) As String
+    Public Function GetFieldName(ByVal tableRef As Object, ByVal position As Integer) As String
         Return ResolveTable(tableRef).Columns(position).ColumnName
     End Function
 
@@ -88,7 +88,7 @@ Partial Friend Class ColumnMetadataImporter
     ''' type by ImportColumnMetadata); an empty string when the column has none or the table has no
     ''' such column. What the third argument chose is not in the code; it changes nothing here.
     ''' </summary>
-    Public Function _nJ(ByVal tableRef As Object, ByVal columnName As String, ByVal flag As Boolean) As Object
+    Public Function GetColumnDefault(ByVal tableRef As Object, ByVal columnName As String, ByVal flag As Boolean) As Object
         Dim column As DataColumn = FindColumn(tableRef, columnName)
         If column Is Nothing OrElse IsDBNull(column.DefaultValue) Then Return ""
         Return column.DefaultValue
@@ -98,7 +98,7 @@ Partial Friend Class ColumnMetadataImporter
     ''' The table's user-defined columns: the list ImportColumnMetadata stores on the table of the
     ''' columns that are not among the table's standard columns (_columnMap); Nothing when there are none.
     ''' </summary>
-    Public Function _I6(ByVal tableRef As Object) As String()
+    Public Function GetCustomColumns(ByVal tableRef As Object) As String()
         Return CType(ResolveTable(tableRef).ExtendedProperties(_indexColumns), String())
     End Function
 
@@ -118,7 +118,7 @@ Partial Friend Class ColumnMetadataImporter
     ''' The column names the database listed for the table when its metadata was imported (the
     ''' array ImportColumnMetadata stores on the table, by column ordinal).
     ''' </summary>
-    Public Function _l2(ByVal tableRef As Object) As String()
+    Public Function GetImportedColumnNames(ByVal tableRef As Object) As String()
         Return CType(ResolveTable(tableRef).ExtendedProperties(_keyColumns), String())
     End Function
 
@@ -126,7 +126,7 @@ Partial Friend Class ColumnMetadataImporter
     ''' The most characters the column holds (its MaxLength), 0 when it has no limit or the data set
     ''' has no such table or column (0 is also what a text box takes as "no limit").
     ''' </summary>
-    Public Function _4aA(ByVal tableRef As Object, ByVal columnRef As Object) As Integer
+    Public Function GetMaxLength(ByVal tableRef As Object, ByVal columnRef As Object) As Integer
         Dim column As DataColumn = FindColumn(tableRef, columnRef)
         If column Is Nothing Then Return 0
         Return Math.Max(column.MaxLength, 0)
@@ -135,14 +135,14 @@ Partial Friend Class ColumnMetadataImporter
     ''' <summary>
     ''' The SQL type text ImportColumnMetadata stored for the column.
     ''' </summary>
-    Public Function _e6(ByVal tableRef As Object, ByVal columnRef As Object) As String
+    Public Function GetSqlType(ByVal tableRef As Object, ByVal columnRef As Object) As String
         Return CStr(FindColumn(tableRef, columnRef).ExtendedProperties(LabelColumn))
     End Function
 
     ''' <summary>
     ''' The column's caption (its name when the metadata gave it none); "" when there is no such column.
     ''' </summary>
-    Public Function _P5(ByVal tableRef As Object, ByVal columnRef As Object) As String
+    Public Function GetCaption(ByVal tableRef As Object, ByVal columnRef As Object) As String
         Dim column As DataColumn = FindColumn(tableRef, columnRef)
         If column Is Nothing Then Return ""
         Return column.Caption
@@ -152,7 +152,7 @@ Partial Friend Class ColumnMetadataImporter
     ''' The column's default value as text: the value ImportColumnMetadata stored under KeyName, which
     ''' FillRowValues gives new rows; "" when none.
     ''' </summary>
-    Public Function _3m(ByVal tableRef As Object, ByVal columnRef As Object) As String
+    Public Function GetDefaultValue(ByVal tableRef As Object, ByVal columnRef As Object) As String
         Dim column As DataColumn = FindColumn(tableRef, columnRef)
         If column Is Nothing OrElse Not column.ExtendedProperties.ContainsKey(KeyName) Then Return ""
         Return CStr(column.ExtendedProperties(KeyName))
@@ -383,7 +383,7 @@ Partial Friend Class ColumnMetadataImporter
     End Property
 
     ' C_s, payments
-    Public ReadOnly Property _3cA As Integer
+    Public ReadOnly Property PaymentColumn As Integer
         Get
             Return _labelColumn
         End Get
@@ -409,14 +409,14 @@ Partial Friend Class ColumnMetadataImporter
     End Property
 
     ' C_n, suppliers
-    Public ReadOnly Property _KQ As Integer
+    Public ReadOnly Property SupplierColumn As Integer
         Get
             Return _countColumn
         End Get
     End Property
 
     ' Counter
-    Public ReadOnly Property _N3 As Integer
+    Public ReadOnly Property CounterColumn As Integer
         Get
             Return _flagColumn
         End Get

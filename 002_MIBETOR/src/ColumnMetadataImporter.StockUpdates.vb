@@ -65,7 +65,7 @@ Partial Friend Class ColumnMetadataImporter
                                 End If
                             Next
 
-                            For Each view As DataRowView In QueryView(_3cA, "SELECT_ITEM_LINKS " & ExcelExportHelper.FormatCellValue(itemId, 0, _mode = AppConstants.StorageMode._MF, False), "ITEM_LINKS", True, True)
+                            For Each view As DataRowView In QueryView(PaymentColumn, "SELECT_ITEM_LINKS " & ExcelExportHelper.FormatCellValue(itemId, 0, _mode = AppConstants.StorageMode._MF, False), "ITEM_LINKS", True, True)
                                 view.Row.Delete()
                             Next
                         End If

@@ -254,12 +254,12 @@ Partial Friend Class ComInteropHelpers
         newRow = importer.LookupRecord(importer.TargetTable, "")
 
         '*** VALIDO QUE EXISTEN EN LA TABLA TODOS LOS CAMPOS ***
-        lastIndex = importer._in(importer.SourceTable) - 1
+        lastIndex = importer.GetFieldCount(importer.SourceTable) - 1
         index = 0
 
         Do While index <= lastIndex
 
-            fieldName = importer._1DA(importer.SourceTable, index)
+            fieldName = importer.GetFieldName(importer.SourceTable, index)
 
             ' Only fields that also exist in the target table are copied. A value of -1 means the
             ' target has no such field.

@@ -211,19 +211,19 @@ Partial Friend Class ComInteropHelpers
                     ' order, and -1 means not found.
                     add_Posicao = InStrRev(or_Campo, [Module].r(Of String)(-259346667))
                     or_Campo = Left(or_Campo, add_Posicao - 1)
-                    on_Tipo = is_Importer._7aA(_labelKey, or_Campo)
+                    on_Tipo = is_Importer.GetColumnKind(_labelKey, or_Campo)
 
                     If on_Tipo = -1 Then
-                        on_Tipo = is_Importer._7aA(is_Importer.DefaultColumns, or_Campo)
+                        on_Tipo = is_Importer.GetColumnKind(is_Importer.DefaultColumns, or_Campo)
                     End If
                 Else
-                    on_Tipo = is_Importer._7aA(TableName, or_Campo)
+                    on_Tipo = is_Importer.GetColumnKind(TableName, or_Campo)
 
                     If on_Tipo = -1 Then
-                        on_Tipo = is_Importer._7aA(KeyColumn, or_Campo)
+                        on_Tipo = is_Importer.GetColumnKind(KeyColumn, or_Campo)
 
                         If on_Tipo = -1 Then
-                            on_Tipo = is_Importer._7aA(ValueColumn, or_Campo)
+                            on_Tipo = is_Importer.GetColumnKind(ValueColumn, or_Campo)
                         End If
                     End If
                 End If

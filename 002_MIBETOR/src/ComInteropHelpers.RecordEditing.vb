@@ -25,7 +25,7 @@ Partial Friend Class ComInteropHelpers
         End If
 
         value = ""
-        importer.AppendEntry(CShort(importer._li(TableName)), value)
+        importer.AppendEntry(CShort(importer.GetTableIndex(TableName)), value)
 
         ' The watched sheet is unset while the cell is written, so the write does not reach
         ' whatever watches it. It is restored only if it was set before.
@@ -60,7 +60,7 @@ Partial Friend Class ComInteropHelpers
         row = Nothing
 
         code = Trim(CStr(Me("")))
-        keyIndex = importer._li(KeyColumn)
+        keyIndex = importer.GetTableIndex(KeyColumn)
 
         name = Trim(CStr(Me("")))
 

@@ -153,7 +153,7 @@ Partial Friend Class ComInteropHelpers
                        AndAlso options._pb <> ColumnIndexes(columnIndex) _
                        AndAlso options._Su <> ColumnIndexes(columnIndex) Then
 
-                        values = options._I6(ColumnIndexes(columnIndex))
+                        values = options.GetCustomColumns(ColumnIndexes(columnIndex))
                         If values IsNot Nothing Then
                             For itemIndex = 0 To UBound(values, 1)
                                 If ColumnIndexes(columnIndex) <> options._us Then
@@ -225,14 +225,14 @@ Partial Friend Class ComInteropHelpers
                 Return
             End If
 
-            If columnIndex = options._li(KeyColumn) Then
+            If columnIndex = options.GetTableIndex(KeyColumn) Then
                 config.ExportSheet("", 0, 0)
                 Return
             End If
 
             ' Column options._Y3 falls back to the default sheet only when it is not also the
             ' value column.
-            If columnIndex <> options._li(ValueColumn) AndAlso columnIndex = options._Y3 Then
+            If columnIndex <> options.GetTableIndex(ValueColumn) AndAlso columnIndex = options._Y3 Then
                 config.ExportSheet("", 0, 0)
                 Return
             End If

@@ -141,7 +141,7 @@ Partial Friend Class ComInteropHelpers
             ' cell is ignored.
             If StrComp(tStr, Separator & "KEY_CELL", CompareMethod.Text) = 0 Then
                 If Not AppModule.ActiveConfig(AppConstants.SettingKey.AllowKeyLookup) Then Exit Sub
-                sc = tc._li(KeyColumn)
+                sc = tc.GetTableIndex(KeyColumn)
             ElseIf StrComp(Left(tStr, Len(Separator & "COLUMN_PREFIX")), Separator & "COLUMN_PREFIX", CompareMethod.Text) = 0 Then
                 If Not AppModule.ActiveConfig(AppConstants.SettingKey.AllowIndexedLookup) Then Exit Sub
                 ' The text after the prefix is the index, e.g. Separator & "COLUMN_PREFIX" & "3"
@@ -151,7 +151,7 @@ Partial Friend Class ComInteropHelpers
                 sc = tc._us
             ElseIf StrComp(tStr, Separator & ColumnName, CompareMethod.Text) = 0 Then
                 If Not AppModule.ActiveConfig(AppConstants.SettingKey.AllowColumnLookup) Then Exit Sub
-                sc = tc._li(TableName)
+                sc = tc.GetTableIndex(TableName)
             Else
                 Exit Sub
             End If

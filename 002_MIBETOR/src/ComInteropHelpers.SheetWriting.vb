@@ -101,7 +101,7 @@ Partial Friend Class ComInteropHelpers
                                 item.Range.Value = Me("")
                             Case "", "", ""
                             Case Else
-                                item.Range.Value = importer._nJ(primaryRow, item.Caption, False)
+                                item.Range.Value = importer.GetColumnDefault(primaryRow, item.Caption, False)
                         End Select
                     End If
                 Next
@@ -121,7 +121,7 @@ Partial Friend Class ComInteropHelpers
                         If StrComp(fieldName, "SKMT", CompareMethod.Text) <> 0 Then
                             If StrComp(fieldName, ColumnName, CompareMethod.Text) <> 0 Then
                                 Dim target As Range = item.Range
-                                Dim fieldValue As Object = importer._nJ(secondaryRow, fieldName, True)
+                                Dim fieldValue As Object = importer.GetColumnDefault(secondaryRow, fieldName, True)
                                 WriteRange(_worksheet, fieldName, target, matchCount, fieldValue, False)
                             End If
                         End If
@@ -162,10 +162,10 @@ Partial Friend Class ComInteropHelpers
                 Me("") = ""
                 Me("") = ""
                 If (_exportMode = AppConstants.ExportKind._XJ Or _exportMode = AppConstants.ExportKind._nBA) OrElse _exportMode = AppConstants.ExportKind.Detail Then
-                    For columnIndex = 0 To importer._in(importer._c1) - 1
-                        fieldKey = importer._1DA(importer._c1, columnIndex)
+                    For columnIndex = 0 To importer.GetFieldCount(importer._c1) - 1
+                        fieldKey = importer.GetFieldName(importer._c1, columnIndex)
                         If HasDefinedName("" & fieldKey) Then
-                            columnType = importer._7aA(importer._c1, columnIndex)
+                            columnType = importer.GetColumnKind(importer._c1, columnIndex)
                             ' Types 0, 1 and any unlisted type reset to an empty string. Types 2
                             ' and 3 reset to 0.
                             Select Case columnType

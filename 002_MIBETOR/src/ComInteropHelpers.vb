@@ -231,7 +231,7 @@ Partial Friend Class ComInteropHelpers
         ' 0 to 6.
         If _isBound Then
 
-            ColumnIndexes = {importer._li(KeyColumn), importer._li(ValueColumn), importer._Y3, importer._YDA, importer._vL, importer._us, importer._li(TableName)}
+            ColumnIndexes = {importer.GetTableIndex(KeyColumn), importer.GetTableIndex(ValueColumn), importer._Y3, importer._YDA, importer._vL, importer._us, importer.GetTableIndex(TableName)}
 
             RowValues(0) = {"241000_VNR", "vnr", "241000", "241000_VNR", "241000_VTO", "241000_VBD", "241000_VPD", "241000_VFB", "", "", "", ""}
             RowValues(1) = {"PNL", "S9Ci5w2", "NetRevenues", "", "", ""}

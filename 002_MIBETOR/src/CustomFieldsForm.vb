@@ -136,12 +136,12 @@ Partial Friend Class CustomFieldsForm
         Try
             With ExcelExportHelper.ReportConfigs(TableName).Options
 
-                NameBox.MaxLength = ._4aA(._31, "Contact_Mobile")
-                AddressBox.MaxLength = ._4aA(._31, "Client_Phone")
-                CityStateBox.MaxLength = ._4aA(._31, "Job_Address")
-                ZipBox.MaxLength = ._4aA(._31, "Job_WebPage")
-                CountryBox.MaxLength = ._4aA(._31, "Contact_PhoneNumber")
-                ContactBox.MaxLength = ._4aA(._31, "Primary_Contact")
+                NameBox.MaxLength = .GetMaxLength(._31, "Contact_Mobile")
+                AddressBox.MaxLength = .GetMaxLength(._31, "Client_Phone")
+                CityStateBox.MaxLength = .GetMaxLength(._31, "Job_Address")
+                ZipBox.MaxLength = .GetMaxLength(._31, "Job_WebPage")
+                CountryBox.MaxLength = .GetMaxLength(._31, "Contact_PhoneNumber")
+                ContactBox.MaxLength = .GetMaxLength(._31, "Primary_Contact")
 
             End With
 

@@ -132,12 +132,12 @@ Partial Class CustomerEditForm
 
                 ' A negative length throws, and the Catch then skips the remaining caps and
                 ' IsRecordValid.
-                Me.NameBox.MaxLength = ._4aA(CObj(.TableId), "Name")
-                Me.AddressBox.MaxLength = ._4aA(CObj(.TableId), "Address")
-                Me.CityStateBox.MaxLength = ._4aA(CObj(.TableId), "CityState")
-                Me.ZipBox.MaxLength = ._4aA(CObj(.TableId), "ZIP")
-                Me.CountryBox.MaxLength = ._4aA(CObj(.TableId), "Country")
-                Me.ContactBox.MaxLength = ._4aA(CObj(.TableId), "Contact")
+                Me.NameBox.MaxLength = .GetMaxLength(CObj(.TableId), "Name")
+                Me.AddressBox.MaxLength = .GetMaxLength(CObj(.TableId), "Address")
+                Me.CityStateBox.MaxLength = .GetMaxLength(CObj(.TableId), "CityState")
+                Me.ZipBox.MaxLength = .GetMaxLength(CObj(.TableId), "ZIP")
+                Me.CountryBox.MaxLength = .GetMaxLength(CObj(.TableId), "Country")
+                Me.ContactBox.MaxLength = .GetMaxLength(CObj(.TableId), "Contact")
 
             End With
 

@@ -146,7 +146,7 @@ Partial Friend Class CustomerForm
                         If selected IsNot Nothing Then
                             ' Only the first selected invoice is used.
                             Dim invoiceId As String = CStr(selected(0)("InvoiceID"))
-                            payment = config.LookupRecord(config._3cA, -1)
+                            payment = config.LookupRecord(config.PaymentColumn, -1)
                             payment("InvoiceID") = invoiceId
                         Else
                             Return False
@@ -286,16 +286,16 @@ Partial Friend Class CustomerForm
         Try
             config = ExcelExportHelper.ReportConfigs(TableName).Options
             ' Column sizes from the config replace the designer limits, including 500 for Notes.
-            CustomerIdTextBox.MaxLength = config._4aA(config._c1, "CustomerID")
-            CategoryCombo.MaxLength = config._4aA(config._c1, "Category")
-            CustomerNameTextBox.MaxLength = config._4aA(config._c1, "CustomerName")
-            AddressTextBox.MaxLength = config._4aA(config._c1, "Address")
-            CityStateTextBox.MaxLength = config._4aA(config._c1, "CityState")
-            ZipTextBox.MaxLength = config._4aA(config._c1, "Zip")
-            CountryTextBox.MaxLength = config._4aA(config._c1, "Country")
-            EmailTextBox.MaxLength = config._4aA(config._c1, "Email")
-            PhoneTextBox.MaxLength = config._4aA(config._c1, "Phone")
-            NotesTextBox.MaxLength = config._4aA(config._c1, "Notes")
+            CustomerIdTextBox.MaxLength = config.GetMaxLength(config._c1, "CustomerID")
+            CategoryCombo.MaxLength = config.GetMaxLength(config._c1, "Category")
+            CustomerNameTextBox.MaxLength = config.GetMaxLength(config._c1, "CustomerName")
+            AddressTextBox.MaxLength = config.GetMaxLength(config._c1, "Address")
+            CityStateTextBox.MaxLength = config.GetMaxLength(config._c1, "CityState")
+            ZipTextBox.MaxLength = config.GetMaxLength(config._c1, "Zip")
+            CountryTextBox.MaxLength = config.GetMaxLength(config._c1, "Country")
+            EmailTextBox.MaxLength = config.GetMaxLength(config._c1, "Email")
+            PhoneTextBox.MaxLength = config.GetMaxLength(config._c1, "Phone")
+            NotesTextBox.MaxLength = config.GetMaxLength(config._c1, "Notes")
             config = Nothing
 
             ' This order must match the Status index saved in CanClose.

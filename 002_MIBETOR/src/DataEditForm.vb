@@ -132,7 +132,7 @@ Friend Class DataEditForm
         If IsAttached Then
             ' A 0 from this lookup means the key is compared as text, otherwise as a number; an
             ' empty or zero key returns False without searching.
-            If ExcelExportHelper.ReportConfigs(_tableName).Options._7aA(_rowIndex, _keyField) = 0 Then
+            If ExcelExportHelper.ReportConfigs(_tableName).Options.GetColumnKind(_rowIndex, _keyField) = 0 Then
                 If _originalValue = "" Then Return False
             Else
                 If _originalValue = 0 Then Return False
@@ -260,7 +260,7 @@ Friend Class DataEditForm
         _rowIndex = index
 
         _metaImporter = ExcelExportHelper.ReportConfigs(table).Options
-        _keyField = _metaImporter._NQ(index)
+        _keyField = _metaImporter.GetKeyColumnName(index)
 
         ' The source must be a TypedDataRow or a BindingSource whose Current is a DataRowView;
         ' anything else throws.

@@ -38,7 +38,7 @@ Partial Friend Class DataGridForm
         _currentRow = row
         ' The state comes from the report options for the view's table name, so view must not be
         ' Nothing here or this line throws before ApplyFilter can check it.
-        ApplyFilter(sourceName, caption, view, ExcelExportHelper.ReportConfigs(sourceName).Options._li(view.Table.TableName))
+        ApplyFilter(sourceName, caption, view, ExcelExportHelper.ReportConfigs(sourceName).Options.GetTableIndex(view.Table.TableName))
     End Sub
 
     ''' <summary>
@@ -91,7 +91,7 @@ Partial Friend Class DataGridForm
                                                 Or CurrentState = Criteria._us _
                                                 Or CurrentState = Criteria._pb _
                                                 Or CurrentState = Criteria._Su _
-                                                Or CurrentState = Criteria._KQ _
+                                                Or CurrentState = Criteria.SupplierColumn _
                                                 Or CurrentState = Criteria._88)
         ' For example, with no current row the title reads "<name> for  (Ctrl+Shft+A for Quick
         ' Help)", with two spaces.

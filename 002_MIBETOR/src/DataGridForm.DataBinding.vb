@@ -61,8 +61,8 @@ Partial Class DataGridForm
                 If dv(i)("") = True Then
                     col = CStr(dv(i)("_col"))
                     resultNames = CStr(resultNames & IIf(resultNames = "", "", ", ") & col)
-                    headernames = CStr(headernames & IIf(headernames = "", "", ", ") & Criteria._7aA(CurrentState, col))
-                    itm = Criteria._P5(CurrentState, col)
+                    headernames = CStr(headernames & IIf(headernames = "", "", ", ") & Criteria.GetColumnKind(CurrentState, col))
+                    itm = Criteria.GetCaption(CurrentState, col)
                     If itm = "" OrElse StrComp(itm, col, CompareMethod.Text) = 0 Then
                         FieldCombo.Items.Add(dv(i)(""))
                     Else
@@ -160,7 +160,7 @@ Partial Class DataGridForm
                                 ' AcceptChanges has already reset the states in the merged table.
                                 ' A new row is selected only when it is the only change.
                                 If oTable.Rows.Count = 1 AndAlso oTable.Rows(0).RowState = DataRowState.Added Then
-                                    keyName = Criteria._NQ(CurrentState)
+                                    keyName = Criteria.GetKeyColumnName(CurrentState)
                                     keyValue = CStr(oTable.Rows(0)(keyName))
                                     ' Find returns -1 when the key is not in the bound list, so
                                     ' the current cell is left as it is.
@@ -206,7 +206,7 @@ Partial Class DataGridForm
     Friend Function BuildFieldList(shift As Boolean) As String
         Dim keyName As String
         Dim sString As String = ""
-        keyName = Criteria._NQ(CurrentState)
+        keyName = Criteria.GetKeyColumnName(CurrentState)
         If Not shift Then
             If ItemGrid.CurrentRow.Index > 0 Then
                 ItemGrid.CurrentCell = ItemGrid.Rows(ItemGrid.CurrentRow.Index - 1).Cells(keyName)

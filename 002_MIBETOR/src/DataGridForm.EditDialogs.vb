@@ -8,7 +8,7 @@ Partial Class DataGridForm
             ' exception.
             ExcelExportHelper.ApplicationStates.PushState(New KeyValuePair(Of AppConstants.ApplicationOption, Object)() { _
                 New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False)})
-            ' VB starts frm as Nothing, so a state with no case, or the empty _3cA case, opens no
+            ' VB starts frm as Nothing, so a state with no case, or the empty PaymentColumn case, opens no
             ' dialog.
             Dim frm As DataEditForm
 
@@ -23,9 +23,9 @@ Partial Class DataGridForm
 
                     frm = New CustomerEditForm(_formId, TableName, If(current, Criteria.LookupRecord(Criteria._31, -1L)))
 
-                Case Criteria._KQ
+                Case Criteria.SupplierColumn
 
-                    frm = New SupplierEditForm(_formId, TableName, If(current, Criteria.LookupRecord(Criteria._KQ, "")))
+                    frm = New SupplierEditForm(_formId, TableName, If(current, Criteria.LookupRecord(Criteria.SupplierColumn, "")))
 
                 Case Criteria._Su
 
@@ -43,7 +43,7 @@ Partial Class DataGridForm
 
                     frm = New CustomFieldsForm(_formId, TableName, If(current, Criteria.LookupRecord(Criteria._88, "")))
 
-                Case Criteria._3cA
+                Case Criteria.PaymentColumn
 
                 Case Criteria._pb
 
@@ -63,7 +63,7 @@ Partial Class DataGridForm
                     ' returns Nothing are skipped.
                     For Each rwk As DataGridViewRow In ItemGrid.SelectedRows
 
-                        stIn = Criteria.LookupRecord(Criteria._q1, rwk.Cells(Criteria._NQ(CurrentState)).Value)
+                        stIn = Criteria.LookupRecord(Criteria._q1, rwk.Cells(Criteria.GetKeyColumnName(CurrentState)).Value)
 
                         If stIn IsNot Nothing Then
 

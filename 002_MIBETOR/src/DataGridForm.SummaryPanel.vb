@@ -261,7 +261,7 @@ Partial Friend Class DataGridForm
         ' Returns Nothing when the binding source has no current item. The key column and the
         ' lookup both depend on CurrentState.
         If ItemBindingSource.Current IsNot Nothing Then
-            keyValue = CType(ItemBindingSource.Current, DataRowView).Item(Criteria._NQ(CurrentState))
+            keyValue = CType(ItemBindingSource.Current, DataRowView).Item(Criteria.GetKeyColumnName(CurrentState))
             record = Criteria.LookupRecord(CurrentState, keyValue)
         Else
             record = Nothing

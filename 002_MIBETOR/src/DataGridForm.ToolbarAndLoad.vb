@@ -106,7 +106,7 @@ Partial Friend Class DataGridForm
                     If _keyCollection Is Nothing Then
                         _keyCollection = New Collection()
                     End If
-                    columnName = Criteria._NQ(CurrentState)
+                    columnName = Criteria.GetKeyColumnName(CurrentState)
                     If StrComp(columnName, "", CompareMethod.Text) = 0 Then
                         columnName = ""
                     End If
@@ -162,7 +162,7 @@ Partial Friend Class DataGridForm
         End If
         ItemBindingSource = New BindingSource()
         ItemBindingSource.DataSource = _dataView
-        _isDataBound = (CurrentState = Criteria._c1 OrElse CurrentState = Criteria._q1 OrElse CurrentState = Criteria._us OrElse CurrentState = Criteria._pb OrElse CurrentState = Criteria._Su OrElse CurrentState = Criteria._KQ)
+        _isDataBound = (CurrentState = Criteria._c1 OrElse CurrentState = Criteria._q1 OrElse CurrentState = Criteria._us OrElse CurrentState = Criteria._pb OrElse CurrentState = Criteria._Su OrElse CurrentState = Criteria.SupplierColumn)
         FilterStrip.Visible = _isDataBound
         LoadData()
         formLeft = CInt(record(""))

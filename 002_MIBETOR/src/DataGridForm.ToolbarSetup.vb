@@ -117,7 +117,7 @@ Partial Friend Class DataGridForm
             CommandStrip.Items.Add(New ToolStripSeparator())
             ExcelExportHelper.AddToolbarButton(CommandStrip, 0)
             ExcelExportHelper.AddToolbarButton(CommandStrip, 0)
-        ElseIf CurrentState = Criteria._KQ Then
+        ElseIf CurrentState = Criteria.SupplierColumn Then
             ExcelExportHelper.AddToolbarButton(CommandStrip, 0)
             ExcelExportHelper.AddToolbarButton(CommandStrip, 0)
             ExcelExportHelper.AddToolbarButton(CommandStrip, 0)

@@ -119,8 +119,8 @@ Friend Class FieldEditorForm
                 Me.FieldTypeCombo.SelectedIndex = 0
             End If
 
-            lDefaultValue = lFieldDefinition._3m(lEOSField, lFieldName)
-            lCaption = lFieldDefinition._P5(lEOSField, lFieldName)
+            lDefaultValue = lFieldDefinition.GetDefaultValue(lEOSField, lFieldName)
+            lCaption = lFieldDefinition.GetCaption(lEOSField, lFieldName)
             lNotes = lFieldDefinition.GetNotes(lEOSField, lFieldName)
 
             Me.FieldNameBox.Text = lFieldName

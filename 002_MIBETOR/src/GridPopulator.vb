@@ -10,7 +10,7 @@ Partial Module GridPopulator
 
         Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(configKey).Options
 
-        Dim columnNames() As String = importer._I6(tableName)
+        Dim columnNames() As String = importer.GetCustomColumns(tableName)
 
         ' Rows are cleared on every call, so repopulating replaces the rows rather than appending
         ' to them.
@@ -67,7 +67,7 @@ Partial Module GridPopulator
         For index = CShort(LBound(columnNames, 1)) To CShort(UBound(columnNames, 1))
 
             rowValues(0) = columnNames(index)
-            rowValues(1) = importer._e6(tableName, columnNames(index))
+            rowValues(1) = importer.GetSqlType(tableName, columnNames(index))
             cellValue = sourceRow(columnNames(index))
 
             ' A database null is shown as an empty cell.

@@ -53,7 +53,7 @@ Partial Friend Class InvoiceEditForm
 
             ' customerRecord is reused to hold the row the new payment form binds to. The customer
             ' row is not needed after this point.
-            customerRecord = importer.LookupRecord(importer._3cA, -1)
+            customerRecord = importer.LookupRecord(importer.PaymentColumn, -1)
             paymentForm = New PaymentForm(EntryKind, TableName, customerRecord)
             ' All fields are set inside BeginEdit/EndEdit, and only then is the row added to its
             ' table.
@@ -407,7 +407,7 @@ Partial Friend Class InvoiceEditForm
         ItemsCountLabel.Text = CStr(lines.Count)
         ItemsTotalLabel.Text = ExcelExportHelper.FormatDecimal(total)
 
-        payments = importer.QueryView(importer._3cA, invoiceFilter, "", True, True)
+        payments = importer.QueryView(importer.PaymentColumn, invoiceFilter, "", True, True)
         PaymentGrid.DataSource = payments
         total = 0
         For Each payment As DataRowView In payments

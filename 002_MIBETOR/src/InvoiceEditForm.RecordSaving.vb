@@ -373,7 +373,7 @@ Partial Class InvoiceEditForm
             Try
                 Dim corb As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(TableName).Options
 
-                Dim oRP As TypedDataRow = corb.LookupRecord(corb._3cA, -1)
+                Dim oRP As TypedDataRow = corb.LookupRecord(corb.PaymentColumn, -1)
 
 
                 ' Links the new payment row to this invoice before the dialog opens.

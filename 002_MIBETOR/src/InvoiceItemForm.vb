@@ -110,7 +110,7 @@ Partial Friend Class InvoiceItemForm
 
         Try
             With ExcelExportHelper.ReportConfigs(TableName).Options
-                ProductNameBox.MaxLength = ._4aA(.EntryKind, "ID")
+                ProductNameBox.MaxLength = .GetMaxLength(.EntryKind, "ID")
             End With
             IsRecordValid()
         Catch ex As Exception

@@ -48,7 +48,7 @@ Partial Friend Class OptionsForm
         ' written.
         With _settings
             suffix = ""
-            maxLength = CShort(._4aA(_settings.CustomerColumn, ""))
+            maxLength = CShort(.GetMaxLength(_settings.CustomerColumn, ""))
             ' The trimmed prefix plus the digit count must fit the column. For example, a
             ' 4-character prefix with 6 digits needs 10, so a column whose max length is 8 is
             ' rejected.
@@ -58,21 +58,21 @@ Partial Friend Class OptionsForm
                 Exit Sub
             End If
 
-            maxLength = CShort(._4aA(_settings.InvoiceColumn, ""))
+            maxLength = CShort(.GetMaxLength(_settings.InvoiceColumn, ""))
             If Len(Trim(IdFormatInvoiceBox.Text)) + CInt(IdDigitsBox.Text) > maxLength Then
                 AppModule.ShowMessage("" & CStr(maxLength) & suffix, MsgBoxStyle.Exclamation, AppModule.DefaultCaption)
                 IdFormatInvoiceBox.Focus()
                 Exit Sub
             End If
 
-            maxLength = CShort(._4aA(_settings.QuoteColumn, ""))
+            maxLength = CShort(.GetMaxLength(_settings.QuoteColumn, ""))
             If Len(Trim(IdFormatQuoteBox.Text)) + CInt(IdDigitsBox.Text) > maxLength Then
                 AppModule.ShowMessage("" & CStr(maxLength) & suffix, MsgBoxStyle.Exclamation, AppModule.DefaultCaption)
                 IdFormatQuoteBox.Focus()
                 Exit Sub
             End If
 
-            maxLength = CShort(._4aA(_settings.ProductColumn, ""))
+            maxLength = CShort(.GetMaxLength(_settings.ProductColumn, ""))
             If Len(Trim(IdFormatProductBox.Text)) + CInt(IdDigitsBox.Text) > maxLength Then
                 AppModule.ShowMessage("" & CStr(maxLength) & suffix, MsgBoxStyle.Exclamation, AppModule.DefaultCaption)
                 IdFormatProductBox.Focus()

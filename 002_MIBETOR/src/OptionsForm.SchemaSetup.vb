@@ -452,7 +452,7 @@ Partial Friend Class OptionsForm
         For columnIndex = 0 To lastColumn
 
             ' Get the fields
-            values = importer._I6(ExcelExportHelper.MessageTexts(columnIndex))
+            values = importer.GetCustomColumns(ExcelExportHelper.MessageTexts(columnIndex))
 
             If values Is Nothing Then Continue For
 
@@ -468,7 +468,7 @@ Partial Friend Class OptionsForm
                                                             ExcelExportHelper.MessageTexts(columnIndex),
                                                             values(valueIndex).Trim())) Then
 
-                    importer._7aA(ExcelExportHelper.MessageTexts(columnIndex),
+                    importer.GetColumnKind(ExcelExportHelper.MessageTexts(columnIndex),
                                   values(valueIndex))
 
                     ' The statement has no WHERE clause, so every row of the table gets the
@@ -478,7 +478,7 @@ Partial Friend Class OptionsForm
                     sql = sql & "[" & values(valueIndex).Trim() & "] = "
 
                     ' Get the original value from the new field
-                    expression = importer._e6(ExcelExportHelper.MessageTexts(columnIndex),
+                    expression = importer.GetSqlType(ExcelExportHelper.MessageTexts(columnIndex),
                                               values(valueIndex))
 
                     ' In _MF mode the branch tests run in order and are case-insensitive. Any t or

@@ -6,7 +6,7 @@ Partial Friend Class PaymentForm
     Dim _balanceDue As Decimal
     Dim _currencyName As String
     Friend Sub New(ByVal kind As Integer, ByVal reportName As String, ByVal record As TypedDataRow)
-        MyBase.New(kind, reportName, ExcelExportHelper.ReportConfigs(reportName).Options._3cA, record)
+        MyBase.New(kind, reportName, ExcelExportHelper.ReportConfigs(reportName).Options.PaymentColumn, record)
         Call InitializeComponent()
     End Sub
 
@@ -232,10 +232,10 @@ Done:
 
         Try
             importer = ExcelExportHelper.ReportConfigs(TableName).Options
-            PaymentTermComboBox.MaxLength = importer._4aA(importer._3cA, "SALE_INVOICES")
+            PaymentTermComboBox.MaxLength = importer.GetMaxLength(importer.PaymentColumn, "SALE_INVOICES")
 
-            CheckNumberTextBox.MaxLength = importer._4aA(importer._3cA, "IName")
-            NotesTextBox.MaxLength = importer._4aA(importer._3cA, "INotes")
+            CheckNumberTextBox.MaxLength = importer.GetMaxLength(importer.PaymentColumn, "IName")
+            NotesTextBox.MaxLength = importer.GetMaxLength(importer.PaymentColumn, "INotes")
             importer = Nothing
 
             ' Save takes the same top and height as Close so that the two buttons line up.

@@ -61,9 +61,9 @@ Friend Class ProductEditForm
             ' Limit the input lengths to the column sizes
             With config
                 ' A MaxLength of 0 leaves the box unlimited.
-                CategoryCombo.MaxLength = ._4aA(._us, "")
-                ProductIdBox.MaxLength = ._4aA(._us, "")
-                ProductNameBox.MaxLength = ._4aA(._us, "")
+                CategoryCombo.MaxLength = .GetMaxLength(._us, "")
+                ProductIdBox.MaxLength = .GetMaxLength(._us, "")
+                ProductNameBox.MaxLength = .GetMaxLength(._us, "")
             End With
 
             ' Product status

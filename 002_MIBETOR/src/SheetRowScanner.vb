@@ -82,7 +82,7 @@ Partial Friend Class SheetRowScanner
         Dim matchers As CaseInsensitiveMatchers = ExcelExportHelper.ReportConfigs(_configKey)
         _importer = matchers.Options
         If _importer Is Nothing Then Return Nothing
-        _groupIndex = _importer._li(_groupName)
+        _groupIndex = _importer.GetTableIndex(_groupName)
         Dim printArea As Range = ExcelExportHelper.GetPrintArea(_sheet)
         If printArea Is Nothing Then
             Throw New ApplicationException("" & _sheetCaption & "")
@@ -208,7 +208,7 @@ Partial Friend Class SheetRowScanner
                 Dim columnName As String = entry.Value
                 Dim cellValue As Object = cellValues(columnName & "!" & CStr(row))
                 If Not IsDBNull(cellValue) AndAlso Not IsNothing(cellValue) Then
-                    Select Case importer._7aA(sheetType, columnName)
+                    Select Case importer.GetColumnKind(sheetType, columnName)
                         Case 0
                             If Trim(CStr(cellValue)) <> "" Then Return row
                         Case 1 To 3

@@ -56,9 +56,9 @@ Partial Friend Class SortCommand
             _ItemsIID.Add("Publish Books")
             _IDs.Add(CT._Su)
             _ItemsIID.Add("HC")
-            _IDs.Add(CT._N3)
+            _IDs.Add(CT.CounterColumn)
             _ItemsIID.Add("Dashboards Pages")
-            _IDs.Add(CT._KQ)
+            _IDs.Add(CT.SupplierColumn)
             _ItemsIID.Add("Reports")
             _IDs.Add(CT._88)
         End If
@@ -91,7 +91,7 @@ Partial Friend Class SortCommand
         Dim CT As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_tabName).Options
 
         Dim items() As String
-        items = CT._I6(_Nid)
+        items = CT.GetCustomColumns(_Nid)
         Dim iRow As Integer = -1
         Dim iScc As Integer = -1
 
@@ -157,9 +157,9 @@ Partial Friend Class SortCommand
 
         For i As Short = CShort(LBound(items)) To CShort(UBound(items))
             row(0) = items(i)
-            row(1) = CT._e6(_Nid, items(i))
-            row(2) = CT._3m(_Nid, items(i))
-            row(3) = CT._P5(_Nid, items(i))
+            row(1) = CT.GetSqlType(_Nid, items(i))
+            row(2) = CT.GetDefaultValue(_Nid, items(i))
+            row(3) = CT.GetCaption(_Nid, items(i))
             DataGrid.Rows.Add(row)
         Next i
 

@@ -438,8 +438,8 @@ Partial Friend Class SpecialPriceForm
         Try
             If Not connector.TestQuery("tblSpecialPrice") Then
                 Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_configKey).Options
-                vendorIdSize = importer._4aA("tblVendors", "VendorID")
-                unitLevelSize = importer._4aA("tblUnitLevels", "UnitLevel")
+                vendorIdSize = importer.GetMaxLength("tblVendors", "VendorID")
+                unitLevelSize = importer.GetMaxLength("tblUnitLevels", "UnitLevel")
                 sql = _formInfo.SqlCreateTable
                 ' The sizes read above become the VARCHAR lengths. For example, a size of 20 gives
                 ' VARCHAR(20).

@@ -6,7 +6,7 @@ Partial Friend Class SupplierEditForm
     Private _isApplying As Boolean
 
     Friend Sub New(ByVal kind As Integer, ByVal table As String, ByVal record As TypedDataRow)
-        MyBase.New(kind, table, ExcelExportHelper.ReportConfigs(table).Options._KQ, record)
+        MyBase.New(kind, table, ExcelExportHelper.ReportConfigs(table).Options.SupplierColumn, record)
         InitializeComponent()
     End Sub
 
@@ -41,7 +41,7 @@ Partial Friend Class SupplierEditForm
             ' and a False result stops the close before anything is written.
             If attached And supplierId = "" Then
                 With ExcelExportHelper.ReportConfigs(TableName).Options
-                    If Not .AppendEntry(CShort(._KQ), supplierId) Then
+                    If Not .AppendEntry(CShort(.SupplierColumn), supplierId) Then
                         AppModule.ShowMessage("", MsgBoxStyle.Exclamation, AppModule.DefaultCaption)
                         Return False
                     End If
@@ -174,16 +174,16 @@ Partial Friend Class SupplierEditForm
             With ExcelExportHelper.ReportConfigs(TableName).Options
                 ' If any lookup throws, the remaining boxes keep their designer limits and
                 ' IsRecordValid is not run.
-                Me.SupplierIdBox.MaxLength = ._4aA(._KQ, "")
-                Me.NameBox.MaxLength = ._4aA(._KQ, "")
-                Me.AddressBox.MaxLength = ._4aA(._KQ, "")
-                Me.CityStateBox.MaxLength = ._4aA(._KQ, "")
-                Me.ZipBox.MaxLength = ._4aA(._KQ, "")
-                Me.CountryBox.MaxLength = ._4aA(._KQ, "")
-                Me.PhoneBox.MaxLength = ._4aA(._KQ, "")
-                Me.NotesBox.MaxLength = ._4aA(._KQ, "")
-                Me.CategoryBox.MaxLength = ._4aA(._KQ, "")
-                Me.EmailBox.MaxLength = ._4aA(._KQ, "")
+                Me.SupplierIdBox.MaxLength = .GetMaxLength(.SupplierColumn, "")
+                Me.NameBox.MaxLength = .GetMaxLength(.SupplierColumn, "")
+                Me.AddressBox.MaxLength = .GetMaxLength(.SupplierColumn, "")
+                Me.CityStateBox.MaxLength = .GetMaxLength(.SupplierColumn, "")
+                Me.ZipBox.MaxLength = .GetMaxLength(.SupplierColumn, "")
+                Me.CountryBox.MaxLength = .GetMaxLength(.SupplierColumn, "")
+                Me.PhoneBox.MaxLength = .GetMaxLength(.SupplierColumn, "")
+                Me.NotesBox.MaxLength = .GetMaxLength(.SupplierColumn, "")
+                Me.CategoryBox.MaxLength = .GetMaxLength(.SupplierColumn, "")
+                Me.EmailBox.MaxLength = .GetMaxLength(.SupplierColumn, "")
             End With
 
             IsRecordValid()

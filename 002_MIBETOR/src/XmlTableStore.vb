@@ -276,9 +276,9 @@ Friend Class XmlTableStore
         tupleRow = CType(_data.Tables("").Rows(rowIndex), TypedDataRow)
         columnView = CreateView(tupleRow)
         columnTable = CType(_data.Tables("datacat"), TypedDataTable)
-        importIndex = _importer._li(CStr(tupleRow("")))
-        importNames = _importer._I6(importIndex)
-        knownNames = _importer._l2(importIndex)
+        importIndex = _importer.GetTableIndex(CStr(tupleRow("")))
+        importNames = _importer.GetCustomColumns(importIndex)
+        knownNames = _importer.GetImportedColumnNames(importIndex)
 
         ' With no imported names nothing is added, but stale columns are still removed below.
         If importNames IsNot Nothing Then
