@@ -91,7 +91,7 @@ Module AppModule
                                                   ' window keeps its place.
                                                   If StatusWindow Is Nothing OrElse StatusWindow.IsDisposed Then
                                                       StatusWindow = New DesignerLabelForm()
-                                                      WindowNative._fz(StatusWindow.Handle, -20, &H8000000)
+                                                      WindowNative.SetWindowLong(StatusWindow.Handle, -20, &H8000000)
                                                       rect = My.Computer.Screen.WorkingArea
                                                       x = CInt((rect.Width - StatusWindow.Width) / 2)
                                                       rect = My.Computer.Screen.WorkingArea
@@ -110,7 +110,7 @@ Module AppModule
                                                   End If
                                                   StatusWindow.Label1.Text = StatusText
                                                   If Not StatusWindow.Visible Then
-                                                      WindowNative._w8(StatusWindow.Handle, 8)
+                                                      WindowNative.ShowWindow(StatusWindow.Handle, 8)
                                                   End If
                                                   StatusWindow.Refresh()
                                               End If

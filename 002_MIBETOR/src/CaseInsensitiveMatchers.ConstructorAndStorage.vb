@@ -49,7 +49,7 @@ Partial Friend Class CaseInsensitiveMatchers
         TakeDocumentChange(_activeIndex, _workbook)
         If EventSource IsNot Nothing Then
             For kind As Integer = 0 To _commandItems.Length - 1
-                _commandItems(kind)._Pi(EventSource)
+                _commandItems(kind).LoadTagLookup(EventSource)
             Next
         End If
     End Sub

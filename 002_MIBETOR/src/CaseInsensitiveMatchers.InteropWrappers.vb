@@ -622,7 +622,7 @@ Partial Friend Class CaseInsensitiveMatchers    '  ********   Partial class file
                     Me.Context.SaveValue(AppConstants.SettingKey2._Uq, fileName)
                     items = Me.Context._commandItems
                     For index As Integer = 0 To items.Length - 1
-                        items(index)._Pi(Me.Context.EventSource)
+                        items(index).LoadTagLookup(Me.Context.EventSource)
                     Next
                     If Not Me.ShouldSkip Then
                         Return

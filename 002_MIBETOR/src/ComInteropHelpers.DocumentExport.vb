@@ -278,7 +278,7 @@ Partial Friend Class ComInteropHelpers
         table.Columns.Add([Module].v(Of String)(-1099427549), Type.GetType([Module].w(Of String)(-471323758)))
 
         '*** INSERTO CON LOS DATOS QUE COMPONEN LOS CAMPOS EN LA TABLA ***
-        ExcelExportHelper.ReportConfigs(_cacheKey).GetSlot(0)._jx(newRow, table.DefaultView)
+        ExcelExportHelper.ReportConfigs(_cacheKey).GetSlot(0).WriteRecordToSheet(newRow, table.DefaultView)
 
         ExcelExportHelper.CloseOpenWindows(SessionId, _cacheKey, True)
 

@@ -158,13 +158,13 @@ Partial Friend Class ComInteropHelpers
         If HasDefinedName("") Then row("") = Me("")
         If HasDefinedName("") Then row("") = Me("")
 
-        _GW(row, True, 0)
+        TransferRecordCells(row, True, 0)
 
         firstValue = ""
         secondValue = ""
 
         If HasDefinedName("") Then
-            _nq("", firstValue, secondValue)
+            SplitCellText("", firstValue, secondValue)
             row("") = firstValue
         End If
 
@@ -262,7 +262,7 @@ Partial Friend Class ComInteropHelpers
             Using checkForm As New InvoiceEditForm(SessionId, _cacheKey, row)
                 If checkForm.CanApplyStage(AppConstants._DT._x1) Then
 
-                    _jx(row, Nothing)
+                    WriteRecordToSheet(row, Nothing)
 
                 End If
             End Using

@@ -37,7 +37,7 @@ Partial Friend Class ComInteropHelpers
         Dim itemIndex As Integer
         Dim rangeName As Name = Nothing
 
-        TagInfo._aW()
+        TagInfo.ClearTag()
 
         Dim baseName As String
         Dim config As CaseInsensitiveMatchers
@@ -192,7 +192,7 @@ Partial Friend Class ComInteropHelpers
         End Try
 
         If found Then
-            TagInfo._Wq(target, tagName, phaseColumn, "")
+            TagInfo.ShowTag(target, tagName, phaseColumn, "")
         End If
     End Sub
 
@@ -310,7 +310,7 @@ Partial Friend Class ComInteropHelpers
             If (row.RowState And DataRowState.Deleted) <> DataRowState.Deleted Then
                 If StrComp(CStr(row(ColumnName)), key, CompareMethod.Text) = 0 Then
                     If (row.RowState And DataRowState.Modified) = DataRowState.Modified Then
-                        _jx(row, Nothing)
+                        WriteRecordToSheet(row, Nothing)
                     End If
                 End If
             Else
@@ -344,7 +344,7 @@ Partial Friend Class ComInteropHelpers
                 End If
 
                 If TagInfo IsNot Nothing Then
-                    TagInfo._aW()
+                    TagInfo.ClearTag()
                 End If
 
                 ' The setting is stored inverted, so hiding the sheet stores True.

@@ -54,7 +54,7 @@ Partial Friend Class ComInteropHelpers
     ''' </summary>
     Friend Sub Reset()
         If TagInfo IsNot Nothing Then
-            TagInfo._aW()
+            TagInfo.ClearTag()
         End If
     End Sub
 
@@ -106,7 +106,7 @@ Partial Friend Class ComInteropHelpers
     ''' after it, and the rows of the view into the line columns the tracker found. Returns False
     ''' when the slot has no sheet.
     ''' </summary>
-    Friend Function _jx(ByVal row As TypedDataRow, ByVal view As DataView) As Boolean
+    Friend Function WriteRecordToSheet(ByVal row As TypedDataRow, ByVal view As DataView) As Boolean
         Dim lineCount As Integer
         Dim values() As Object
 
@@ -116,7 +116,7 @@ Partial Friend Class ComInteropHelpers
             New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.ScreenUpdating, False),
             New KeyValuePair(Of AppConstants.ApplicationOption, Object)(AppConstants.ApplicationOption.EnableEvents, False)})
         Try
-            _GW(row, False, 0)
+            TransferRecordCells(row, False, 0)
 
             If view IsNot Nothing AndAlso _isBound Then
                 lineCount = Tracker.MatchCount
@@ -149,8 +149,8 @@ Partial Friend Class ComInteropHelpers
     ''' Puts a looked-up record (a product, a customer) into line lineIndex of the sheet, or into
     ''' the header cells when lineIndex is 0.
     ''' </summary>
-    Friend Sub _mO(ByVal row As TypedDataRow, ByVal lineIndex As Short)
-        _GW(row, False, lineIndex)
+    Friend Sub WriteRecordToLine(ByVal row As TypedDataRow, ByVal lineIndex As Short)
+        TransferRecordCells(row, False, lineIndex)
     End Sub
 
     ''' <summary>
@@ -158,7 +158,7 @@ Partial Friend Class ComInteropHelpers
     ''' cell (the cell of line lineIndex when it is above 0). toRow reads the sheet into the record;
     ''' otherwise the record is written onto the sheet. Key columns are never read back.
     ''' </summary>
-    Private Sub _GW(ByVal row As TypedDataRow, ByVal toRow As Boolean, ByVal lineIndex As Integer)
+    Private Sub TransferRecordCells(ByVal row As TypedDataRow, ByVal toRow As Boolean, ByVal lineIndex As Integer)
         Dim name As String
 
         For Each column As DataColumn In row.Table.Columns
@@ -178,7 +178,7 @@ Partial Friend Class ComInteropHelpers
     ''' <summary>
     ''' Splits the text of a named cell at its first line break: the first line and the rest.
     ''' </summary>
-    Private Sub _nq(ByVal name As String, ByRef first As String, ByRef second As String)
+    Private Sub SplitCellText(ByVal name As String, ByRef first As String, ByRef second As String)
         Dim text As String = Trim(CStr(Me(name)))
         Dim position As Integer = InStr(text, vbLf)
 
@@ -193,10 +193,10 @@ Partial Friend Class ComInteropHelpers
 
     ''' <summary>
     ''' Renders a report into the slot's sheet: the rows of the slot's table that the filter keeps
-    ''' go into the line columns (as _jx writes document lines). Returns False when no row is left;
+    ''' go into the line columns (as WriteRecordToSheet writes document lines). Returns False when no row is left;
     ''' a single report shows its sheet when rows were written.
     ''' </summary>
-    Friend Function _XQ(ByVal filter As String, ByVal fromDate As Date, ByVal toDate As Date, ByVal customerId As String, ByVal detailState As Short, ByVal singleRow As Boolean, ByVal optionState As Short) As Boolean
+    Friend Function RenderReport(ByVal filter As String, ByVal fromDate As Date, ByVal toDate As Date, ByVal customerId As String, ByVal detailState As Short, ByVal singleRow As Boolean, ByVal optionState As Short) As Boolean
         Dim importer As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(_cacheKey).Options
         Dim view As DataView
 
@@ -205,7 +205,7 @@ Partial Friend Class ComInteropHelpers
         view = importer.QueryView(TableName, filter, "", True, False)
         If view.Count = 0 Then Return False
 
-        _jx(CType(view(0).Row, TypedDataRow), view)
+        WriteRecordToSheet(CType(view(0).Row, TypedDataRow), view)
         If singleRow Then
             ExcelExportHelper.ReportConfigs(_cacheKey).ReleaseSheet(CShort(_exportMode))
         End If
@@ -215,7 +215,7 @@ Partial Friend Class ComInteropHelpers
     ''' <summary>
     ''' Clean-up after an export run: the copy marquee and the pick button are cleared.
     ''' </summary>
-    Friend Sub _CK()
+    Friend Sub CleanUpAfterExport()
         ExcelExportHelper.ExcelApplication.CutCopyMode = 0
         Reset()
     End Sub
@@ -223,7 +223,7 @@ Partial Friend Class ComInteropHelpers
     ''' <summary>
     ''' True when the template has its own cell for the ZIP code.
     ''' </summary>
-    Friend ReadOnly Property _WW As Boolean
+    Friend ReadOnly Property HasZipCodeCell As Boolean
         Get
             Return HasDefinedName("")
         End Get
@@ -234,7 +234,7 @@ Partial Friend Class ComInteropHelpers
     ''' tax, 2 two taxes), the names and rates (fractions) of both taxes, whether the second tax is
     ''' applied on the first and whether shipping is taxed. A cell that is missing leaves its value.
     ''' </summary>
-    Friend Sub _os(ByRef taxType As Short, ByRef name1 As String, ByRef rate1 As Decimal, ByRef name2 As String, ByRef rate2 As Decimal, ByRef tax2On1 As Boolean, ByRef taxShipping As Boolean)
+    Friend Sub ReadTaxSettings(ByRef taxType As Short, ByRef name1 As String, ByRef rate1 As Decimal, ByRef name2 As String, ByRef rate2 As Decimal, ByRef tax2On1 As Boolean, ByRef taxShipping As Boolean)
         If HasDefinedName("") Then taxType = CShort(Val(Me("")))
         If HasDefinedName("") Then name1 = CStr(Me(""))
         If HasDefinedName("") Then rate1 = CDec(Val(Me("")))
@@ -248,8 +248,8 @@ Partial Friend Class ComInteropHelpers
     ''' Recalculates the document: the given record is written onto the sheet first (none: the sheet
     ''' as it is), then, when asked, Excel recalculates.
     ''' </summary>
-    Friend Sub _Hf(ByVal row As Object, ByVal calculate As Boolean, ByVal reserved As Boolean)
-        If row IsNot Nothing Then _jx(CType(row, TypedDataRow), Nothing)
+    Friend Sub Recalculate(ByVal row As Object, ByVal calculate As Boolean, ByVal reserved As Boolean)
+        If row IsNot Nothing Then WriteRecordToSheet(CType(row, TypedDataRow), Nothing)
         If calculate Then ExcelExportHelper.ExcelApplication.Calculate()
     End Sub
 
@@ -258,7 +258,7 @@ Partial Friend Class ComInteropHelpers
     ''' is on, otherwise the number of copies on the chosen printer (the default printer when none
     ''' is chosen).
     ''' </summary>
-    Friend Sub _hH()
+    Friend Sub PrintSheet()
         Dim copies As Integer = CInt(Val(AppModule.ActiveConfig(AppConstants.SettingKey.PrintCopies)))
         Dim printer As String = CStr(AppModule.ActiveConfig(AppConstants.SettingKey.PrinterName))
 

@@ -166,9 +166,9 @@ Partial Friend Class ComInteropHelpers
             ' These three columns take the record without an index; all others get il, which is 0
             ' unless the cell used the indexed prefix.
             If sc = tc._q1 OrElse sc = tc._pb OrElse sc = tc._Su Then
-                _jx(tc1, Nothing)
+                WriteRecordToSheet(tc1, Nothing)
             Else
-                _mO(tc1, il)
+                WriteRecordToLine(tc1, il)
             End If
             tc1 = Nothing
         Catch ex As Exception

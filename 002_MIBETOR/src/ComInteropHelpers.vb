@@ -100,11 +100,11 @@ Partial Friend Class ComInteropHelpers
 
                 End If
 
-                ' TagInfo._aW runs only when the sheet is being unlocked.
+                ' TagInfo.ClearTag runs only when the sheet is being unlocked.
                 If Not value Then
 
                     If TagInfo IsNot Nothing Then
-                        TagInfo._aW()
+                        TagInfo.ClearTag()
                     End If
 
                 End If
@@ -199,7 +199,7 @@ Partial Friend Class ComInteropHelpers
 
         If _columnSet IsNot Nothing Then
 
-            _columnSet._dB()
+            _columnSet.Release()
             _columnSet = Nothing
 
         End If
@@ -225,7 +225,7 @@ Partial Friend Class ComInteropHelpers
 
     End Sub
 
-    Friend Sub _Pi(ByVal importer As ColumnMetadataImporter)
+    Friend Sub LoadTagLookup(ByVal importer As ColumnMetadataImporter)
 
         ' ColumnIndexes and RowValues are filled only when bound. Both hold seven entries, indexed
         ' 0 to 6.
@@ -252,7 +252,7 @@ Partial Friend Class ComInteropHelpers
     ''' with " +", and each is prefixed with Separator. For example, missing "a" and "b" with
     ''' Separator "S" gives "Sa +Sb".
     ''' </summary>
-    Private Function _3F() As Boolean
+    Private Function ValidateKeyNames() As Boolean
 
         Dim Fm As Boolean
         Dim xlX As String = ""
@@ -307,7 +307,7 @@ Partial Friend Class ComInteropHelpers
     ''' <summary>
     ''' Clears only the keys that exist. Missing keys are skipped, so nothing is assigned to them.
     ''' </summary>
-    Friend Sub _4g()
+    Friend Sub ClearKeyCells()
 
         Dim i As Integer
 

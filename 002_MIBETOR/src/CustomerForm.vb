@@ -105,7 +105,7 @@ Partial Friend Class CustomerForm
                 Try
                     Dim sheet As ComInteropHelpers = ExcelExportHelper.ReportConfigs(TableName).GetSlot(0)
                     sheet.WriteSheetData()
-                    sheet._mO(BoundRecord, -1)
+                    sheet.WriteRecordToLine(BoundRecord, -1)
                     ExcelExportHelper.CloseOpenWindows(EntryKind, TableName, True)
                 Catch ex As Exception
                     AppModule.FormatErrorMessage(EntryKind, ex, "", False)

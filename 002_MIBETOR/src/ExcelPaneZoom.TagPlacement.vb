@@ -19,7 +19,7 @@ Partial Class ExcelPaneZoom
     ''' <summary>
     ''' Hides the tag and forgets the cell, caption and column it was shown for.
     ''' </summary>
-    Friend Sub _aW()
+    Friend Sub ClearTag()
         If Visible Then Hide()
         _rngConfirm = Nothing
         _strConChar = ""
@@ -29,7 +29,7 @@ Partial Class ExcelPaneZoom
     ''' <summary>
     ''' Shows the tag beside the target cell for the named field of the given column.
     ''' </summary>
-    Friend Sub _Wq(target As Range, caption As String, level As Integer, tip As String)
+    Friend Sub ShowTag(target As Range, caption As String, level As Integer, tip As String)
         _rngConfirm = target
         _strConChar = caption
         _iConCol = level
@@ -75,7 +75,7 @@ Partial Class ExcelPaneZoom
                              windowRect.Top - WindowBounds.Top + offsetTop)
         ImgIcon.BackColor = _clrIntermediateProgress
 
-        If Not Visible Then WindowNative._w8(Handle, 8)
+        If Not Visible Then WindowNative.ShowWindow(Handle, 8)
     End Sub
 
 End Class

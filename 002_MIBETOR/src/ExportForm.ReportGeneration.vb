@@ -427,7 +427,7 @@ Partial Friend Class ExportForm
                     End If
 
                     ' A False result skips all file output for this customer and only logs it.
-                    If slot._XQ(rowFilter, StartTime, EndTime, customerId, showDetailState, singleRow, optionState) Then
+                    If slot.RenderReport(rowFilter, StartTime, EndTime, customerId, showDetailState, singleRow, optionState) Then
 
                         If folder <> "" Then
 
@@ -516,7 +516,7 @@ Partial Friend Class ExportForm
 
                 ' Single reports pass no customer, and the sheet is released when the call returns
                 ' False.
-                If Not ExcelExportHelper.ReportConfigs(_connectionKey).GetSlot([Step])._XQ(filter, StartTime, EndTime, "", 0, True, 0) Then
+                If Not ExcelExportHelper.ReportConfigs(_connectionKey).GetSlot([Step]).RenderReport(filter, StartTime, EndTime, "", 0, True, 0) Then
                     ExcelExportHelper.ReportConfigs(_connectionKey).ReleaseSheet([Step])
                 End If
 
@@ -533,7 +533,7 @@ Partial Friend Class ExportForm
             ' was exported.
             AppModule.InvokeOnMainForm("")
             ExcelExportHelper.CloseOpenWindows(_ownerId, _connectionKey, True)
-            ExcelExportHelper.ReportConfigs(_connectionKey).GetSlot(0)._CK()
+            ExcelExportHelper.ReportConfigs(_connectionKey).GetSlot(0).CleanUpAfterExport()
             ExcelExportHelper.ExcelApplication.Cursor = XlMousePointer.xlDefault
             ' Screen updating is only switched back on, never off. It changes only when the value
             ' captured at the start differs from the current one, so a run that began with

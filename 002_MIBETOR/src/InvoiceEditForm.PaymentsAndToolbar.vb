@@ -203,9 +203,9 @@ Partial Friend Class InvoiceEditForm
                     ' DataSource is a BindingSource over a DataView; any other source throws, and
                     ' the error is reported below.
                     If Me.Visible Then
-                        isDone = exporter._jx(BoundRecord, CType(CType(InvoiceBodyGrid.DataSource, BindingSource).DataSource, DataView))
+                        isDone = exporter.WriteRecordToSheet(BoundRecord, CType(CType(InvoiceBodyGrid.DataSource, BindingSource).DataSource, DataView))
                     Else
-                        isDone = exporter._jx(BoundRecord, Nothing)
+                        isDone = exporter.WriteRecordToSheet(BoundRecord, Nothing)
                     End If
                     If isDone Then
                         ExcelExportHelper.CloseOpenWindows(EntryKind, TableName, True)
@@ -258,12 +258,12 @@ Partial Friend Class InvoiceEditForm
                 Try
                     Dim printer As ComInteropHelpers = ExcelExportHelper.ReportConfigs(TableName).GetSlot(0)
                     If Not Me.Visible Then
-                        isDone = printer._jx(BoundRecord, Nothing)
+                        isDone = printer.WriteRecordToSheet(BoundRecord, Nothing)
                     Else
-                        isDone = printer._jx(BoundRecord, CType(CType(InvoiceBodyGrid.DataSource, BindingSource).DataSource, DataView))
+                        isDone = printer.WriteRecordToSheet(BoundRecord, CType(CType(InvoiceBodyGrid.DataSource, BindingSource).DataSource, DataView))
                     End If
                     If isDone Then
-                        printer._hH()
+                        printer.PrintSheet()
                     End If
                     printer = Nothing
                 Catch ex As Exception
@@ -301,9 +301,9 @@ Partial Friend Class InvoiceEditForm
                 Try
                     Dim saver As ComInteropHelpers = ExcelExportHelper.ReportConfigs(TableName).GetSlot(0)
                     If Not Me.Visible Then
-                        isDone = saver._jx(BoundRecord, Nothing)
+                        isDone = saver.WriteRecordToSheet(BoundRecord, Nothing)
                     Else
-                        isDone = saver._jx(BoundRecord, CType(CType(InvoiceBodyGrid.DataSource, BindingSource).DataSource, DataView))
+                        isDone = saver.WriteRecordToSheet(BoundRecord, CType(CType(InvoiceBodyGrid.DataSource, BindingSource).DataSource, DataView))
                     End If
                     If isDone Then
                         saver.SaveDocument(BoundRecord, False, True)

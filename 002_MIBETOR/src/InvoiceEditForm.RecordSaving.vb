@@ -324,7 +324,7 @@ Partial Class InvoiceEditForm
             row.Delete()
 
             sheet = ExcelExportHelper.ReportConfigs(TableName).GetSlot(0)
-            actu = sheet._jx(BoundRecord, CType(CType(InvoiceBodyGrid.DataSource, BindingSource).DataSource, DataView))
+            actu = sheet.WriteRecordToSheet(BoundRecord, CType(CType(InvoiceBodyGrid.DataSource, BindingSource).DataSource, DataView))
 
             ' Each step runs only if the one before it succeeded.
             If actu Then

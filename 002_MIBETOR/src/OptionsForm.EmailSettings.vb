@@ -117,7 +117,7 @@ Partial Friend Class OptionsForm
     Private Sub ConfirmAndApply(ByVal sender As Object, ByVal e As System.EventArgs) Handles RecalculateDataButton.Click
         If AppModule.ShowMessage("", MsgBoxStyle.YesNoCancel Or MsgBoxStyle.Question, AppModule.DefaultCaption) = MsgBoxResult.Yes Then
             Try
-                ExcelExportHelper.ReportConfigs(_connectionKey).GetSlot(0)._Hf(Nothing, True, False)
+                ExcelExportHelper.ReportConfigs(_connectionKey).GetSlot(0).Recalculate(Nothing, True, False)
             Catch ex As Exception
                 AppModule.FormatErrorMessage(_formId, ex, "", False)
             End Try

@@ -112,7 +112,7 @@ Partial Class OptionsForm
 
                 ' When slot 0 lacks this flag, the box is forced off whatever the saved setting
                 ' is.
-                If .GetSlot(0)._WW Then
+                If .GetSlot(0).HasZipCodeCell Then
                     ZipInSeparateCellCheck.Enabled = True
                     ZipInSeparateCellCheck.CheckState = IIf(AppModule.ActiveConfig(AppConstants.SettingKey.ZipInSeparateCell), CheckState.Checked, CheckState.Unchecked)
                 Else
@@ -131,7 +131,7 @@ Partial Class OptionsForm
                 taxRate1 = 0
                 taxName2 = ""
                 taxRate2 = 0
-                .GetSlot(0)._os(taxType, taxName1, taxRate1, taxName2, taxRate2, tax2AppliedTo1, taxIncludingShipping)
+                .GetSlot(0).ReadTaxSettings(taxType, taxName1, taxRate1, taxName2, taxRate2, tax2AppliedTo1, taxIncludingShipping)
 
                 ' Any tax type other than 1 or 2 selects the zero option.
                 If taxType = 2 Then

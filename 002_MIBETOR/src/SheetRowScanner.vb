@@ -307,7 +307,7 @@ Partial Friend Class SheetRowScanner
     ''' <summary>
     ''' Drops the sheet, the data layer and the scan, when the slot lets go of its sheet.
     ''' </summary>
-    Friend Sub _dB()
+    Friend Sub Release()
         _sheet = Nothing
         _importer = Nothing
         _matches = Nothing

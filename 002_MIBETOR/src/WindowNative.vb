@@ -23,16 +23,16 @@ Friend Module WindowNative
 
     ''' <summary>
     ''' Sets a window long. WinForms windows here have no native extended style (no-activate is
-    ''' what _w8 does), so nothing is kept and the previous value is 0.
+    ''' what ShowWindow does), so nothing is kept and the previous value is 0.
     ''' </summary>
-    Friend Function _fz(hWnd As IntPtr, index As Integer, value As Integer) As Integer
+    Friend Function SetWindowLong(hWnd As IntPtr, index As Integer, value As Integer) As Integer
         Return 0
     End Function
 
     ''' <summary>
     ''' Shows a window; SW_SHOWNA shows it without taking the focus.
     ''' </summary>
-    Friend Function _w8(hWnd As IntPtr, command As Integer) As Boolean
+    Friend Function ShowWindow(hWnd As IntPtr, command As Integer) As Boolean
         Dim window As Control = Control.FromHandle(hWnd)
         If window Is Nothing Then Return False
         Dim wasVisible As Boolean = window.Visible
