@@ -56,7 +56,7 @@ Friend Class ColumnEditor
 
     Friend Overrides Function CanApplyStage(ByVal stage As Integer) As Boolean
         If stage = AppConstants.ActionKind.cEnum_SaveWindow Then
-            If CanClose() Then ExcelExportHelper._lN(False)
+            If CanClose() Then ExcelExportHelper.RefreshListWindows(False)
         End If
         Return True
     End Function

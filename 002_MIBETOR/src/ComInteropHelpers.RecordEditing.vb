@@ -205,7 +205,7 @@ Partial Friend Class ComInteropHelpers
 
             If silent Then Exit Sub
 
-            ExcelExportHelper._lN(False)
+            ExcelExportHelper.RefreshListWindows(False)
             Exit Sub
 
         ElseIf silent Then

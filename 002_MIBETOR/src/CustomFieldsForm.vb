@@ -85,7 +85,7 @@ Partial Friend Class CustomFieldsForm
             Case AppConstants.ActionKind.cEnum_SaveWindow
                 Try
                     ' The follow-up call runs only when the save succeeds.
-                    If CanClose() = True Then ExcelExportHelper._lN(False)
+                    If CanClose() = True Then ExcelExportHelper.RefreshListWindows(False)
                 Catch ex As Exception
                     AppModule.FormatErrorMessage(EntryKind, ex, "", False)
                 End Try

@@ -77,7 +77,7 @@ Partial Class CustomerEditForm
 
                 Try
                     If Me.CanClose() Then
-                        ExcelExportHelper._lN(False)
+                        ExcelExportHelper.RefreshListWindows(False)
                     End If
                 Catch ex As Exception
                     AppModule.FormatErrorMessage(EntryKind, ex, "", False)

@@ -50,7 +50,7 @@ Partial Friend Class CustomerForm
                 Try
                     If CanClose() = True Then
                         ' Runs only after CanClose has validated and saved the record.
-                        ExcelExportHelper._lN(True)
+                        ExcelExportHelper.RefreshListWindows(True)
                     End If
                 Catch ex As Exception
                     AppModule.FormatErrorMessage(EntryKind, ex, "", False)

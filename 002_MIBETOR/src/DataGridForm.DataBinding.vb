@@ -92,13 +92,13 @@ Partial Class DataGridForm
                 FieldCombo.Items.Add("")
             End If
 
-            ' The field text is set before _Hh runs and before the operator index is applied.
+            ' The field text is set before FillOperatorList runs and before the operator index is applied.
             ' Reading jtm(1) expects at least two parts.
             If oRow("") <> "" Then
                 jtm = Split(CStr(oRow("")), "", -1, CompareMethod.Text)
                 If IsArray(jtm) Then
                     FieldCombo.Text = CStr(jtm(0))
-                    _Hh(FieldCombo, Nothing)
+                    FillOperatorList(FieldCombo, Nothing)
                     If IsNumeric(jtm(1)) Then
                         OperatorCombo.SelectedIndex = CShort(jtm(1))
                     End If
@@ -106,14 +106,14 @@ Partial Class DataGridForm
             End If
         End If
         ' This runs whether or not the grid is bound.
-        _Fz()
+        RefreshSummaryPanel()
     End Sub
 
     ''' <summary>
     ''' Fills the operator list for the field chosen in FieldCombo by the field's value kind in
     ''' _fieldCodes (0 text, otherwise date or number).
     ''' </summary>
-    Private Sub _Hh(sender As Object, e As EventArgs) Handles FieldCombo.SelectedIndexChanged
+    Private Sub FillOperatorList(sender As Object, e As EventArgs) Handles FieldCombo.SelectedIndexChanged
         Dim index As Integer = FieldCombo.Items.IndexOf(FieldCombo.Text)
         OperatorCombo.Items.Clear()
         If index >= 0 AndAlso _fieldCodes IsNot Nothing AndAlso index <= UBound(_fieldCodes) AndAlso _fieldCodes(index) <> 0 Then
@@ -153,7 +153,7 @@ Partial Class DataGridForm
                         ' replace local ones. AcceptChanges then marks every row unchanged.
                         _dataView.Table.Merge(oTable, False)
                         _dataView.Table.AcceptChanges()
-                        _Fz()
+                        RefreshSummaryPanel()
                         If Me.Visible Then
                             If CurrentState = Criteria._c1 OrElse CurrentState = Criteria._q1 OrElse CurrentState = Criteria._us Then
                                 ' The row state is read from the change copy, because

@@ -77,7 +77,7 @@ Partial Class DataGridForm
 
                     Next
 
-                    ' Leaves before the dialog block, so _Fz does not run for this state.
+                    ' Leaves before the dialog block, so RefreshSummaryPanel does not run for this state.
                     Return
 
                 Case Criteria._YDA
@@ -96,10 +96,10 @@ Partial Class DataGridForm
 
                     frm.ShowDialog(Me)
 
-                    ' _Fz runs only when the closed dialog reports it is not attached.
+                    ' RefreshSummaryPanel runs only when the closed dialog reports it is not attached.
                     If Not frm.IsAttached Then
 
-                        _Fz()
+                        RefreshSummaryPanel()
 
                     End If
 

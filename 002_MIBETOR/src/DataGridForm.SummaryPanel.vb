@@ -117,7 +117,7 @@ Partial Friend Class DataGridForm
     ''' Rebuilds the left summary panel with the builder that fits the listed table. The panel is
     ''' only informative, so a failure leaves it as it was.
     ''' </summary>
-    Private Sub _Fz()
+    Private Sub RefreshSummaryPanel()
         Try
             If _currentRow IsNot Nothing OrElse CurrentState = Criteria._c1 Then
                 RefreshSelectionInfo()

@@ -15,7 +15,7 @@ Partial Friend Class DataGridForm
         End If
         Try
             If Not _isLoaded Then
-                ExcelExportHelper._scA(_formId, TableName, _tableName, SortOrder, ItemGrid, Me)
+                ExcelExportHelper.SaveGridLayout(_formId, TableName, _tableName, SortOrder, ItemGrid, Me)
                 If IsReadOnly Then
                     DeleteSetting(AppModule.DefaultCaption, "", "" & _tableName & "" & SortOrder)
                 End If
@@ -217,7 +217,7 @@ Partial Friend Class DataGridForm
         record("") = sCode & "" & IIf(OperatorCombo.SelectedIndex >= 0, Trim(CStr(OperatorCombo.SelectedIndex)), "")
         store.SaveDataSet()
 
-        ExcelExportHelper._lN(False)
+        ExcelExportHelper.RefreshListWindows(False)
     End Sub
 
     Private Function LookUpValue(ByVal condition As String) As String

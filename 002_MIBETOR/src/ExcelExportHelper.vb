@@ -215,7 +215,7 @@ Module ExcelExportHelper
     End Function
 
     ''' <summary>
-    ''' Binds the list grid to its source and puts back the window and column layout that _scA saved
+    ''' Binds the list grid to its source and puts back the window and column layout that SaveGridLayout saved
     ''' for the table and sort key.
     ''' </summary>
     Friend Sub BindGridData(ByVal id As Integer, ByVal key As String, ByVal table As String, ByVal sortKey As String, ByVal source As BindingSource, ByVal grid As DataGridView)
@@ -251,7 +251,7 @@ Module ExcelExportHelper
     ''' Saves the window bounds and the grid's column widths, order and visibility for the table and
     ''' sort key (BindGridData reads them back).
     ''' </summary>
-    Friend Sub _scA(ByVal id As Integer, ByVal key As String, ByVal table As String, ByVal sortKey As String, ByVal grid As DataGridView, ByVal form As Form)
+    Friend Sub SaveGridLayout(ByVal id As Integer, ByVal key As String, ByVal table As String, ByVal sortKey As String, ByVal grid As DataGridView, ByVal form As Form)
         Dim bounds As Rectangle = If(form.WindowState = FormWindowState.Normal, form.Bounds, form.RestoreBounds)
         Dim layout As New StringBuilder()
         layout.Append(bounds.X & "," & bounds.Y & "," & bounds.Width & "," & bounds.Height)
@@ -415,7 +415,7 @@ Module ExcelExportHelper
     ''' Refreshes the open list windows after a record was saved: reload rebinds them and puts their
     ''' layout back, otherwise they are only repainted.
     ''' </summary>
-    Friend Sub _lN(ByVal reload As Boolean)
+    Friend Sub RefreshListWindows(ByVal reload As Boolean)
         For Each form As Form In System.Windows.Forms.Application.OpenForms
             If TypeOf form Is DataGridForm Then
                 If reload Then
@@ -430,7 +430,7 @@ Module ExcelExportHelper
     ''' <summary>
     ''' True when a printer of that name is installed.
     ''' </summary>
-    Friend Function _McA(ByVal printer As String) As Boolean
+    Friend Function IsPrinterInstalled(ByVal printer As String) As Boolean
         For Each name As String In PrinterSettings.InstalledPrinters
             If StrComp(name, printer, CompareMethod.Text) = 0 Then Return True
         Next

@@ -7,7 +7,7 @@ Partial Class InvoiceEditForm
     ''' </summary>
     Private Sub EditSelectedRecord(ByVal sender As Object, ByVal e As System.EventArgs) Handles EditItemButton.Click
         Dim _AssetID As Long
-        If _ty() Then
+        If CanEditDocument() Then
             If InvoiceBodyGrid.CurrentRow Is Nothing Then
                 AppModule.ShowMessage("No row selected.", MsgBoxStyle.Information, AppModule.DefaultCaption)
                 Exit Sub

@@ -19,7 +19,7 @@ Partial Friend Class InvoiceEditForm
         saved = False
 
         Try
-            If Not _ty() Then Return
+            If Not CanEditDocument() Then Return
 
             ' The same importer is used for the customer lookup, the new payment row and the final
             ' LoadRows.
@@ -81,7 +81,7 @@ Partial Friend Class InvoiceEditForm
             ' LoadRows.
             If saved Then
                 IsRecordValid()
-                ExcelExportHelper._lN(False)
+                ExcelExportHelper.RefreshListWindows(False)
             End If
         End Try
     End Sub
@@ -104,7 +104,7 @@ Partial Friend Class InvoiceEditForm
 
                 record.Delete()
                 importer.LoadRows()
-                ExcelExportHelper._lN(False)
+                ExcelExportHelper.RefreshListWindows(False)
 
             Catch ex As Exception
                 AppModule.ShowMessage("" & ex.Message, MsgBoxStyle.Critical, AppModule.DefaultCaption)
@@ -120,7 +120,7 @@ Partial Friend Class InvoiceEditForm
         Dim paymentId As Long
         Dim record As TypedDataRow
 
-        If _ty() Then
+        If CanEditDocument() Then
             If PaymentGrid.CurrentRow Is Nothing Then
                 AppModule.ShowMessage("", MsgBoxStyle.Information, AppModule.DefaultCaption)
                 Return
@@ -156,7 +156,7 @@ Partial Friend Class InvoiceEditForm
         Dim record As TypedDataRow
         Dim paymentId As Long
 
-        If _ty() Then
+        If CanEditDocument() Then
             ' An empty grid returns silently. Rows present but none selected shows a message
             ' instead.
             If PaymentGrid.Rows.Count < 1 Then Return
@@ -174,7 +174,7 @@ Partial Friend Class InvoiceEditForm
                 ' The payment is marked with 1, then rows are reloaded and the view refreshed.
                 record("") = 1
                 ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows()
-                ExcelExportHelper._lN(False)
+                ExcelExportHelper.RefreshListWindows(False)
                 Return
             Catch ex As Exception
                 AppModule.ShowMessage("" & ex.Message, MsgBoxStyle.Critical, AppModule.DefaultCaption)
@@ -219,7 +219,7 @@ Partial Friend Class InvoiceEditForm
             Case 2
                 Try
                     If CanClose() Then
-                        ExcelExportHelper._lN(False)
+                        ExcelExportHelper.RefreshListWindows(False)
                     End If
                 Catch ex As Exception
                     AppModule.FormatErrorMessage(EntryKind, ex, "", False)
@@ -248,7 +248,7 @@ Partial Friend Class InvoiceEditForm
                 Try
                     BoundRecord("") = AppConstants.MissingValues._jW
                     If CanClose() Then
-                        ExcelExportHelper._lN(False)
+                        ExcelExportHelper.RefreshListWindows(False)
                     End If
                 Catch ex As Exception
                     AppModule.FormatErrorMessage(EntryKind, ex, "", False)
@@ -286,7 +286,7 @@ Partial Friend Class InvoiceEditForm
                     ' The form closes only when the reload succeeds and the form is shown. If the
                     ' reload fails, the deleted row stays pending.
                     If ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows() Then
-                        ExcelExportHelper._lN(False)
+                        ExcelExportHelper.RefreshListWindows(False)
                         If Me.Visible Then
                             Close()
                         End If

@@ -227,7 +227,7 @@ Partial Class InvoiceEditForm
             ' the record.
             Try
                 IsRecordValid()
-                ExcelExportHelper._lN(False)
+                ExcelExportHelper.RefreshListWindows(False)
             Catch ex As Exception
             End Try
             Return
@@ -338,7 +338,7 @@ Partial Class InvoiceEditForm
             sheet = Nothing
 
             If actu Then
-                ExcelExportHelper._lN(False)
+                ExcelExportHelper.RefreshListWindows(False)
             End If
 
         Catch ex As Exception
@@ -369,7 +369,7 @@ Partial Class InvoiceEditForm
     Private Sub OnAddClicked(ByVal sender As Object, ByVal e As EventArgs) Handles AddPaymentButton.Click
 
 
-        If _ty() Then
+        If CanEditDocument() Then
             Try
                 Dim corb As ColumnMetadataImporter = ExcelExportHelper.ReportConfigs(TableName).Options
 
@@ -397,7 +397,7 @@ Partial Class InvoiceEditForm
     ''' May this invoice's lines and payments be changed? Only a saved invoice of Type 0; the
     ''' reason is shown otherwise.
     ''' </summary>
-    Private Function _ty() As Boolean
+    Private Function CanEditDocument() As Boolean
         Dim Con As Short
 
         Try

@@ -26,7 +26,7 @@ Partial Friend Class InvoiceItemForm
             Case -1
                 Try
                     If CanClose() Then
-                        ExcelExportHelper._lN(True)
+                        ExcelExportHelper.RefreshListWindows(True)
                     End If
                 Catch ex As Exception
                     AppModule.FormatErrorMessage(EntryKind, ex, "", False)

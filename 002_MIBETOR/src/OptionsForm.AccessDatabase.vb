@@ -39,7 +39,7 @@ Partial Friend Class OptionsForm
             ' Runs only after all five defaults are set, and before the helper reloads settings.
             settings.LoadRows()
 
-            ExcelExportHelper._lN(False)
+            ExcelExportHelper.RefreshListWindows(False)
         Catch ex As Exception
             AppModule.FormatErrorMessage(_formId, New Exception("Click(cmdSave)" & vbNewLine & ex.Message), "", False)
         End Try

@@ -94,7 +94,7 @@ Partial Friend Class OptionsForm
                 .RowCount = CInt(IdDigitsBox.Text)
                 .LoadRows()
             End With
-            ExcelExportHelper._lN(False)
+            ExcelExportHelper.RefreshListWindows(False)
         Catch ex As Exception
             AppModule.FormatErrorMessage(_formId, ex, "", False)
         End Try

@@ -62,7 +62,7 @@ Partial Friend Class OptionsForm
     End Function
 
     Private Async Sub OnClickAsync(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SendTestEmailButton.Click
-        _Ur()
+        SendTestEmail()
     End Sub
 
     Private Sub RequestEntry(ByVal sender As System.Object, ByVal e As System.EventArgs)
@@ -111,7 +111,7 @@ Partial Friend Class OptionsForm
         matchers.SaveValue(10, CStr(CInt(RemoveInvoiceRowColCheckBox.CheckState)))
         matchers.SaveValue(11, CStr(CInt(ExtractProtectCheckBox.CheckState)))
         matchers.SaveValue(39, ExtractProtectPasswordBox.Text)
-        ExcelExportHelper._lN(True)
+        ExcelExportHelper.RefreshListWindows(True)
     End Sub
 
     Private Sub ConfirmAndApply(ByVal sender As Object, ByVal e As System.EventArgs) Handles RecalculateDataButton.Click
@@ -169,14 +169,14 @@ Partial Friend Class OptionsForm
             RecordID = ""
         End If
         AppModule.ActiveConfig(38) = RecordID
-        ExcelExportHelper._lN(False)
+        ExcelExportHelper.RefreshListWindows(False)
     End Sub
 
     ''' <summary>
     ''' Sends a test e-mail to the From address with the server settings as they stand in the boxes,
     ''' before they are applied.
     ''' </summary>
-    Private Sub _Ur()
+    Private Sub SendTestEmail()
         Try
             System.Windows.Forms.Cursor.Current = Cursors.WaitCursor
             Dim mailer As New MailSender(EmailFromBox.Text, EmailSmtpServerBox.Text, CInt(Trim(EmailPortBox.Text)), EmailUserNameBox.Text,

@@ -622,7 +622,7 @@ Partial Friend Class OptionsForm
             End If
 
             ' Runs only after every setting above was assigned without an exception.
-            ExcelExportHelper._lN(False)
+            ExcelExportHelper.RefreshListWindows(False)
 
         Catch ex As Exception
 

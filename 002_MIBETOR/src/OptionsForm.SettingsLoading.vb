@@ -157,15 +157,15 @@ Partial Class OptionsForm
 
                 TaxRateCanBeZeroCheck.CheckState = IIf(AppModule.ActiveConfig(AppConstants.SettingKey.TaxRateCanBeZero), CheckState.Checked, CheckState.Unchecked)
 
-                ' Any failure in _j1 is ignored and loading continues.
+                ' Any failure in LoadDefaultCombos is ignored and loading continues.
                 Try
-                    _j1()
+                    LoadDefaultCombos()
                 Catch ex As Exception
                 End Try
 
-                ' If _ps throws, the database tools page is not removed even in _MF mode.
+                ' If LoadDatabaseSettings throws, the database tools page is not removed even in _MF mode.
                 Try
-                    _ps()
+                    LoadDatabaseSettings()
 
                     If .Options.Mode = AppConstants.StorageMode._MF Then
                         DatabaseOptionsTabs.TabPages.Remove(DatabaseToolsTab)
@@ -211,10 +211,10 @@ Partial Class OptionsForm
 
                     savedPrinter = AppModule.ActiveConfig(AppConstants.SettingKey.PrinterName)
                     If savedPrinter <> "" Then
-                        ' A saved printer that no longer passes _McA is replaced by Excel's active
+                        ' A saved printer that no longer passes IsPrinterInstalled is replaced by Excel's active
                         ' printer. The saved name is also cleared, so the next save does not keep
                         ' it.
-                        If ExcelExportHelper._McA(savedPrinter) Then
+                        If ExcelExportHelper.IsPrinterInstalled(savedPrinter) Then
                             PrintPrinterComboBox.Text = savedPrinter
                         Else
                             PrintPrinterComboBox.Text = ExtractEntry(activePrinter)
@@ -374,7 +374,7 @@ Partial Class OptionsForm
                 AppModule.ActiveConfig(AppConstants.SettingKey.DefaultQuantity) = DefaultQuantityCheckBox.Checked
                 .SaveValue(AppConstants.SettingKey2.IncludeTimeWithDate, IIf(IncludeTimeWithDateCheckBox.Checked, "1", "0"))
             End With
-            ExcelExportHelper._lN(False)
+            ExcelExportHelper.RefreshListWindows(False)
         Catch ex As Exception
             AppModule.FormatErrorMessage(_formId, ex, "", False)
         End Try
@@ -388,7 +388,7 @@ Partial Class OptionsForm
             AppModule.ActiveConfig(AppConstants.SettingKey.LookupInvoiceId) = CellLookupInvoiceIdCheck.Checked
             AppModule.ActiveConfig(AppConstants.SettingKey.LookupCustomerId) = CellLookupCustomerIdCheck.Checked
             AppModule.ActiveConfig(AppConstants.SettingKey.LookupProductId) = CellLookupProductIdCheck.Checked
-            ExcelExportHelper._lN(False)
+            ExcelExportHelper.RefreshListWindows(False)
         Catch ex As Exception
             AppModule.FormatErrorMessage(_formId, ex, "", False)
         End Try
@@ -398,7 +398,7 @@ Partial Class OptionsForm
     ''' Fills the five default combos of the Misc page with the entries of their lists and shows the
     ''' stored default of each.
     ''' </summary>
-    Private Sub _j1()
+    Private Sub LoadDefaultCombos()
         FillDefaultCombo(DefaultPaymentTypeCombo, _settings.PaymentTypeColumn)
         FillDefaultCombo(DefaultShipOptionCombo, _settings.ShipOptionColumn)
         FillDefaultCombo(DefaultCustomerCategoryCombo, _settings.CustomerCategoryColumn)
@@ -418,7 +418,7 @@ Partial Class OptionsForm
     ''' Fills the ID rules of the Database page (prefix and next value of each numbered record, and the
     ''' digit count) and the names of the database in use.
     ''' </summary>
-    Private Sub _ps()
+    Private Sub LoadDatabaseSettings()
         ShowIdFormat(_settings.CustomerColumn, IdFormatCustomerBox, IdValueCustomerBox)
         ShowIdFormat(_settings.ProductColumn, IdFormatProductBox, IdValueProductBox)
         ShowIdFormat(_settings.InvoiceColumn, IdFormatInvoiceBox, IdValueInvoiceBox)

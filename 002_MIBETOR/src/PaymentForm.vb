@@ -35,7 +35,7 @@ Partial Friend Class PaymentForm
                         BoundRecord("InUse") = 1
 
                         If ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows() Then
-                            ExcelExportHelper._lN(False)
+                            ExcelExportHelper.RefreshListWindows(False)
                             Call IsRecordValid()
                         End If
 
@@ -59,7 +59,7 @@ Partial Friend Class PaymentForm
             Case AppConstants._pb._gQ
                 Try
                     If CanClose() Then
-                        ExcelExportHelper._lN(False)
+                        ExcelExportHelper.RefreshListWindows(False)
                     End If
                 Catch ex As Exception
                     AppModule.FormatErrorMessage(EntryKind, ex, "", False)
@@ -91,7 +91,7 @@ Partial Friend Class PaymentForm
                 ElseIf BoundRecord("InUse", DataRowVersion.Current) = 1 Then
                     BoundRecord("Notes") = NotesTextBox.Text
                     If ExcelExportHelper.ReportConfigs(TableName).Options.LoadRows() Then
-                        ExcelExportHelper._lN(False)
+                        ExcelExportHelper.RefreshListWindows(False)
                         result = True
                     Else
                         result = False

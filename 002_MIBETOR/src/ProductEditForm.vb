@@ -138,7 +138,7 @@ Friend Class ProductEditForm
                 Try
                     ' The form is closed only after CanClose has validated and saved the values.
                     If CanClose() Then
-                        ExcelExportHelper._lN(False)
+                        ExcelExportHelper.RefreshListWindows(False)
                     End If
                 Catch ex As Exception
                     AppModule.FormatErrorMessage(EntryKind, ex, "", False)

@@ -97,7 +97,7 @@ Partial Friend Class SpecialPriceForm
                 .Cells("WhoSetThePrice").Value = ""
                 .Cells("Notes").Value = ""
             End With
-            ExcelExportHelper._lN(False)
+            ExcelExportHelper.RefreshListWindows(False)
         End If
     End Sub
 
@@ -216,7 +216,7 @@ Partial Friend Class SpecialPriceForm
         End Try
 
         LastUpdatedDateTextBox.Text = CStr(Today)
-        ExcelExportHelper._lN(False)
+        ExcelExportHelper.RefreshListWindows(False)
     End Sub
     '
     Private Sub ResetButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles ResetButtonProperty.Click

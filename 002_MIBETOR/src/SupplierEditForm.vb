@@ -108,7 +108,7 @@ Partial Friend Class SupplierEditForm
                 Try
                     If CanClose() Then
                         ' This runs only when CanClose succeeds.
-                        ExcelExportHelper._lN(False)
+                        ExcelExportHelper.RefreshListWindows(False)
                     End If
                 Catch ex As Exception
                     AppModule.FormatErrorMessage(EntryKind, ex, "", False)
