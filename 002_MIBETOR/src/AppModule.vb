@@ -110,7 +110,7 @@ Module AppModule
                                                   End If
                                                   StatusWindow.Label1.Text = StatusText
                                                   If Not StatusWindow.Visible Then
-                                                      WindowNative.ShowWindow(StatusWindow.Handle, 8)
+                                                      WindowNative.ShowWindow(StatusWindow.Handle, WindowNative.SW_SHOWNA)
                                                   End If
                                                   StatusWindow.Refresh()
                                               End If

@@ -75,7 +75,7 @@ Partial Class ExcelPaneZoom
                              windowRect.Top - WindowBounds.Top + offsetTop)
         ImgIcon.BackColor = _clrIntermediateProgress
 
-        If Not Visible Then WindowNative.ShowWindow(Handle, 8)
+        If Not Visible Then WindowNative.ShowWindow(Handle, WindowNative.SW_SHOWNA)
     End Sub
 
 End Class

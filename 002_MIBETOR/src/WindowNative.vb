@@ -19,7 +19,7 @@ Friend Module WindowNative
         Public Top As Integer
     End Structure
 
-    Private Const SW_SHOWNA As Integer = 8
+    Friend Const SW_SHOWNA As Integer = 8
 
     ''' <summary>
     ''' Sets a window long. WinForms windows here have no native extended style (no-activate is
