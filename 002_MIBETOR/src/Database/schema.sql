@@ -83,7 +83,7 @@ CREATE TABLE C_h (
     ID VARCHAR(20) PRIMARY KEY, Name VARCHAR(100), Address VARCHAR(255), CityState VARCHAR(100), ZIP VARCHAR(20),
     Country VARCHAR(50), Contact VARCHAR(100)
 );
--- C_s: payments (_3cA; PaymentForm, InvoiceEditForm).
+-- C_s: payments (PaymentColumn; PaymentForm, InvoiceEditForm).
 CREATE TABLE C_s (
     ID INTEGER PRIMARY KEY AUTOINCREMENT, InvoiceID VARCHAR(20), PaymentDate DATETIME, PaymentTerm VARCHAR(50),
     CheckNumber VARCHAR(50), Amount CURRENCY, AppliedAmount CURRENCY, EntryDate DATETIME, InUse LONG, Notes MEMO,
@@ -96,9 +96,9 @@ CREATE TABLE C_l (
     ID VARCHAR(50) PRIMARY KEY, name VARCHAR(100), address VARCHAR(255), Job_WebPage VARCHAR(255),
     Client_Contact_Person VARCHAR(100), Contact_PhoneNumber VARCHAR(50), Contact_Mobile VARCHAR(50)
 );
--- C_n: suppliers (_KQ; SupplierEditForm).
+-- C_n: suppliers (SupplierColumn; SupplierEditForm).
 CREATE TABLE C_n (ID VARCHAR(20) PRIMARY KEY);
--- Counter (_N3).
+-- Counter (CounterColumn).
 CREATE TABLE Counter (ID INTEGER PRIMARY KEY AUTOINCREMENT);
 
 -- The item record the stock handlers look up (ColumnMetadataImporter.StockUpdates.vb).
