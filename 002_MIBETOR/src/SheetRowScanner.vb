@@ -8,7 +8,7 @@ Partial Friend Class SheetRowScanner
     _sheetName As String, _addressPrefix As String, _groupName As String, _tag As String, _kind As Integer
     Private _matches As System.Collections.Generic.List(Of System.Collections.Generic.KeyValuePair(Of Integer, String))
     Private _rowCount As Integer
-    Private _isReady As Boolean, _allRowsAddressable As Boolean, _hasMatches As Boolean
+    Private _isReady As Boolean, _hasMatches As Boolean
     Private _importer As ColumnMetadataImporter
     Private _groupIndex As Integer
     Private _primaryEntries As SortedList(Of String, AppModule.RangeRecord), _secondaryEntries As SortedList(Of String, AppModule.RangeRecord)
@@ -75,7 +75,6 @@ Partial Friend Class SheetRowScanner
 
         ' The scanner starts ready and is cleared only by a failed column verification.
         _isReady = True
-        _allRowsAddressable = CanAddressAllRows()
 
     End Sub
     Friend Function LoadMatches(ByVal applyProtection As Boolean) As Object
@@ -218,25 +217,6 @@ Partial Friend Class SheetRowScanner
             Next
         Next
         Return 0
-    End Function
-    ''' <summary>
-    ''' Returns True only if the prefix combined with the full row span forms a valid range. Finally
-    ''' releases the COM wrapper on either path.
-    ''' </summary>
-    Private Function CanAddressAllRows() As Boolean
-        Dim allRows As Range = Nothing
-        Try
-            allRows = _sheet.Range(_addressPrefix & "1:1048576")
-            Return True
-        Catch ex As Exception
-        Finally
-            If allRows IsNot Nothing Then
-                allRows.DisposeChildInstances()
-                allRows.Dispose()
-                allRows = Nothing
-            End If
-        End Try
-        Return False
     End Function
     ''' <summary>
     ''' The workbook names of this sheet that start with the prefix, outside the line-item group:
