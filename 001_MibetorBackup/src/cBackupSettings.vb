@@ -86,26 +86,26 @@ Friend Class cBackupSettings
                 ' Day flags as their integer sum, e.g. Monday (2) + Wednesday (8) = 10.
                 sDaysOfWeek = CInt(CType(oTriggerWeekly, WeeklyTrigger).DaysOfWeek).ToString()
 
-                ' Segments split on spaces as the add-in's BackupScheduler writes them, e.g.
-                ' /files:a.xlsx;b.xlsx /log:C:\x\log.txt. Keys match case-insensitively; unknown
+                ' Segments split on the spaces outside quotes as the add-in's BackupScheduler writes
+                ' them, e.g. /files:"a.xlsx;b.xlsx" /log:"C:\x\log.txt". Keys match case-insensitively; unknown
                 ' segments are ignored; a repeated key keeps its last value.
-                sArguments = Split(CType(oTask.Definition.Actions(0), ExecAction).Arguments, " ")
+                sArguments = System.Text.RegularExpressions.Regex.Split(CType(oTask.Definition.Actions(0), ExecAction).Arguments, " (?=(?:[^""]*""[^""]*"")*[^""]*$)")
                 For i As Integer = 0 To sArguments.Length - 1
                     sFind = "/files:"
                     iFindLen = Len(sFind)
                     If StrComp(Left(sArguments(i), iFindLen), sFind, CompareMethod.Text) = 0 Then
                         ' Mid is 1-based: for /files: (7 chars) the value starts at character 8.
-                        sFiles = Mid(sArguments(i), iFindLen + 1).Trim()
+                        sFiles = Mid(sArguments(i), iFindLen + 1).Trim().Trim(""""c)
                     Else
                         sFind = "/dest:"
                         iFindLen = Len(sFind)
                         If StrComp(Left(sArguments(i), iFindLen), sFind, CompareMethod.Text) = 0 Then
-                            sDestinationFolder = Mid(sArguments(i), iFindLen + 1).Trim()
+                            sDestinationFolder = Mid(sArguments(i), iFindLen + 1).Trim().Trim(""""c)
                         Else
                             sFind = "/log:"
                             iFindLen = Len(sFind)
                             If StrComp(Left(sArguments(i), iFindLen), sFind, CompareMethod.Text) = 0 Then
-                                sLogFile = Mid(sArguments(i), iFindLen + 1).Trim()
+                                sLogFile = Mid(sArguments(i), iFindLen + 1).Trim().Trim(""""c)
                             End If
                         End If
                     End If

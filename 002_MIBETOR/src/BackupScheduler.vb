@@ -117,9 +117,9 @@ Friend Class BackupScheduler
         End With
 
         'get backed up files
-        asArgs = Split(DirectCast(tsk.Definition.Actions(0), Microsoft.Win32.TaskScheduler.ExecAction).Arguments, " ", -1, CompareMethod.Text)
-        ' Each space-separated token is checked by itself, so a value is read only up to its first
-        ' space. A repeated prefix keeps the last value. A missing prefix leaves that value
+        asArgs = System.Text.RegularExpressions.Regex.Split(DirectCast(tsk.Definition.Actions(0), Microsoft.Win32.TaskScheduler.ExecAction).Arguments, " (?=(?:[^""]*""[^""]*"")*[^""]*$)")
+        ' Tokens are split on the spaces outside quotes, and a value's quotes are dropped, so a
+        ' quoted path keeps its spaces. A repeated prefix keeps the last value. A missing prefix leaves that value
         ' unchanged.
         lEndArg = asArgs.Length - 1
         For lArg = 0 To lEndArg
@@ -128,17 +128,17 @@ Friend Class BackupScheduler
           ' Left returns the whole token when it is shorter than the prefix, so short tokens just
           ' fail to match.
           If StrComp(Left(asArgs(lArg), lPrefixLen), sPrefix, CompareMethod.Text) = 0 Then
-            sFiles = Mid(asArgs(lArg), lPrefixLen + 1).Trim
+            sFiles = Mid(asArgs(lArg), lPrefixLen + 1).Trim.Trim(""""c)
           Else
             sPrefix = "/dest:"
             lPrefixLen = Len(sPrefix)
             If StrComp(Left(asArgs(lArg), lPrefixLen), sPrefix, CompareMethod.Text) = 0 Then
-              sDestinationFolder = Mid(asArgs(lArg), lPrefixLen + 1).Trim
+              sDestinationFolder = Mid(asArgs(lArg), lPrefixLen + 1).Trim.Trim(""""c)
             Else
               sPrefix = "/log:"
               lPrefixLen = Len(sPrefix)
               If StrComp(Left(asArgs(lArg), lPrefixLen), sPrefix, CompareMethod.Text) = 0 Then
-                sLogFile = Mid(asArgs(lArg), lPrefixLen + 1).Trim
+                sLogFile = Mid(asArgs(lArg), lPrefixLen + 1).Trim.Trim(""""c)
               End If
             End If
           End If
@@ -231,9 +231,9 @@ Friend Class BackupScheduler
         'Build the argument string
         If sTaskDefTask <> "" Then
           ' These prefixes must stay in step with the parsing in FetchTask.
-          sTaskDefArguments = sTaskDefArguments & " /files:" & sFiles
-          sTaskDefArguments = sTaskDefArguments & " /dest:" & sDestinationFolder
-          sTaskDefArguments = sTaskDefArguments & " /log:" & sLogFile
+          sTaskDefArguments = sTaskDefArguments & " /files:""" & sFiles & """"
+          sTaskDefArguments = sTaskDefArguments & " /dest:""" & sDestinationFolder & """"
+          sTaskDefArguments = sTaskDefArguments & " /log:""" & sLogFile & """"
         Else
           Throw New ApplicationException("The backup program location is not set.")
         End If

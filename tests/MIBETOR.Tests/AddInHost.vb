@@ -23,8 +23,8 @@ Public NotInheritable Class AddInHost
     Public Shared ReadOnly BackupOptionsFile As String = Path.Combine(Environment.GetFolderPath(Environment.SpecialFolder.ApplicationData), "BackupSettings", "BackupOptions.xml")
     Public Shared ReadOnly BackedUpFile As String = Path.Combine(Folder, "customers.xlsx")
     Public Shared ReadOnly BackupOptions As String = "<cBackupOptionsData><Enabled>true</Enabled><DaysOfWeek>34</DaysOfWeek>" &
-        "<FilesToBackup>" & BackedUpFile & "</FilesToBackup><DestinationFolder>" & Path.Combine(Folder, "backup") &
-        "</DestinationFolder><LogFile>" & Path.Combine(Folder, "backup.log") & "</LogFile></cBackupOptionsData>"
+        "<FilesToBackup>" & BackedUpFile & "</FilesToBackup><DestinationFolder>" & Path.Combine(Folder, "back up") &
+        "</DestinationFolder><LogFile>" & Path.Combine(Folder, "backup log.txt") & "</LogFile></cBackupOptionsData>"
 
     Public Shared ReadOnly Property Instance As AddInHost
         Get

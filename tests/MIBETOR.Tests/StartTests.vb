@@ -31,11 +31,13 @@ Public Class StartTests
             Dim action = CType(ts.FindTask("MIBETOR-WEEKLY BACKUP").Definition.Actions(0), ExecAction)
             Assert.EndsWith("MibetorBackup.exe", action.Path)
         End Using
+        ' Paths with spaces are read back whole.
+        Assert.Equal(Path.Combine(AddInHost.Folder, "back up"), New BackupScheduler().DestinationFolder)
 
         MibetorBackup.mBackupProc.ExecuteBackup()
 
-        Assert.Single(Directory.GetFiles(Path.Combine(AddInHost.Folder, "backup"), "Mibetor-BackupFile-*.zip"))
-        Assert.Contains("Backup finished successfully.", File.ReadAllText(Path.Combine(AddInHost.Folder, "backup.log")))
+        Assert.Single(Directory.GetFiles(Path.Combine(AddInHost.Folder, "back up"), "Mibetor-BackupFile-*.zip"))
+        Assert.Contains("Backup finished successfully.", File.ReadAllText(Path.Combine(AddInHost.Folder, "backup log.txt")))
     End Sub
 
     <Fact>

@@ -24,7 +24,7 @@ Public Class BackupTests
         Using ts As New TaskService()
             Dim def = ts.NewTask()
             def.Triggers.Add(New WeeklyTrigger(DaysOfTheWeek.Monday Or DaysOfTheWeek.Friday, 1))
-            def.Actions.Add(New ExecAction("MibetorBackup.exe", " /files:" & files & " /dest:" & dest & " /log:" & log, Nothing))
+            def.Actions.Add(New ExecAction("MibetorBackup.exe", " /files:""" & files & """ /dest:""" & dest & """ /log:""" & log & """", Nothing))
             ts.RootFolder.RegisterTaskDefinition("MIBETOR-WEEKLY BACKUP", def)
         End Using
     End Sub
@@ -34,7 +34,7 @@ Public Class BackupTests
         Dim a = Path.Combine(work, "a.xlsx"), b = Path.Combine(work, "b.txt"), missing = Path.Combine(work, "gone.xlsx")
         File.WriteAllText(a, "first")
         File.WriteAllText(b, "second")
-        Dim dest = Path.Combine(work, "dest"), log = Path.Combine(work, "log", "backup.txt")
+        Dim dest = Path.Combine(work, "back up"), log = Path.Combine(work, "log", "backup.txt")
         RegisterTask(a & ";" & missing & ";" & b, dest, log)
 
         mBackupProc.ExecuteBackup()
