@@ -90,21 +90,21 @@ Partial Friend Class ColumnMetadataImporter
                     Else
                         sql = sqliteStatements(i)
                     End If
-                    command.CommandText = sql
+                    command.CommandText = "alter table [DayStart] add [" & sql & "] varchar (100)"
                     Try
                         command.ExecuteNonQuery()
                     Catch ex As Exception
-                        errors = CStr(errors & IIf(errors = "", "", "," & Chr(10)) & "[" & Chr(10) & sql & "] add [DayStart] varchar (100)" & ex.Message)
+                        errors = CStr(errors & IIf(errors = "", "", "," & Chr(10)) & "[DayStart] add [" & sql & "] varchar (100)" & ex.Message)
                     End Try
                 Next i
                 Dim lastCommonIndex As Integer = commonStatements.Length - 1
                 For j As Integer = 0 To lastCommonIndex
                     sql = commonStatements(j)
-                    command.CommandText = sql
+                    command.CommandText = "alter table [DayStart] add [" & sql & "] varchar (100)"
                     Try
                         command.ExecuteNonQuery()
                     Catch ex As Exception
-                        errors = CStr(errors & IIf(errors = "", "", "," & Chr(10)) & "[" & Chr(10) & sql & "] add [DayStart] varchar (100)" & ex.Message)
+                        errors = CStr(errors & IIf(errors = "", "", "," & Chr(10)) & "[DayStart] add [" & sql & "] varchar (100)" & ex.Message)
                     End Try
                 Next j
                 If errors <> "" Then
@@ -172,21 +172,21 @@ Partial Friend Class ColumnMetadataImporter
                     Else
                         sql = defaultStatements(i)
                     End If
-                    command.CommandText = sql
+                    command.CommandText = "alter table [DayStart] add [" & sql & "] varchar (100)"
                     Try
                         command.ExecuteNonQuery()
                     Catch ex As Exception
-                        errors = CStr(errors & IIf(errors = "", "", "," & Chr(10)) & "[" & Chr(10) & sql & "] add [Concurr_pass_status] varchar (100)" & ex.Message)
+                        errors = CStr(errors & IIf(errors = "", "", "," & Chr(10)) & "[DayStart] add [" & sql & "] varchar (100)" & ex.Message)
                     End Try
                 Next i
                 Dim lastCommonIndex As Integer = commonStatements.Length - 1
                 For j As Integer = 0 To lastCommonIndex
                     sql = commonStatements(j)
-                    command.CommandText = sql
+                    command.CommandText = "alter table [DayStart] add [" & sql & "] varchar (100)"
                     Try
                         command.ExecuteNonQuery()
                     Catch ex As Exception
-                        errors = CStr(errors & IIf(errors = "", "", "," & Chr(10)) & "[" & Chr(10) & sql & "] add [Concurr_pass_status] varchar (100)" & ex.Message)
+                        errors = CStr(errors & IIf(errors = "", "", "," & Chr(10)) & "[DayStart] add [" & sql & "] varchar (100)" & ex.Message)
                     End Try
                 Next j
                 If errors <> "" Then

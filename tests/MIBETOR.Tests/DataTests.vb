@@ -34,6 +34,19 @@ Public Class DataTests
         ' Connected, the upgrade and primary-key checks found the template up to date, and the open
         ' stopped at the first table's adapter.
         Assert.StartsWith("データセットを準備できません", OpenError(NewDatabase("new.accdb")).Message)
+
+        ' A DayStart table from before the upgrade steps gets the columns they add.
+        Dim file As String = NewDatabase("upgrade.accdb")
+        Using connection As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & file)
+            connection.Open()
+            Call New OleDbCommand("DROP TABLE DayStart", connection).ExecuteNonQuery()
+            Call New OleDbCommand("CREATE TABLE DayStart (Day VARCHAR(10))", connection).ExecuteNonQuery()
+        End Using
+        Assert.StartsWith("データセットを準備できません", OpenError(file).Message)
+        Using connection As New OleDbConnection("Provider=Microsoft.ACE.OLEDB.12.0;Data Source=" & file)
+            connection.Open()
+            Call New OleDbCommand("SELECT Direction, AutoIdentType, text_status, Count_loop_camo FROM DayStart", connection).ExecuteReader().Close()
+        End Using
     End Sub
 
     <Fact>
