@@ -149,7 +149,7 @@ Module ReportExporter
         Catch ex As Exception
             ' Any export failure ends here, before any mail is sent or any row is updated.
             AppModule.ShowMessage(CStr("【" & 種別名 & "】" & "で異常が発生：" & ex.Message &
-                     IIf(ex.InnerException Is Nothing, "", "／" & ex.InnerException.Message)),
+                     If(ex.InnerException Is Nothing, "", "／" & ex.InnerException.Message)),
                      MsgBoxStyle.OkOnly, AppModule.DefaultCaption)
             Exit Sub
         End Try

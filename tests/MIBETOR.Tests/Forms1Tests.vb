@@ -215,6 +215,23 @@ Public Class Forms1Tests
     End Sub
 
     <Fact>
+    Public Sub SheetExportThatFailsIsReportedAndNothingIsSent()
+        Host.Run(Sub()
+                     Host.TakeMessages()
+                     AppModule.ActiveConfig(AppConstants.SettingKey.ReferenceOutputFormat) = "IMAGE"
+                     ' A sheet without a print area cannot be captured.
+                     Dim book = Host.Excel.Workbooks.Add()
+                     Try
+                         ReportExporter.ExportSheetReport(0, "to@example.com", Nothing, CType(book.Worksheets(1), NetOffice.ExcelApi.Worksheet), Nothing, True)
+                     Finally
+                         book.Close(False)
+                         Host.Book.Activate()
+                     End Try
+                     Assert.Equal({"【報告】で異常が発生：印刷範囲の取得で失敗：印刷範囲が取得できません"}, Host.TakeMessages())
+                 End Sub)
+    End Sub
+
+    <Fact>
     Public Sub OptionsWithoutDataLayerShowOnlyTheDatabasePageWithTheStoredFile()
         Dim file = Path.Combine(AddInHost.Folder, "invoices.accdb")
         Dim book = Key()
