@@ -71,7 +71,7 @@ Partial Friend Class SpecialPriceForm
                 Exit Sub
             End If
             '----------------------------
-            If Not _storageModeFlag Then
+            If Not CBool(_storageModeFlag) Then
                 sql = "DELETE FROM [tblSpecialPrice] WHERE [VendorID] = ? AND [UnitLevel] = ?"
             Else
                 sql = "DELETE FROM tblSpecialPrice WHERE VendorID = ? AND UnitLevel = ?"
