@@ -136,12 +136,12 @@ Partial Friend Class CustomFieldsForm
         Try
             With ExcelExportHelper.ReportConfigs(TableName).Options
 
-                NameBox.MaxLength = .GetMaxLength(._31, "Contact_Mobile")
-                AddressBox.MaxLength = .GetMaxLength(._31, "Client_Phone")
-                CityStateBox.MaxLength = .GetMaxLength(._31, "Job_Address")
-                ZipBox.MaxLength = .GetMaxLength(._31, "Job_WebPage")
-                CountryBox.MaxLength = .GetMaxLength(._31, "Contact_PhoneNumber")
-                ContactBox.MaxLength = .GetMaxLength(._31, "Primary_Contact")
+                NameBox.MaxLength = .GetMaxLength(._88, "name")
+                AddressBox.MaxLength = .GetMaxLength(._88, "address")
+                CityStateBox.MaxLength = .GetMaxLength(._88, "Job_WebPage")
+                ZipBox.MaxLength = .GetMaxLength(._88, "Client_Contact_Person")
+                CountryBox.MaxLength = .GetMaxLength(._88, "Contact_PhoneNumber")
+                ContactBox.MaxLength = .GetMaxLength(._88, "Contact_Mobile")
 
             End With
 

@@ -34,7 +34,7 @@ CREATE TABLE C_c (
     Email VARCHAR(100), Phone VARCHAR(50), Notes MEMO
 );
 -- C_d: the customers' sales and CustomerEditForm's table (_31, TableId; CustomerForm.vb:98,
--- CustomFieldsForm.vb:140-145, CustomerEditForm.vb:134-139).
+-- CustomerEditForm.vb:134-139).
 CREATE TABLE C_d (
     ID INTEGER PRIMARY KEY AUTOINCREMENT, CustomerID VARCHAR(20), SaleDate DATETIME,
     Name VARCHAR(100), Address VARCHAR(255), CityState VARCHAR(100), ZIP VARCHAR(20), Country VARCHAR(50),
