@@ -87,8 +87,8 @@ Friend Class cBackupSettings
                 sDaysOfWeek = CInt(CType(oTriggerWeekly, WeeklyTrigger).DaysOfWeek).ToString()
 
                 ' Segments split on the spaces outside quotes as the add-in's BackupScheduler writes
-                ' them, e.g. /files:"a.xlsx;b.xlsx" /log:"C:\x\log.txt". Keys match case-insensitively; unknown
-                ' segments are ignored; a repeated key keeps its last value.
+                ' them, e.g. /files:"a.xlsx;b.xlsx" /log:"C:\x\log.txt". Keys match
+                ' case-insensitively; unknown segments are ignored; a repeated key keeps its last value.
                 sArguments = System.Text.RegularExpressions.Regex.Split(CType(oTask.Definition.Actions(0), ExecAction).Arguments, " (?=(?:[^""]*""[^""]*"")*[^""]*$)")
                 For i As Integer = 0 To sArguments.Length - 1
                     sFind = "/files:"

@@ -119,8 +119,8 @@ Friend Class BackupScheduler
         'get backed up files
         asArgs = System.Text.RegularExpressions.Regex.Split(DirectCast(tsk.Definition.Actions(0), Microsoft.Win32.TaskScheduler.ExecAction).Arguments, " (?=(?:[^""]*""[^""]*"")*[^""]*$)")
         ' Tokens are split on the spaces outside quotes, and a value's quotes are dropped, so a
-        ' quoted path keeps its spaces. A repeated prefix keeps the last value. A missing prefix leaves that value
-        ' unchanged.
+        ' quoted path keeps its spaces. A repeated prefix keeps the last value. A missing prefix
+        ' leaves that value unchanged.
         lEndArg = asArgs.Length - 1
         For lArg = 0 To lEndArg
           sPrefix = "/files:"
